@@ -1,0 +1,4 @@
+Partial Public Class MultiPassWordForm
+    Inherits Form
+
+End Class

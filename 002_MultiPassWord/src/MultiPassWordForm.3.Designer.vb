@@ -1,0 +1,49 @@
+Partial Class MultiPassWordForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents LabelStatistic As System.Windows.Forms.Label
+    Friend WithEvents WebAbout As System.Windows.Forms.WebBrowser
+    Friend WithEvents WebCopyright As System.Windows.Forms.WebBrowser
+    Friend WithEvents PanelInfo As System.Windows.Forms.Panel
+    Friend WithEvents SplitAbout As System.Windows.Forms.SplitContainer
+    Friend WithEvents ButtonInfoInfo As System.Windows.Forms.Button
+    Friend WithEvents ButtonInfoDonation As System.Windows.Forms.Button
+    Friend WithEvents ToolMainSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolMainInformation As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolMainAbout As System.Windows.Forms.ToolStripButton
+    Friend WithEvents SplitPWD As System.Windows.Forms.SplitContainer
+    Friend WithEvents PanelTrashCommand As System.Windows.Forms.Panel
+    Friend WithEvents ButtonEmptyTrash As System.Windows.Forms.Button
+    Friend WithEvents ButtonStatusTrace As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents ButtonStatusTraceActivate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ButtonStatusTraceDisplay As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ButtonStatusOptionSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ButtonStatusMyDocuments As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LabelStatusDir As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents HelpMenuItemSystem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileMenuRecentFile1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileMenuRecentFile2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileMenuRecentFile3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileMenuRecentFile4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileMenuRecentFile5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileMenuSepRecentFile As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ButtonStatusOpenLastFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ImageListCommand As System.Windows.Forms.ImageList
+    Friend WithEvents ListMPWhelp As System.Windows.Forms.ListView
+    Friend WithEvents HeaderIconHelp As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ToolMPWSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolMPWicon As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolDataViewCategoryChange As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents ToolDataViewCategoryChangeColor As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolDataViewCategoryChangeIcon As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ButtonStatusError As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ButtonStatusAlert As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents HelpMenuItemSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents HelpMenuItemManual As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DisplayMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DisplayMenuItemMainIcon As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DisplayMenuItemCategoryIcon As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CheckBoxDatabaseAutoBackup As System.Windows.Forms.CheckBox
+    Friend WithEvents OptionNumberAutoBackup As System.Windows.Forms.TrackBar
+    Friend WithEvents OptionAutoBackupValue As System.Windows.Forms.Label
+End Class

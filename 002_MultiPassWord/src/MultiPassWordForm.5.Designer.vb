@@ -1,0 +1,49 @@
+Partial Class MultiPassWordForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents HelpMenuItemInternetBlog As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpMenuOpinion As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TabControlOptionDisplay As System.Windows.Forms.TabPage
+    Friend WithEvents CheckBoxDatabasePlusMinor As System.Windows.Forms.CheckBox
+    Friend WithEvents RadioDatabaseFontLarge As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioDatabaseFontMedium As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioDatabaseFontSmall As System.Windows.Forms.RadioButton
+    Friend WithEvents LabelDatabaseFont As System.Windows.Forms.Label
+    Friend WithEvents CheckBoxDatabaseBackcolor As System.Windows.Forms.CheckBox
+    Friend WithEvents BackcolorDatabaseView As System.Windows.Forms.PictureBox
+    Friend WithEvents ButtonOptionBackcolor As System.Windows.Forms.Button
+    Friend WithEvents ButtonStatusSeparator As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolMPWimage As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolMPWimageDelete As System.Windows.Forms.ToolStripButton
+    Friend WithEvents PicturePassword As System.Windows.Forms.PictureBox
+    Friend WithEvents ToolMPWimageFile As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents ToolMPWimageFileSize As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TabMPW As ControlTabLess.TabLessControl
+    Friend WithEvents TabMPWnotes As System.Windows.Forms.TabPage
+    Friend WithEvents TabMPWimage As System.Windows.Forms.TabPage
+    Friend WithEvents TabMPWhelp As System.Windows.Forms.TabPage
+    Friend WithEvents ToolTabMPW As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolTabMPWbuttonNote As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolTabMPWbuttonImage As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolTabMPWbuttonHelp As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolTabMPWseparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolTabMPWseparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolMPWimageSave As System.Windows.Forms.ToolStripButton
+    Friend WithEvents HelpMenuItemInternetSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents HelpMenuItemInternetYouTube As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpMenuItemInternetTwitter As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolMainRelease As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ContextMenuEdit As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents MenuCopy As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuPaste As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuFolder As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents MenuFolderAdd As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuFolderEdit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuFolderSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuFolderColor As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuFolderIcon As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuFolderSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuFolderDelete As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CheckBoxDatabaseAutoCloseSound As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBoxDatabaseMinimizeCopy As System.Windows.Forms.CheckBox
+End Class

@@ -1,0 +1,50 @@
+Partial Class LanguageDialog
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolGlobal As ToolStrip
+    Friend WithEvents CountryMainLabel As ToolStripLabel
+    Friend WithEvents CountryDisplay As ToolStripTextBox
+    Friend WithEvents LayoutCommand As TableLayoutPanel
+    Friend WithEvents ButtonRecord As Button
+    Friend WithEvents ButtonCancel As Button
+    Friend WithEvents ToolTipLanguage As ToolTip
+    Friend WithEvents TabDatabase As TabControl
+    Friend WithEvents TabPageWindow As TabPage
+    Friend WithEvents ToolMessage As ToolStrip
+    Friend WithEvents ToolLabelMessage As ToolStripLabel
+    Friend WithEvents ButtonPreviewMessage As ToolStripButton
+    Friend WithEvents ButtonPrintMessage As ToolStripButton
+    Friend WithEvents ToolSeparatorMesssage1 As ToolStripSeparator
+    Friend WithEvents DataGridMessage As DataGridView
+    Friend WithEvents ButtonChangeCountry As ToolStripButton
+    Friend WithEvents TabPageApplication As TabPage
+    Friend WithEvents DataGridApplication As DataGridView
+    Friend WithEvents ToolApplication As ToolStrip
+    Friend WithEvents ToolLabelApplication As ToolStripLabel
+    Friend WithEvents ButtonPreviewApplication As ToolStripButton
+    Friend WithEvents ButtonPrintApplication As ToolStripButton
+    Friend WithEvents ToolSeparatorApplication1 As ToolStripSeparator
+    Friend WithEvents TabPageInfo As TabPage
+    Friend WithEvents PanelInfoDatabase As TableLayoutPanel
+    Friend WithEvents DatabaseDateLabel As Label
+    Friend WithEvents LabelDateCreate As Label
+    Friend WithEvents LabelDateChange As Label
+    Friend WithEvents DatabaseStatLabel As Label
+    Friend WithEvents PanelInfoStatistic As TableLayoutPanel
+    Friend WithEvents StatNbApplicationLabel As Label
+    Friend WithEvents StatNbTipLabel As Label
+    Friend WithEvents StatNbMessageLabel As Label
+    Friend WithEvents StatNbControlLabel As Label
+    Friend WithEvents LabelNbApplication As Label
+    Friend WithEvents LabelNbMessage As Label
+    Friend WithEvents LabelNbControl As Label
+    Friend WithEvents LabelNbTip As Label
+    Friend WithEvents StatNbTotalLabel As Label
+    Friend WithEvents LabelNbTotal As Label
+    Friend WithEvents ButtonExportCountry As ToolStripButton
+    Friend WithEvents ButtonImportCountry As ToolStripButton
+    Friend WithEvents ButtonDeleteCountry As ToolStripButton
+    Friend WithEvents TabPageClass As TabPage
+    Friend WithEvents DataGridClass As DataGridView
+    Friend WithEvents StatNbClassLabel As Label
+End Class

@@ -1,0 +1,54 @@
+Partial Class LanguageDialog
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents LabelNbClass As Label
+    Friend WithEvents TabPageScreen As TabControl
+    Friend WithEvents TabPageMessage As TabPage
+    Friend WithEvents TabPageControl As TabPage
+    Friend WithEvents ToolMessageLabel As ToolStrip
+    Friend WithEvents WindowNameLabel As ToolStripLabel
+    Friend WithEvents WindowList As ToolStripComboBox
+    Friend WithEvents WindowTitleLabel As ToolStripLabel
+    Friend WithEvents WindowTitle As ToolStripTextBox
+    Friend WithEvents DataGridControl As DataGridView
+    Friend WithEvents ToolMessageControl As ToolStrip
+    Friend WithEvents ToolLabelControl As ToolStripLabel
+    Friend WithEvents ButtonPreviewControl As ToolStripButton
+    Friend WithEvents ButtonPrintControl As ToolStripButton
+    Friend WithEvents ToolSeparatorControl1 As ToolStripSeparator
+    Friend WithEvents ToolClassMessage As ToolStrip
+    Friend WithEvents ToolLabelClass As ToolStripLabel
+    Friend WithEvents ButtonPreviewClass As ToolStripButton
+    Friend WithEvents ButtonPrintClass As ToolStripButton
+    Friend WithEvents ToolSeparatorClass1 As ToolStripSeparator
+    Friend WithEvents ToolClass As ToolStrip
+    Friend WithEvents ClassNameLabel As ToolStripLabel
+    Friend WithEvents ClassList As ToolStripComboBox
+    Friend WithEvents ClassTitleLabel As ToolStripLabel
+    Friend WithEvents ClassTitle As ToolStripTextBox
+    Friend WithEvents ImageListIcon As ImageList
+    Friend WithEvents LinkLanguageFile As LinkLabel
+    Friend WithEvents PanelInfoDate As TableLayoutPanel
+    Friend WithEvents ButtonSetCountry As ToolStripButton
+    Friend WithEvents ToolControlNb As ToolStripLabel
+    Friend WithEvents ToolMessageNb As ToolStripLabel
+    Friend WithEvents ToolApplicationNb As ToolStripLabel
+    Friend WithEvents ToolClassMessageNb As ToolStripLabel
+    Friend WithEvents ButtonImportControl As ToolStripSplitButton
+    Friend WithEvents ButtonImportControlXSLT As ToolStripMenuItem
+    Friend WithEvents LabelNbTotalAll As Label
+    Friend WithEvents LabelNbApplicationAll As Label
+    Friend WithEvents LabelNbMessageAll As Label
+    Friend WithEvents LabelNbControlAll As Label
+    Friend WithEvents LabelNbTipAll As Label
+    Friend WithEvents LabelNbClassAll As Label
+    Friend WithEvents ToolSeparatorApplication2 As ToolStripSeparator
+    Friend WithEvents ButtonApplyApplicationChange As ToolStripButton
+    Friend WithEvents ButtonApplyWindow As ToolStripButton
+    Friend WithEvents ToolMessageLabelSeparator1 As ToolStripSeparator
+    Friend WithEvents ToolClassSeparator1 As ToolStripSeparator
+    Friend WithEvents ButtonApplyClass As ToolStripButton
+    Friend WithEvents ButtonExportControl As ToolStripSplitButton
+    Friend WithEvents ButtonExportControlHTML As ToolStripMenuItem
+    Friend WithEvents ButtonExportMessage As ToolStripSplitButton
+End Class

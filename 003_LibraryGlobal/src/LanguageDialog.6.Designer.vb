@@ -1,0 +1,53 @@
+Partial Class LanguageDialog
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents PanelInfoCountry As TableLayoutPanel
+    Friend WithEvents CountryNote As TextBox
+    Friend WithEvents CountryNoteLabel As Label
+    Friend WithEvents DatabaseFileLabel As Label
+    Friend WithEvents DatabaseLabelVersion As Label
+    Friend WithEvents PanelInfoVersion As TableLayoutPanel
+    Friend WithEvents TextVersionMajor As TextBox
+    Friend WithEvents TextVersionMinor As TextBox
+    Friend WithEvents CountryTitleLabel As ToolStripLabel
+    Friend WithEvents CountryTitle As ToolStripTextBox
+    Friend WithEvents ButtonApplyInformationChange As ToolStripButton
+    Friend WithEvents ToolSeparatorLanguage4 As ToolStripSeparator
+    Friend WithEvents ButtonSearchControlID As ToolStripMenuItem
+    Friend WithEvents ButtonSearchControlSep As ToolStripSeparator
+    Friend WithEvents ButtonSearchMessageSep As ToolStripSeparator
+    Friend WithEvents ButtonSearchClassSep As ToolStripSeparator
+    Friend WithEvents ButtonSearchApplicationSep As ToolStripSeparator
+    Friend WithEvents ButtonImportClassLNG As ToolStripMenuItem
+    Friend WithEvents ButtonImportClassSep1 As ToolStripSeparator
+    Friend WithEvents DatabaseStatScreenLabel As Label
+    Friend WithEvents ListViewStatScreen As ListView
+    Friend WithEvents ColumnScreenName As ColumnHeader
+    Friend WithEvents ColumnScreenMessage As ColumnHeader
+    Friend WithEvents ColumnScreenLabel As ColumnHeader
+    Friend WithEvents ColumnScreenTip As ColumnHeader
+    Friend WithEvents ToolStripStatScreen As ToolStrip
+    Friend WithEvents ButtonExportStatScreen As ToolStripButton
+    Friend WithEvents ButtonCopyControl As ToolStripButton
+    Friend WithEvents ButtonCopyApplication As ToolStripButton
+    Friend WithEvents ButtonCopyMessage As ToolStripButton
+    Friend WithEvents ButtonCopyClass As ToolStripButton
+    Friend WithEvents StatCurrentCountryLabel As Label
+    Friend WithEvents StatAllCountriesLabel As Label
+    Friend WithEvents StatScreenCount As ToolStripLabel
+    Friend WithEvents ButtonHelp As Button
+    Friend WithEvents ButtonCompareStatScreen As ToolStripButton
+    Friend WithEvents ButtonCompareMessage As ToolStripButton
+    Friend WithEvents ButtonCompareApplication As ToolStripButton
+    Friend WithEvents ButtonCompareClass As ToolStripButton
+    Friend WithEvents ButtonCompareControl As ToolStripSplitButton
+    Friend WithEvents ButtonCompareControlTip As ToolStripMenuItem
+    Friend WithEvents ButtonCompareControlLabel As ToolStripMenuItem
+    Friend WithEvents ButtonDeleteWindow As ToolStripSplitButton
+    Friend WithEvents ButtonDeleteWindowSelect As ToolStripMenuItem
+    Friend WithEvents ButtonDeleteClass As ToolStripSplitButton
+    Friend WithEvents ButtonDeleteClassSelect As ToolStripMenuItem
+    Friend WithEvents ButtonExportClassXML As ToolStripMenuItem
+    Friend WithEvents ButtonImportControlGreenshot As ToolStripMenuItem
+    Friend WithEvents ButtonExportControlGreenshot As ToolStripMenuItem
+End Class
