@@ -1,10 +1,6 @@
 #Region "Imports"
 
-Imports LibraryGlobal.GridViewDialog
-Imports LibraryGlobal.GridViewDialogList
 Imports LibraryGlobal.DataGridViewPrinter
-Imports LibraryGlobal.GridViewSearchDialog
-Imports LibraryGlobal.ImportOptionDialog
 
 Imports System.ComponentModel
 Imports System.Windows.Forms

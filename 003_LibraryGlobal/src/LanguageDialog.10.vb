@@ -8,13 +8,11 @@ Imports Microsoft.Win32
 Partial Public Class LanguageDialog
     Inherits System.Windows.Forms.Form
 
-    Private Property theLanguageDB As LanguageMgnt.Language
 
     ''' <summary>
     ''' Set to True by every edit, import and row change path on this tab, so it marks unsaved Class
     ''' label changes.
     ''' </summary>
-    Property dataGridClassChanged As Boolean
 
 
     '*****************************BUTTONS FUNCTION FOR CLASS LABELS*****************************************

@@ -10,7 +10,6 @@ Partial Public Class LanguageDialog
     '
     ' 
     ' *************************************************************************************
-    Private Const InfoLabel As String = "LanguageDialog"
 
     'Required by the Windows Form Designer
 

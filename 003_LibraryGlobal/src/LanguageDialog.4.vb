@@ -5,7 +5,7 @@ Imports ErrorManagement
 Imports SystemTool
 Imports System.IO
 Imports LibraryTool.ControlTabLess
-Imports LibraryTool.GoogleTranslator
+Imports GoogleTranslator
 Imports LibraryTool.LogEventManagement
 Imports LibraryTool.XmlDataMgnt
 Imports System.Windows

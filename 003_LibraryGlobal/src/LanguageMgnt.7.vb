@@ -6,12 +6,10 @@ Partial Public Module LanguageMgnt
     Partial Public Class Language
         Inherits LogEventManagement.ClassLogIt : Implements IDisposable
 
-        Private Property _XmlData As XmlMgnt
         ''' <summary>
         ''' Keyed by country name. Each entry holds the formList and classList that all getters and
         ''' setters go through.
         ''' </summary>
-        Private Property _LabelsByCountry As Dictionary(Of String, LabelLanguage)
 
 #Region "Create/Access to labels Title/Message/Control/Tip/Class by Form/Class"
 

@@ -1,4 +1,4 @@
-Public Module StringMgnt
+Partial Public Module StringMgnt
 
 
     '''<summary>Return a string array of string splitted from size defined(key/value pair method)-for postgre setting</summary>

@@ -9,7 +9,7 @@ Imports GoogleTranslator.PowerLanguageTool
 ''' Every helper here except StringUtility catches its own exceptions, logs them through
 ''' ErrorListMgnt.AddError and returns a fallback value instead of throwing.
 ''' </summary>
-Public Module StringMgnt
+Partial Public Module StringMgnt
 
     Private Const _InfoLabel = "StrMgnt"
     ''' <summary>

@@ -1,0 +1,7 @@
+Namespace DataGridViewPrinter
+
+	Public Class GridView_Printer
+
+	End Class
+
+End Namespace

@@ -1,0 +1,10 @@
+Namespace Global.GoogleTranslator
+
+	Public Class TranslatorG
+	End Class
+
+	Public Class GoogleTranslatorFrm
+		Inherits Form
+	End Class
+
+End Namespace

@@ -1,0 +1,8 @@
+Namespace Global.ControlTabLess
+
+	Public Class TabLessControl
+		Inherits TabControl
+
+	End Class
+
+End Namespace
