@@ -717,23 +717,23 @@ ExitNow:
             For i = 1 To nbSyll
                 If Not bolVoy Then
                     bolVoy = False
-                    strPseudo = strPseudo & LCase$(Chr(CInt(RandomVowel())))
+                    strPseudo = strPseudo & LCase(Chr(CInt(RandomVowel())))
                     If i = nbSyll Then
                         If (Not startVowel) Then
-                            strPseudo = strPseudo & LCase$(Chr(CInt(RandomConsonant())))
+                            strPseudo = strPseudo & LCase(Chr(CInt(RandomConsonant())))
                         End If
                     Else
-                        strPseudo = strPseudo & LCase$(Chr(CInt(RandomConsonant())))
+                        strPseudo = strPseudo & LCase(Chr(CInt(RandomConsonant())))
                     End If
                 Else
                     bolVoy = True
-                    strPseudo = strPseudo & LCase$(Chr(CInt(RandomConsonant())))
-                    strPseudo = strPseudo & LCase$(Chr(CInt(RandomVowel())))
+                    strPseudo = strPseudo & LCase(Chr(CInt(RandomConsonant())))
+                    strPseudo = strPseudo & LCase(Chr(CInt(RandomVowel())))
                 End If
             Next i
 
             If bolVoy And Not startVowel Then
-                strPseudo = strPseudo & LCase$(Chr(CInt(RandomConsonant())))
+                strPseudo = strPseudo & LCase(Chr(CInt(RandomConsonant())))
             End If
 
             GetPseudonyme = strDemarr & strPseudo

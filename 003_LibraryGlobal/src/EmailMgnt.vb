@@ -495,7 +495,7 @@ Public Module EmailMgnt
                 thePwd = New CryptMgnt.AEScryptData(My.Application.Info.Title, False, False)
                 If thePwd IsNot Nothing Then
                     ' user Login
-                    encryptedString = GetPreferences(.TextLogin.Name, Nothing, XmlEmail)
+                    encryptedString = GetPreferences(.TextLogin.Name, vbNullString, XmlEmail)
                     ' A missing key returns Nothing, and Len(Nothing) is 0, so decryption is
                     ' skipped. A stored value that decrypts to an empty string is reported as an
                     ' error.
@@ -507,7 +507,7 @@ Public Module EmailMgnt
                     End If
                     ' user Password
                     If .CheckPassword.Checked Then
-                        encryptedString = GetPreferences(.TextPassword.Name, Nothing, XmlEmail)
+                        encryptedString = GetPreferences(.TextPassword.Name, vbNullString, XmlEmail)
                         If Len(encryptedString) > 0 Then
                             .TextPassword.Text = thePwd.UncryptString(encryptedString)
                             If Len(.TextPassword.Text) <= 0 Then
@@ -775,7 +775,7 @@ Public Module EmailMgnt
                 thePwd = New CryptMgnt.AEScryptData(My.Application.Info.Title, False, False)
                 If thePwd IsNot Nothing Then
                     ' User Login
-                    encryptedString = GetPreferences(.TextLogin.Name, Nothing, XmlEmail)
+                    encryptedString = GetPreferences(.TextLogin.Name, vbNullString, XmlEmail)
                     If Len(encryptedString) > 0 Then
                         .TextLogin.Text = thePwd.UncryptString(encryptedString)
                         If Len(.TextLogin.Text) <= 0 Then
@@ -784,7 +784,7 @@ Public Module EmailMgnt
                     End If
                     ' User Password
                     If .CheckPassword.Checked Then
-                        encryptedString = GetPreferences(.TextPassword.Name, Nothing, XmlEmail)
+                        encryptedString = GetPreferences(.TextPassword.Name, vbNullString, XmlEmail)
                         If Len(encryptedString) > 0 Then
                             .TextPassword.Text = thePwd.UncryptString(encryptedString)
                             If Len(.TextPassword.Text) <= 0 Then
@@ -1356,7 +1356,7 @@ Public Module EmailMgnt
                 thePwd = New CryptMgnt.AEScryptData(My.Application.Info.Title, False, False)
                 If thePwd IsNot Nothing Then
                     ' User Login
-                    encryptedString = GetPreferences(.TextLogin.Name, Nothing, XmlEmail)
+                    encryptedString = GetPreferences(.TextLogin.Name, vbNullString, XmlEmail)
                     If Len(encryptedString) > 0 Then
                         .TextLogin.Text = thePwd.UncryptString(encryptedString)
                         If Len(.TextLogin.Text) <= 0 Then
@@ -1365,7 +1365,7 @@ Public Module EmailMgnt
                     End If
                     ' User Password
                     If .CheckPassword.Checked Then
-                        encryptedString = GetPreferences(.TextPassword.Name, Nothing, XmlEmail)
+                        encryptedString = GetPreferences(.TextPassword.Name, vbNullString, XmlEmail)
                         If Len(encryptedString) > 0 Then
                             .TextPassword.Text = thePwd.UncryptString(encryptedString)
                             If Len(.TextPassword.Text) <= 0 Then

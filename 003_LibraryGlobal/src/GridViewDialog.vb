@@ -187,7 +187,7 @@ Public Class GridViewDialog
     ''' <remarks></remarks>
     Private Sub ToolDataGVlistPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolDataGVlistPrint.Click
         Try
-            PrintTheGrid(DataGVlist)
+            PrintTheGrid(DataGVlist, Me.Text)
         Catch ex As Exception
             AddError("DialogDGV- printing data of table operation failed.|" & ex.Message)
         End Try
@@ -234,7 +234,7 @@ Public Class GridViewDialog
             If theSearchDialog IsNot Nothing Then
                 ' De-allocated in closing
                 ' Refresh data of GridView
-                theSearchDialog.DataGVtoSearch = DataGVlist
+                theSearchDialog.theGrid = DataGVlist
                 theSearchDialog.theIdCol = "id"
                 If theSearchDialog.ShowDialog() = DialogResult.OK Then
                     ' A negative selectIndex, or a result grid without "id", leaves the current

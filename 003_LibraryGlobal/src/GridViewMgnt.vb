@@ -261,7 +261,7 @@ Partial Public Module GridViewMgnt
                     ' Clearing theIdCol is the only effect includeIdCol has here.
                     theDialog.theIdCol = ""
                 End If
-                theDialog.SearchedGridView(False) = theGrid
+                theDialog.theGrid(False) = theGrid
 
                 If (Len(Trim(addTitleInfo)) > 0) Then theDialog.Text &= " [" & addTitleInfo & "]"
                 ' Prefill order: defaultSearch wins. Otherwise the first cell of the first

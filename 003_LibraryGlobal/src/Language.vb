@@ -67,7 +67,7 @@ Partial Public Module LanguageMgnt
                         If CheckCountryAndClass(theCountry, className, True, True) Then
                             ' The country title and note are saved on every OK, not only when the
                             ' grid changed.
-                            _LabelsByCountry(theCountry).Name(True) = theClassWindow.CountryTitle.Text
+                            _LabelsByCountry(theCountry).Title(True) = theClassWindow.CountryTitle.Text
                             _LabelsByCountry(theCountry).information(True) = theClassWindow.CountryNote.Text
 
                             If theClassWindow.dataGridClassChanged Then
@@ -126,7 +126,7 @@ Partial Public Module LanguageMgnt
                     ' The tooltip shows the last time StoreLabelsClass rebuilt the messages.
                     theLanguageWindow.TabPageClass.ToolTipText = theClass.theMessageListChanged.ToLongDateString
                     If setTitleClass Then
-                        theLanguageWindow.ClassTitle.Text = theClass.Name(True)
+                        theLanguageWindow.ClassTitle.Text = theClass.classTitle(True)
                     End If
                     ' Rows are cleared before refilling so repeated pushes do not duplicate ids.
                     theLanguageWindow.DataGridClass.Rows.Clear()
@@ -175,7 +175,7 @@ Partial Public Module LanguageMgnt
 
                 Dim theClass As LabelClass = _LabelsByCountry(theCountry).classList(className)
                 ' The title is copied even when the grid did not change.
-                theClass.Name(True) = theLanguageWindow.ClassTitle.Text
+                theClass.classTitle(True) = theLanguageWindow.ClassTitle.Text
 
                 If theLanguageWindow.dataGridClassChanged Then
                     ' The grid is the whole source. Ids removed from the grid are dropped from the

@@ -281,7 +281,7 @@ Partial Public Class LanguageDialog
                 resultDialog.DataGVlist.SelectedRows(0).Cells(0).Value IsNot Nothing Then
                 ' The first column of the result list is the copied id column, so its value can be
                 ' passed to SearchID to move to the same id in the source grid.
-                SearchID(theGrid, resultDialog.DataGVlist.SelectedRows(0).Cells(0).Value.ToString)
+                Me.SearchID(theGrid, resultDialog.DataGVlist.SelectedRows(0).Cells(0).Value.ToString)
             End If
 
             theReturn = True

@@ -362,19 +362,19 @@ Partial Public Class LanguageDialog
 					Select Case DialogMgnt.DialogChoice(LanguageMgnt.GetFormMessage(Me.Name, 6) + NewCountry, msCollection,,, 1)
 						Case 1
 							If Not Me.theLanguageDB.Clone(Me.CountryList.Text, NewCountry) Then
-								logIt("Unable to clone language messages to new one: " + NewCountry, isError:=True)
+								logIt("Unable to clone language messages to new one: " + NewCountry, True)
 								Return
 							End If
 
 						Case 2
 							If Not Me.theLanguageDB.Rename(Me.CountryList.Text, NewCountry) Then
-								logIt("Unable to rename language title to new one: " + NewCountry, isError:=True)
+								logIt("Unable to rename language title to new one: " + NewCountry, True)
 								Return
 							End If
 
 						Case 3
 							If Not Me.theLanguageDB.CheckCountryAndForm(NewCountry, Me.WindowList.Text) Then
-								logIt("Unable to push country adding with Form: " + Me.WindowList.Text, isError:=True)
+								logIt("Unable to push country adding with Form: " + Me.WindowList.Text, True)
 								Return
 							End If
 

@@ -52,7 +52,7 @@ Partial Public Class LanguageDialog
         Catch ex As Exception
             ErrorListMgnt.AddError("LanguageDialog- opening Google Translator dialog operation failed: " & _
                                    CountryDisplay.Text & "|" & ex.Message, _
-                                   NothingStr0:=True)
+                                   traceActivity:=True)
         Finally
             ' A form shown with ShowDialog is not disposed when it closes, so it is disposed here
             ' whether or not an exception occurred.
@@ -71,7 +71,7 @@ Partial Public Class LanguageDialog
         Catch ex As Exception
             ErrorListMgnt.AddError("LanguageDialog- translating values from Google operation failed: " & _
                                    CountryDisplay.Text & "|" & ex.Message, _
-                                   NothingStr0:=True)
+                                   traceActivity:=True)
         End Try
     End Sub
 
@@ -93,7 +93,7 @@ Partial Public Class LanguageDialog
         Catch ex As Exception
             ErrorListMgnt.AddError("LanguageDialog- Bing translating Application operation failed." & _
                                            "|" & ex.Message, _
-                                           NothingStr0:=True)
+                                           traceActivity:=True)
         Finally
             BusyMgnt.NotBusy()
         End Try
@@ -113,7 +113,7 @@ Handles ButtonBingTranslateAllApplication.Click
         Catch ex As Exception
             ErrorListMgnt.AddError("LanguageDialog- calculing count characters operation failed." & _
                                    "|" & ex.Message, _
-                                   NothingStr0:=True)
+                                   traceActivity:=True)
         End Try
     End Sub
 
@@ -123,7 +123,7 @@ Handles ButtonBingTranslateAllApplication.Click
         Catch ex As Exception
             ErrorListMgnt.AddError("LanguageDialog- preview printing Application-Label operation failed." & _
                                    "|" & ex.Message, _
-                                   NothingStr0:=True)
+                                   traceActivity:=True)
         End Try
     End Sub
 
@@ -133,7 +133,7 @@ Handles ButtonBingTranslateAllApplication.Click
         Catch ex As Exception
             ErrorListMgnt.AddError("LanguageDialog- printing Application-Label operation failed." & _
                                    "|" & ex.Message, _
-                                   NothingStr0:=True)
+                                   traceActivity:=True)
         End Try
     End Sub
 
@@ -147,7 +147,7 @@ Handles ButtonBingTranslateAllApplication.Click
         Catch ex As Exception
             ErrorListMgnt.AddError("LanguageDialog- exporting Csv Application-Label operation failed." & _
                                    "|" & ex.Message, _
-                                   NothingStr0:=True)
+                                   traceActivity:=True)
         End Try
     End Sub
 
@@ -161,7 +161,7 @@ Handles ButtonBingTranslateAllApplication.Click
         Catch ex As Exception
             ErrorListMgnt.AddError("LanguageDialog- exporting Html Application-Label operation failed." & _
                                    "|" & ex.Message, _
-                                   NothingStr0:=True)
+                                   traceActivity:=True)
         End Try
     End Sub
 
@@ -175,7 +175,7 @@ Handles ButtonBingTranslateAllApplication.Click
         Catch ex As Exception
             ErrorListMgnt.AddError("LanguageDialog- exporting Ini Application Label operation failed." & _
                                    "|" & ex.Message, _
-                                   NothingStr0:=True)
+                                   traceActivity:=True)
         End Try
     End Sub
 
@@ -190,7 +190,7 @@ Handles ButtonBingTranslateAllApplication.Click
         Catch ex As Exception
             ErrorListMgnt.AddError("LanguageDialog- exporting JSON Application Label operation failed." & _
                                    "|" & ex.Message, _
-                                   NothingStr0:=True)
+                                   traceActivity:=True)
         End Try
     End Sub
 
@@ -204,7 +204,7 @@ Handles ButtonBingTranslateAllApplication.Click
         Catch ex As Exception
             ErrorListMgnt.AddError("LanguageDialog- exporting Rc Application-Label operation failed." & _
                                    "|" & ex.Message, _
-                                   NothingStr0:=True)
+                                   traceActivity:=True)
         End Try
     End Sub
 
@@ -221,7 +221,7 @@ Handles ButtonBingTranslateAllApplication.Click
         Catch ex As Exception
             ErrorListMgnt.AddError("LanguageDialog- importing Application-Label operation failed." & _
                                    "|" & ex.Message, _
-                                   NothingStr0:=True)
+                                   traceActivity:=True)
         End Try
     End Sub
 
@@ -249,7 +249,7 @@ Handles ButtonBingTranslateAllApplication.Click
         Catch ex As Exception
             ErrorListMgnt.AddError("LanguageDialog- importing other language Control-Tip operation failed." & _
                                    "|" & ex.Message, _
-                                   NothingStr0:=True)
+                                   traceActivity:=True)
         End Try
     End Sub
 
@@ -259,7 +259,7 @@ Handles ButtonBingTranslateAllApplication.Click
         Catch ex As Exception
             ErrorListMgnt.AddError("LanguageDialog- storing Application-Label operation failed." & _
                                    "|" & ex.Message, _
-                                   NothingStr0:=True)
+                                   traceActivity:=True)
         End Try
     End Sub
 
@@ -276,7 +276,7 @@ Handles ButtonBingTranslateAllApplication.Click
         Catch ex As Exception
             ErrorListMgnt.AddError("LanguageDialog- changing application Application-Message row by user failed." & _
                                    "|" & ex.Message, _
-                                   NothingStr0:=True)
+                                   traceActivity:=True)
         End Try
     End Sub
 
@@ -286,7 +286,7 @@ Handles ButtonBingTranslateAllApplication.Click
         Catch ex As Exception
             ErrorListMgnt.AddError("LanguageDialog- Application table operation failed." & _
                                    "|" & ex.Message, _
-                                   NothingStr0:=True)
+                                   traceActivity:=True)
         End Try
     End Sub
 
@@ -300,7 +300,7 @@ Handles ButtonBingTranslateAllApplication.Click
         Catch ex As Exception
             ErrorListMgnt.AddError("LanguageDialog- Application grid focus operation failed." & _
                                    "|" & ex.Message, _
-                                   NothingStr0:=True)
+                                   traceActivity:=True)
         End Try
     End Sub
 
@@ -313,7 +313,7 @@ Handles ButtonBingTranslateAllApplication.Click
         Catch ex As Exception
             ErrorListMgnt.AddError("LanguageDialog- updating count value from removing row Application-Message Application failed." & _
                                    "|" & ex.Message, _
-                                   NothingStr0:=True)
+                                   traceActivity:=True)
         End Try
     End Sub
 
@@ -325,7 +325,7 @@ Handles ButtonBingTranslateAllApplication.Click
         Catch ex As Exception
             ErrorListMgnt.AddError("LanguageDialog- updating count value from removing row Application-Message Application failed." & _
                                    "|" & ex.Message, _
-                                   NothingStr0:=True)
+                                   traceActivity:=True)
         End Try
     End Sub
 
@@ -340,7 +340,7 @@ Handles ButtonBingTranslateAllApplication.Click
         Catch ex As Exception
             ErrorListMgnt.AddError("LanguageDialog- adding application Application-Message row by user failed." & _
                                    "|" & ex.Message, _
-                                   NothingStr0:=True)
+                                   traceActivity:=True)
         End Try
     End Sub
 
@@ -352,7 +352,7 @@ Handles ButtonBingTranslateAllApplication.Click
         Catch ex As Exception
             ErrorListMgnt.AddError("LanguageDialog- deleting application Application-Message row by user failed." & _
                                    "|" & ex.Message, _
-                                   NothingStr0:=True)
+                                   traceActivity:=True)
         End Try
     End Sub
 
@@ -399,7 +399,7 @@ Handles ButtonBingTranslateAllApplication.Click
         Catch ex As Exception
             ErrorListMgnt.AddError("LanguageDialog- storing Tip-Label operation failed: " & WindowList.Tag.ToString & _
                                    "|" & ex.Message, _
-                                   NothingStr0:=True)
+                                   traceActivity:=True)
         Finally
             ' Runs on every path, including early errors, so Apply always matches the flag.
             ButtonApplyWindow.Enabled = dataGridWindowChanged
@@ -446,7 +446,7 @@ Handles ButtonBingTranslateAllApplication.Click
         Catch ex As Exception
             ErrorListMgnt.AddError("LanguageDialog- deleting Window data operation failed: " & theWindow & _
                                    "|" & ex.Message, _
-                                   True, NothingStr0:=True)
+                                   True, traceActivity:=True)
         End Try
     End Sub
 
@@ -463,7 +463,7 @@ Handles ButtonBingTranslateAllApplication.Click
         Catch ex As Exception
             ErrorListMgnt.AddError("LanguageDialog- unable to delete Window language: " & WindowList.Text & _
                                    "|" & ex.Message, _
-                                   True, NothingStr0:=True)
+                                   True, traceActivity:=True)
         Finally
             BusyMgnt.NotBusy()
         End Try
@@ -498,7 +498,7 @@ Handles ButtonBingTranslateAllApplication.Click
         Catch ex As Exception
             ErrorListMgnt.AddError("LanguageDialog- deleting several Label-Tip Window operation failed." & _
                                    "|" & ex.Message, _
-                                   NothingStr0:=True)
+                                   traceActivity:=True)
         Finally
             windowCategory = Nothing
             BusyMgnt.NotBusy()
@@ -526,7 +526,7 @@ Handles ButtonBingTranslateAllApplication.Click
         Catch ex As Exception
             ErrorListMgnt.AddError("LanguageDialog- changing Tip-Label Window name operation failed: " & WindowList.Tag.ToString & _
                                    "|" & ex.Message, _
-                                   NothingStr0:=True)
+                                   traceActivity:=True)
         End Try
     End Sub
 
@@ -560,7 +560,7 @@ Handles ButtonBingTranslateAllApplication.Click
         Catch ex As Exception
             ErrorListMgnt.AddError("LanguageDialog- adding Label-Tip Window name operation failed: " & WindowList.Tag.ToString & _
                                    "|" & ex.Message, _
-                                   NothingStr0:=True)
+                                   traceActivity:=True)
         End Try
     End Sub
 
@@ -611,7 +611,7 @@ Handles ButtonBingTranslateAllApplication.Click
         Catch ex As Exception
             ErrorListMgnt.AddError("LanguageDialog- importing full Window Message-Label-Tip operation failed." & _
                                    "|" & ex.Message, _
-                                   NothingStr0:=True)
+                                   traceActivity:=True)
         End Try
     End Sub
 

@@ -232,6 +232,15 @@ Partial Public Module LanguageMgnt
             End Set
         End Property
 
+        Default Public Property Item(ByVal updateDate As Boolean) As String
+            Get
+                Return formTitle(updateDate)
+            End Get
+            Set(value As String)
+                formTitle(updateDate) = value
+            End Set
+        End Property
+
         ' various labels
         Public Property theControlList As SortedDictionary(Of String, String) = Nothing
         Private Property _ControlListChanged As DateTime = Now
@@ -638,6 +647,15 @@ Partial Public Module LanguageMgnt
             End Set
         End Property
 
+        Default Public Property Item(ByVal updateDate As Boolean) As String
+            Get
+                Return classTitle(updateDate)
+            End Get
+            Set(value As String)
+                classTitle(updateDate) = value
+            End Set
+        End Property
+
         ' various labels
         Public Property theMessageList As SortedDictionary(Of Integer, String) = Nothing
         Public Property _MessageListChanged As DateTime = Now
@@ -849,6 +867,15 @@ Partial Public Module LanguageMgnt
                     _Title = value
                 End If
 
+            End Set
+        End Property
+
+        Default Public Property Item(ByVal updateDate As Boolean) As String
+            Get
+                Return Title(updateDate)
+            End Get
+            Set(value As String)
+                Title(updateDate) = value
             End Set
         End Property
 

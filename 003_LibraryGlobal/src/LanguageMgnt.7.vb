@@ -40,10 +40,10 @@ Partial Public Module LanguageMgnt
 
                 ' An empty title is always filled. An existing one is replaced only when updateIt
                 ' is True, which is the default.
-                If Len(theLabels.Title) > 0 Then
-                    If updateIt Then theLabels.Title = theTitle
+                If Len(theLabels.formTitle) > 0 Then
+                    If updateIt Then theLabels.formTitle = theTitle
                 Else
-                    theLabels.Title = theTitle
+                    theLabels.formTitle = theTitle
                 End If
 
                 'Title Element updated
@@ -211,7 +211,7 @@ Partial Public Module LanguageMgnt
                     Exit Function
                 End If
 
-                Dim theText As String = theLabels.Title
+                Dim theText As String = theLabels.formTitle
 
                 ' Only form titles are resolved through the over-message link. GetClassTitle
                 ' returns its title as stored.
@@ -496,7 +496,7 @@ Partial Public Module LanguageMgnt
 
                 ' Same rule as for form titles: the title is replaced when updateMsg is set, or
                 ' filled when it is still empty.
-                If updateMsg Or Len(theLabels.Title) <= 0 Then theLabels.Title = theTitle
+                If updateMsg Or Len(theLabels.classTitle) <= 0 Then theLabels.classTitle = theTitle
 
                 'Title Element updated
                 SetClassTitle = True
@@ -567,7 +567,7 @@ Partial Public Module LanguageMgnt
                     Exit Function
                 End If
 
-                Return theLabels.Title
+                Return theLabels.classTitle
 
             Catch ex As Exception
                 AddError(InfoLabel & "- getting Class title operation failed: " & className & "|" & ex.Message)

@@ -230,7 +230,7 @@ Partial Public Module LanguageMgnt
                             ' "French" with description "Francais" and the default separator, the
                             ' item is "French]|[Francais". Callers that split the item must use
                             ' the same separator, and it must not appear in a country name.
-                            GetCountriesTitles.Add(inputKey & theSeparator & _LabelsByCountry(inputKey).description)
+                            GetCountriesTitles.Add(inputKey & theSeparator & _LabelsByCountry(inputKey).Title)
                         Next
                     End If
                 Else
@@ -497,7 +497,7 @@ Partial Public Module LanguageMgnt
                         ' These setters address the new country by name and run after the Add. The
                         ' creation date is copied first and replaced with now only when
                         ' updateCreatedDate is True. The change date is always set to now.
-                        Me.Item(newCountryName) = Me.Item(countryName)
+                        Me(newCountryName) = Me(countryName)
                         CountryNote(newCountryName) = CountryNote(countryName)
                         CountryCreated(newCountryName) = CountryCreated(countryName)
                         If updateCreatedDate = True Then

@@ -484,7 +484,7 @@ Partial Public Class Language
             End If
             Dim theLabel As LabelControl = _LabelsByCountry(aCountry).formList(theForm.Name)
             ' The title is set even when neither the control list nor the tip list exists.
-            theForm.Text = theLabel.labelValue
+            theForm.Text = theLabel.formTitle
             If theLabel.theControlList IsNot Nothing Then
                 ReadComponentControlsForm(theForm, theLabel, dontLoadEmptyLabel)
                 ' Tips are applied only when a control list exists.
@@ -553,7 +553,7 @@ Partial Public Class Language
             ' With dontChangeTitle the stored title is kept and the form's current Text is
             ' ignored.
             If Not dontChangeTitle Then
-                theLabel.labelValue = theForm.Text
+                theLabel.formTitle = theForm.Text
             End If
 
             ' The result comes from LoadTheControlForm, and forceLoading and dontAddLV are passed

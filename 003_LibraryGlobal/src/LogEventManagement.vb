@@ -781,8 +781,8 @@ Public Module LogEventManagement
                         If ColElement.Length = 3 Then
                             ' The third part is the text "True" or "False". It is passed as
                             ' addEventSystem, with displayIt left at its default, and turned back
-                            ' into a Boolean by implicit conversion.
-                            WriteLog(ColElement(0), ColElement(1), , ColElement(2))
+                            ' into a Boolean by CBool.
+                            WriteLog(ColElement(0), ColElement(1), , CBool(ColElement(2)))
                         End If
                     Next
                     If Not tempList Is Nothing Then

@@ -634,7 +634,7 @@ Public Module PreferencesMgnt
                 Dim thePathKey As String = theCategory & "/" & StringMgnt.ReplaceExtraChar(theOption, "_")
                 Dim theValues As Integer = theAppPrefs.GetAttributeInt(thePathKey, "value")
                 Do Until theValues = 0
-                    Dim theItemValue As String = theAppPrefs.GetOption("Item" & theValues, Nothing, thePathKey)
+                    Dim theItemValue As String = theAppPrefs.GetOption("Item" & theValues, vbNullString, thePathKey)
                     If Len(theItemValue) > 0 Then GetPreferencesColl.Add(theItemValue)
                     theValues -= 1
                 Loop
@@ -657,7 +657,7 @@ Public Module PreferencesMgnt
                 Dim theValues As Integer = theAppPrefs.GetAttributeInt(thePathKey, "value")
 
                 Do Until theValues = 0
-                    Dim theItemValue As String = theAppPrefs.GetOption("Item" & theValues, Nothing, thePathKey)
+                    Dim theItemValue As String = theAppPrefs.GetOption("Item" & theValues, vbNullString, thePathKey)
                     If Len(theItemValue) > 0 Then
                         Dim theSelectedItem As ListViewItem = ListViewMgnt.GetExistItemString(theCheckBoxesList, theItemValue)
                         If theSelectedItem IsNot Nothing Then
