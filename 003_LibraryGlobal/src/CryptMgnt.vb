@@ -30,6 +30,7 @@ Public Module CryptMgnt
             Strong = 4
             VeryStrong = 5
             VeryVeryStrong = 6
+            Best = VeryVeryStrong
         End Enum
 
         Public Shared Function CheckStrength(ByVal thePassword As String) As PasswordScore

@@ -35,6 +35,17 @@ Partial Public Module LanguageMgnt
     Public Const msgSEARCH As Integer = 39
     Public Const msgREPLACE As Integer = 59
 
+    ''' <summary>
+    ''' Message ids under the names that the programs' dialogs use.
+    ''' </summary>
+    Public Enum ENUM_MSG
+        M0033_OK = 33
+        M0072_ABOUT = 72
+    End Enum
+    Public Enum MessageNumber
+        Password_decrypt = 73
+    End Enum
+
     Private Const XmlGUI As String = "/GUI/"
     Private Const XmlCLASS As String = "/CLASS/"
     Private Const XmlInformation As String = "/Information/"

@@ -318,6 +318,13 @@ Public Module LogEventManagement
         LogError
         LogBusy
         LogGlobal
+        ' Names used by MultiPassWord for the same kinds of log
+        [Error] = LogError
+        Trace = LogDefault
+        Application = LogDefault
+        Other = LogGlobal
+        BOTH = LogGlobal
+        EventLog = LogGlobal
     End Enum
     ''' <summary>
     ''' This overload picks the category from the log type. A call with a string as second argument

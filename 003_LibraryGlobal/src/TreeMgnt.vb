@@ -78,6 +78,14 @@ End_Sub:
         DateCompare
         DateCompareLess
         DateCompareMore
+        ' Names used by MultiPassWord for the same comparisons
+        SameString = StringCompare
+        TextNode = StringCompare
+        Equal = StringCompare
+        Exact = StringCompare
+        StringCompareEgal = StringCompare
+        DateCompareEgal = DateCompare
+        GreaterOrEqual = DateCompareMore
     End Enum
 
 #Region "Drag'n Drop"
