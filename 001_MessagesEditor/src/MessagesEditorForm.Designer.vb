@@ -572,6 +572,7 @@ Partial Class MessagesEditorForm
         '
         'TimerStatusError
         '
+        Me.TimerStatusError.Enabled = True
         Me.TimerStatusError.Interval = 50000
         Me.TimerStatusError.Tag = "1"
         '

@@ -445,9 +445,6 @@ Ending:
             ' reset WindowsEvent pour tout capturer
             BusyEvents()
 
-            ' on ferme proprement, sauvegarde les prefs et libère les ressources...
-            SaveFormSizePrefs(Me)
-
             ' Sauvegarde contenu icones barre Statusbar
             SetPreferences(ButtonStatusMyDocuments.Name.ToString, ButtonStatusMyDocuments.Checked)
             SetPreferences(ButtonStatusTraceActivate.Name.ToString, ButtonStatusTraceActivate.Checked)
@@ -461,6 +458,9 @@ Ending:
             SetPreferences(CheckBoxScreenLabelsID.Name.ToString, CheckBoxScreenLabelsID.Checked, "Display")
             SetPreferences(CheckBoxScreenLabelsText.Name.ToString, CheckBoxScreenLabelsText.Checked, "Display")
             SetPreferences(CheckBoxSpecificLabels.Name.ToString, CheckBoxSpecificLabels.Checked, "Display")
+
+            ' on ferme proprement, sauvegarde les prefs et libère les ressources...
+            SaveFormSizePrefs(Me)
 
 
             ' Si une alerte ou si pas de confirmation de Fermeture, ne pas quitter :-0
@@ -582,6 +582,7 @@ Ending:
 
             Dim theDatabase As String
             theDatabase = DialogFileSave(GetMessage(24), "xml", GetMessage(4) + ".xml", GetMessage(8), defaultMainDir)
+            If Len(theDatabase) <= 0 Then Return False
             currentLanguageDB = Nothing
             currentLanguageDB = New Language(theDatabase, , logActivity, , defaultMainDir + "Backup")
 
@@ -805,7 +806,7 @@ Ending:
     End Sub
 
 
-    Private Sub DatabaseFileText_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub DatabaseFileText_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DatabaseFileText.TextChanged
         Try
 
             MenuDatabaseDisplay.Enabled = IO.File.Exists(DatabaseFileText.Text)
@@ -1228,9 +1229,9 @@ Ending:
 
     Private Sub MenuHelpAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuHelpAbout.Click
 
-        Dim currentAboutBox As AboutBox = Nothing
+        Dim currentAboutBox As AboutSoftwareDialog = Nothing
         Try
-            currentAboutBox = New AboutBox(logActivity)
+            currentAboutBox = New AboutSoftwareDialog(logActivity)
             If currentAboutBox IsNot Nothing Then
                 currentAboutBox.ShowDialog()
             End If
@@ -1333,10 +1334,10 @@ Ending:
 
 
     Private Sub ToolButtonAbout_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolButtonAbout.Click
-        Dim currentAboutBox As AboutBox = Nothing
+        Dim currentAboutBox As AboutSoftwareDialog = Nothing
         Try
 
-            currentAboutBox = New AboutBox(logActivity)
+            currentAboutBox = New AboutSoftwareDialog(logActivity)
             If currentAboutBox IsNot Nothing Then
                 currentAboutBox.ShowDialog()
             End If

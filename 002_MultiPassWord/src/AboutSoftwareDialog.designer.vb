@@ -253,7 +253,7 @@ Partial Public NotInheritable Class AboutSoftwareDialog
         'LogoPictureBox
         '
         Me.LogoPictureBox.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.LogoPictureBox.Image = Global.MultiPassWord.My.Resources.Resources.LogoSmall
+        Me.LogoPictureBox.Image = My.Resources.Resources.LogoSmall
         Me.LogoPictureBox.Location = New System.Drawing.Point(3, 3)
         Me.LogoPictureBox.Name = "LogoPictureBox"
         Me.TablePanel.SetRowSpan(Me.LogoPictureBox, 7)
