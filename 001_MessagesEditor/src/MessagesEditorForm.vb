@@ -134,7 +134,7 @@ Public Class MessagesEditorForm
             ' Licence labels are reset to the freeware values on every start. They are replaced
             ' only by a licence file that opens and passes CheckLicence, and only then does
             ' AdvertizingView go False.
-            SetPreferences("Label" + CStr(1), Nothing, "Licence")
+            SetPreferences("Label" + CStr(1), vbNullString, "Licence")
             SetPreferences("Label" + CStr(2), "Freeware", "Licence")
             If IO.File.Exists(defaultMainDir + "Licence.lic") Then
                 Dim currentLicence As New LibraryGlobal.LicenceKeyManagement.ClassLicence(logActivity)

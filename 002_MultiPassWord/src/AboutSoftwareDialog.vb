@@ -631,7 +631,7 @@ Public NotInheritable Class AboutSoftwareDialog
             If LicenceKeyManagement.BetaEdition > 0 Then
                 LabelInfo.Text = LicenceKeyManagement.cBETA & LicenceKeyManagement.BetaEdition
             Else
-                LabelInfo.Text = PreferencesMgnt.GetPreferences("Label" & 1, Nothing, "Licence")
+                LabelInfo.Text = PreferencesMgnt.GetPreferences("Label" & 1, vbNullString, "Licence")
                 LabelInfo.Text &= Environment.NewLine & PreferencesMgnt.GetPreferences("Label" & 2, "Freeware", "Licence")
             End If
 

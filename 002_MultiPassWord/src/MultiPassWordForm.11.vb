@@ -5,11 +5,6 @@ Imports LibraryGlobal
 Partial Public Class MultiPassWordForm
     Inherits System.Windows.Forms.Form
 
-    Private Property logActivity As Boolean
-    Private Property defaultDatabase As String
-    Private Property defaultMainDir As String
-    Private Property theFormName As String
-    Private Property stopTimer As Boolean
 
 
 #Region "Merge Database Passwords"

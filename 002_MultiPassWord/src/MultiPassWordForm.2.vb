@@ -90,7 +90,7 @@ Partial Public Class MultiPassWordForm
                 If Not ButtonStatusBrowser.Checked Then
                     ' A browser other than the default one is kept in the Tag, and only when the
                     ' option is unchecked.
-                    ButtonStatusBrowser.Tag = PreferencesMgnt.GetPreferences("DefaultBrowser", Nothing, "Global")
+                    ButtonStatusBrowser.Tag = PreferencesMgnt.GetPreferences("DefaultBrowser", vbNullString, "Global")
                 End If
                 ButtonStatusLoadWeb.Checked = PreferencesMgnt.GetPreferences(ButtonStatusLoadWeb.Name.ToString, ButtonStatusLoadWeb.Checked, "Global")
 
@@ -200,7 +200,7 @@ Partial Public Class MultiPassWordForm
             ' licence leaves adverts shown and the freeware labels.
             LicenceKeyManagement.AdvertizingView = True
             'Control xml file exist define Licence mode
-            PreferencesMgnt.SetPreferences("Label" & 1, Nothing, "Licence")
+            PreferencesMgnt.SetPreferences("Label" & 1, vbNullString, "Licence")
             PreferencesMgnt.SetPreferences("Label" & 2, "Freeware", "Licence")
             If System.IO.File.Exists(Me.defaultMainDir & "Licence.lic") Then
 

@@ -128,7 +128,7 @@ Partial Public Class MultiPassWordForm
 
             ButtonStatusError.Enabled = False
 
-            theTreeXmlMgnt = New TreeViewXmlMgnt.TreeXmlMgnt(TreeViewData, AddressOf logActivity)
+            theTreeXmlMgnt = New TreeViewXmlMgnt.TreeXmlMgnt(TreeViewData, logActivity)
             If theTreeXmlMgnt IsNot Nothing Then
 
                 ' Check if the database is crypted or not
@@ -921,7 +921,7 @@ Partial Public Class MultiPassWordForm
         Dim AboutSoftwareForm As AboutSoftwareDialog = Nothing
 
         Try
-            AboutSoftwareForm = New AboutSoftwareDialog(AddressOf logActivity)
+            AboutSoftwareForm = New AboutSoftwareDialog(logActivity)
             If (AboutSoftwareForm IsNot Nothing) Then
                 ' Display window
                 AboutSoftwareForm.ShowDialog()

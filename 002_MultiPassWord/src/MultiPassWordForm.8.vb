@@ -9,10 +9,7 @@ Imports System.Linq
 Partial Public Class MultiPassWordForm
     Inherits Form
 
-    Private Property _theCryptKey As String
-    Private Property defaultDatabase As String
 
-    Private Property theFormName As String
 
     ''' <summary>
     ''' Walks the tree under mainNode, recursing into folders and exporting Password nodes into
