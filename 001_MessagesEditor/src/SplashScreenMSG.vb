@@ -2,6 +2,7 @@
 ''' Splash screen shown by the application framework while MessagesEditorForm starts; SetText shows each start-up step.
 ''' </summary>
 Public NotInheritable Class SplashScreenMSG
+    Inherits Form
 
     Friend WithEvents LabelTitle As Label
     Friend WithEvents LabelStep As Label

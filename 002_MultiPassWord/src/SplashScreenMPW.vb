@@ -2,6 +2,7 @@
 ''' Splash screen shown by the application framework while MultiPassWordForm starts; SetText shows each start-up step.
 ''' </summary>
 Public NotInheritable Class SplashScreenMPW
+    Inherits Form
 
     Friend WithEvents LabelTitle As Label
     Friend WithEvents LabelStep As Label
