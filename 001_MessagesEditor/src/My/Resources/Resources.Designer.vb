@@ -61,6 +61,16 @@ Namespace My.Resources
         '<summary>
         '  Recherche une ressource localisée de type System.Drawing.Bitmap.
         '</summary>
+        Friend ReadOnly Property BLQsoftware() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("BLQsoftware", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        '<summary>
+        '  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        '</summary>
         Friend ReadOnly Property cancel() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("cancel", resourceCulture)
