@@ -71,6 +71,16 @@ Namespace My.Resources
         '<summary>
         '  Recherche une ressource localisée de type System.Drawing.Bitmap.
         '</summary>
+        Friend ReadOnly Property LogoSmall() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("LogoSmall", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        '<summary>
+        '  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        '</summary>
         Friend ReadOnly Property cancel() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("cancel", resourceCulture)
