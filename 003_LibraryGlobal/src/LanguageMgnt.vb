@@ -731,4 +731,27 @@ Partial Public Module LanguageMgnt
 
 #End Region
 
+#Region "Message ids"
+
+    ''' <summary>
+    ''' Ids of the class messages of "Language" (GetClassLabel(InfoLabel, id)) shown while the
+    ''' labels database loads; the texts are set in Language.AddDefaultMessage.
+    ''' </summary>
+    Public Enum labelsId
+        Reading = 3 ' "Open file: "
+        Loading = 4 ' "Loading of Labels and Messages database..."
+    End Enum
+
+    ''' <summary>
+    ''' Ids of application messages (Language.GetMessage) used by the library.
+    ''' </summary>
+    Public Class Translation
+        Public Enum ID
+            DialogSelFile = 16 ' "Choose a file on hard disk"
+            TypeImage = 21 ' "Image (*.png,*.jpg,*.gif)|*.png;*.jpg;*.gif"
+        End Enum
+    End Class
+
+#End Region
+
 End Module
