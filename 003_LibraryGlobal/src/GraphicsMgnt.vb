@@ -544,7 +544,7 @@ Public Module GraphicsMgnt
                 If Not IO.File.Exists(ImagePath) Then
                     ' Writing the field keeps the chosen path for later calls on this object.
                     ' If no existing file results, nothing is loaded and False is returned.
-                    _ImagePath = DialogMgnt.DialogFileOpen(LanguageMgnt.currentLanguage.GetMessage(LanguageMgnt.Translation.ID.DialogSelFile, Nothing, False), "", theImage, LanguageMgnt.currentLanguage.GetMessage(LanguageMgnt.Translation.ID.TypeImage, Nothing, False), Nothing, False, False, True, True)
+                    _ImagePath = DialogMgnt.DialogFileOpen(LanguageMgnt.currentLanguage.GetMessage(LanguageMgnt.Translation.ID.TypeImage, Nothing, False), "", theImage, LanguageMgnt.currentLanguage.GetMessage(LanguageMgnt.Translation.ID.DialogSelFile, Nothing, False), Nothing, False, False, True, True)
                 End If
 
                 If IO.File.Exists(ImagePath) Then
