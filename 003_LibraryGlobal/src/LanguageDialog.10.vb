@@ -239,7 +239,8 @@ Partial Public Class LanguageDialog
 
             If theSelectedCellsNb = 1 Then
                 If SelectedCellGrid(theStartValue, theColumnNumber, theRowNumber, DataGridClass, False) = True Then
-
+                    BingMgnt.GetBingPreferences()
+                    DataGridClass.Rows(theRowNumber).Cells(theColumnNumber).Value = New BingMgnt.TranslatorBing(BingMgnt.BingID, BingMgnt.BingSECRET, logActivity).TranslateText(theStartValue, BingMgnt.BingDefaultSource, BingMgnt.BingDefaultDestination)
 
                 End If
             Else

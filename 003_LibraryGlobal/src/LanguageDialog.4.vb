@@ -596,15 +596,17 @@ Partial Public Class LanguageDialog
 
 #Region "Internet facilities management"
 	Private Sub ButtonBingConfigurationCountry_ButtonClick(sender As Object, e As EventArgs) Handles ButtonBingConfigurationCountry.ButtonClick
-
+		BingMgnt.BingConfiguration()
 	End Sub
 
 	Private Sub ButtonBingConfigurationCountrySource_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonBingConfigurationCountrySource.Click
-
+		BingMgnt.GetBingPreferences()
+		BingMgnt.SelectSourceLanguage()
 	End Sub
 
 	Private Sub ButtonBingConfigurationCountryDestination_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonBingConfigurationCountryDestination.Click
-
+		BingMgnt.GetBingPreferences()
+		BingMgnt.SelectDestinationLanguage()
 	End Sub
 
 	Private Sub ButtonGoogleConfigurationCountry_ButtonClick(sender As Object, e As EventArgs) Handles ButtonGoogleConfigurationCountry.ButtonClick

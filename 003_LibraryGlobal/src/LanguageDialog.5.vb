@@ -659,6 +659,7 @@ Partial Public Class LanguageDialog
             Dim columnIndex As Integer = 1
             Dim rowIndex As Integer = 0
             If SelectedCellGrid(stringResult, columnIndex, rowIndex, DataGridApplication) Then
+                stringResult = WordReferenceMgnt.DisplayTranslatorWR(stringResult)
                 If Len(stringResult) > 0 Then
                     ' The result is written to the cell at the indexes as they stand after
                     ' SelectedCellGrid. An empty result leaves the cell as it was.

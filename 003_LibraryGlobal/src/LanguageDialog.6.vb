@@ -85,7 +85,8 @@ Partial Public Class LanguageDialog
             Dim countCell = DataGridApplication.SelectedCells.Count
             If countCell = 1 Then
                 If SelectedCellGrid(valueToTranslate, col, row, DataGridApplication) = True Then
-
+                    BingMgnt.GetBingPreferences()
+                    DataGridApplication.Rows(row).Cells(col).Value = New BingMgnt.TranslatorBing(BingMgnt.BingID, BingMgnt.BingSECRET, logActivity).TranslateText(valueToTranslate, BingMgnt.BingDefaultSource, BingMgnt.BingDefaultDestination)
                 End If
             Else
 

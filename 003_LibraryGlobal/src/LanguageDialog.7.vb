@@ -292,6 +292,7 @@ Partial Public Class LanguageDialog
         Try
 
             If SelectedCellGrid(cellText, selectCol, selectRow, DataGridMessage, False) Then
+                cellText = WordReferenceMgnt.DisplayTranslatorWR(cellText)
                 ' An empty result leaves the cell unchanged.
                 If Len(cellText) > 0 Then
                     DataGridMessage.Rows(selectRow).Cells(selectCol).Value = cellText
@@ -394,6 +395,8 @@ Partial Public Class LanguageDialog
 
             If selectCell = 1 Then
                 If SelectedCellGrid(cellText, selectCol, selectRow, DataGridMessage, False) Then
+                    BingMgnt.GetBingPreferences()
+                    DataGridMessage.Rows(selectRow).Cells(selectCol).Value = New BingMgnt.TranslatorBing(BingMgnt.BingID, BingMgnt.BingSECRET, logActivity).TranslateText(cellText, BingMgnt.BingDefaultSource, BingMgnt.BingDefaultDestination)
                 Else
                 End If
             Else

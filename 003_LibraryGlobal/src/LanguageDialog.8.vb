@@ -115,6 +115,7 @@ Partial Public Class LanguageDialog
             Dim translatedText As String = Nothing
 
             If SelectedCellGrid(translatedText, coord1, coord2, DataGridControl, False) Then
+                translatedText = WordReferenceMgnt.DisplayTranslatorWR(translatedText)
                 ' Writes back to the same cell as the Google path does, column coord1 of row
                 ' coord2. An empty result leaves the grid untouched.
                 If Len(translatedText) > 0 Then DataGridControl.Rows(coord2).Cells(coord1).Value = translatedText 'Put the selected text in grid
@@ -200,7 +201,9 @@ Partial Public Class LanguageDialog
             Dim controlSelected As String = Nothing
             Select Case DataGridControl.SelectedCells.Count
                 Case 1
-                    If Not SelectedCellGrid(controlSelected, coord1, coord2, DataGridControl, False) Then logIt("Unable to get text value and send it to Bing translator: " & controlSelected, False, False)
+                    If Not SelectedCellGrid(controlSelected, coord1, coord2, DataGridControl, False) Then logIt("Unable to get text value and send it to Bing translator: " & controlSelected, False, False) : Exit Select
+                    BingMgnt.GetBingPreferences()
+                    DataGridControl.Rows(coord2).Cells(coord1).Value = New BingMgnt.TranslatorBing(BingMgnt.BingID, BingMgnt.BingSECRET, logActivity).TranslateText(controlSelected, BingMgnt.BingDefaultSource, BingMgnt.BingDefaultDestination)
                 Case Else
 
             End Select

@@ -534,6 +534,7 @@ Partial Public Class LanguageDialog
             ' The cell is written only when SelectedCellGrid returns True and yields non-empty
             ' text.
             If Not SelectedCellGrid(WRTranslation, theColumn, theRow, DataGridClass) OrElse Len(WRTranslation) <= 0 Then Exit Sub
+            WRTranslation = WordReferenceMgnt.DisplayTranslatorWR(WRTranslation)
 
             DataGridClass.Rows(theRow).Cells(theColumn).Value = WRTranslation
         Catch ex As Exception
