@@ -564,7 +564,7 @@ Partial Public Class MultiPassWordForm
             ToolMPWimageSave.Enabled = False
 
             errLocal = 100
-            WebBrowserMPW.Navigate(Nothing)
+            WebBrowserMPW.Navigate(vbNullString)
 
             PasswordEdited = False
 
