@@ -110,8 +110,9 @@ Public Class DialogBusy
         'Ferme le formulaire uniquement If it's needed.
         Try
             ' Close called from code also reports UserClosing, so callers must set
-            ' askCancelProgress first or the close is cancelled.
-            If e.CloseReason = CloseReason.UserClosing And askCancelProgress = False Then
+            ' askCancelProgress first or the close is cancelled; a DialogResult of OK or Abort (which
+            ' Mono also reports as UserClosing) ends the work and closes it.
+            If e.CloseReason = CloseReason.UserClosing And askCancelProgress = False And Me.DialogResult <> DialogResult.OK And Me.DialogResult <> DialogResult.Abort Then
                 e.Cancel = True
             Else
                 Call logIt("Ending busy dialog at: " & Now.ToString)

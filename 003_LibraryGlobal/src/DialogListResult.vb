@@ -302,7 +302,7 @@ Public Class DialogListResult
         Try
             ' Title-bar close and Alt+F4 are refused until a stop was asked. Closes for other
             ' reasons are let through and logged.
-            If e.CloseReason = CloseReason.UserClosing And Not askCancelProgress Then
+            If e.CloseReason = CloseReason.UserClosing And Not askCancelProgress And Me.DialogResult <> DialogResult.OK And Me.DialogResult <> DialogResult.Abort Then
                 e.Cancel = True
             Else
                 logIt("Ending list result progress dialog at: " & Now.ToString)

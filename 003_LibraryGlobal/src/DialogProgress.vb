@@ -83,7 +83,7 @@ Public Class DialogProgress
 
             ' Close called from code also reports UserClosing, so askCancelProgress must be True
             ' before closing.
-            If e.CloseReason = CloseReason.UserClosing And askCancelProgress = False Then
+            If e.CloseReason = CloseReason.UserClosing And askCancelProgress = False And Me.DialogResult <> DialogResult.OK And Me.DialogResult <> DialogResult.Abort Then
                 e.Cancel = True
             Else
                 Call logIt("Ending progress dialog at: " & Now.ToString)
