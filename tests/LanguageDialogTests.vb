@@ -1,0 +1,126 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports LibraryGlobal
+Imports LibraryGlobal.LanguageMgnt
+Imports Xunit
+
+''' <summary>
+''' The database editor's jobs (LanguageDialog, opened by MessagesEditor through Language.DisplayLabel)
+''' on a small database of two languages with two screens and a class.
+''' </summary>
+Public Class LanguageDialogTests
+
+    Private Shared Function NewFolder() As String
+        Dim d = Path.Combine(Path.GetTempPath(), "ld-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(d)
+        Return d
+    End Function
+
+    Private Const SmallXml As String =
+"<?xml version=""1.0"" encoding=""utf-8""?>
+<Root major=""1"" minor=""0"">
+  <France>Français<Information>Langue française</Information>
+    <Message><Label1>Bonjour</Label1><Label2>Fichier</Label2><Label3>Ouvrir le fichier</Label3></Message>
+    <GUI>
+      <MainForm Title=""Fenêtre principale""><Control><ButtonOk>Valider</ButtonOk><LabelName>Nom</LabelName></Control><Tip><ButtonOk>Valider la saisie</ButtonOk></Tip><Message><Label1>Enregistrer</Label1><Label2>Fermer</Label2></Message></MainForm>
+      <OtherForm Title=""Autre""><Control><ButtonCancel>Annuler</ButtonCancel></Control><Message><Label1>Ouvrir</Label1></Message></OtherForm>
+    </GUI>
+    <CLASS><Worker Title=""Travail""><Message><Label1>Erreur de fichier</Label1><Label2>Bonjour</Label2></Message></Worker></CLASS>
+  </France>
+  <English>English<Information>English language</Information>
+    <Message><Label1>Hello</Label1><Label2>File</Label2></Message>
+    <GUI>
+      <MainForm Title=""Main window""><Control><ButtonOk>OK</ButtonOk><LabelName>Name</LabelName></Control><Tip><ButtonOk>Accept the entry</ButtonOk></Tip><Message><Label1>Save</Label1><Label2>Close</Label2></Message></MainForm>
+    </GUI>
+    <CLASS><Worker Title=""Work""><Message><Label1>File error</Label1></Message></Worker></CLASS>
+  </English>
+</Root>"
+
+    ''' <summary>The small database, written in its own folder and opened as MessagesEditor opens it.</summary>
+    Private Shared Function SmallDb(folder As String) As Language
+        Dim f = Path.Combine(folder, "Small.xml")
+        File.WriteAllText(f, SmallXml)
+        Return New Language(f, , False, , Path.Combine(folder, "Backup"), False)
+    End Function
+
+    ''' <summary>A control or tool strip item of the editor, by its name.</summary>
+    Private Shared Function Item(Of T)(d As Object, name As String) As T
+        Return CType(d.GetType().GetProperty(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(d), T)
+    End Function
+
+    ''' <summary>
+    ''' Opens the editor on the database as MessagesEditor does (DisplayLabel, modal), runs the work
+    ''' inside it, then presses Record (OK) unless the work closed it, and returns DisplayLabel's result.
+    ''' </summary>
+    Private Shared Function Editor(db As Language, work As Action(Of LanguageDialog), Optional country As String = "France", Optional allowAdd As Boolean = False) As DialogResult
+        Dim failure As Exception = Nothing
+        Dim result As DialogResult
+        Using m As New Modal(Function(f)
+                                 Dim d = TryCast(f, LanguageDialog)
+                                 If d Is Nothing Then Return False
+                                 d.BeginInvoke(Sub()
+                                                   Try
+                                                       work(d)
+                                                   Catch ex As Exception
+                                                       failure = ex
+                                                   End Try
+                                                   If d.Visible Then Item(Of Button)(d, "ButtonRecord").PerformClick()
+                                               End Sub)
+                                 Return True
+                             End Function)
+            result = db.DisplayLabel(country, allowAdd, allowAdd, True, True, True, True, True)
+        End Using
+        If failure IsNot Nothing Then Throw New Exception("In the editor: " & failure.Message, failure)
+        Return result
+    End Function
+
+    Private Shared Function FileAnswer(thePath As String) As Func(Of Form, Boolean)
+        Return Function(f)
+                   Dim box = Modal.Controls(f).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.Visible AndAlso c.DropDownStyle = ComboBoxStyle.DropDown AndAlso c.Name.IndexOf("file", StringComparison.OrdinalIgnoreCase) >= 0)
+                   If box Is Nothing Then box = Modal.Controls(f).OfType(Of ComboBox)().LastOrDefault(Function(c) c.Visible AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)
+                   If box Is Nothing Then Return False
+                   box.Text = thePath
+                   Return Modal.Click("Save", "Open", "Enregistrer", "Ouvrir")(f)
+               End Function
+    End Function
+
+    Private Shared Function Errors() As String
+        Dim c = CType(GetType(ErrorListMgnt.ErrorMgnt).GetField("errorList", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(ErrorListMgnt.theErrorList), Microsoft.VisualBasic.Collection)
+        Return String.Join(" / ", c.Cast(Of Object)().Select(Function(o) o.ToString()))
+    End Function
+
+    <Fact>
+    Public Sub LD2_ExportAndImportOneLanguage()
+        Dim folder = NewFolder()
+        Dim db = SmallDb(folder)
+        Dim exported = Path.Combine(folder, "France-export.xml")
+        Dim countries As String() = Nothing
+        Dim r = Editor(db, Sub(d)
+                               Using m As New Modal(FileAnswer(exported))
+                                   Item(Of ToolStripItem)(d, "ButtonExportCountry").PerformClick()
+                               End Using
+                               Assert.True(File.Exists(exported), "export: " & Errors())
+                               Using m As New Modal(FileAnswer(exported), Modal.Enter("Deutsch"))
+                                   Item(Of ToolStripItem)(d, "ButtonImportCountry").PerformClick()
+                               End Using
+                               countries = Item(Of ToolStripComboBox)(d, "CountryList").Items.Cast(Of String)().ToArray()
+                           End Sub)
+        Assert.Contains("Deutsch", countries)
+        Dim saved = New Language(db.dataFile, , False, , Path.Combine(folder, "Backup"), False)
+        Assert.True(saved.CheckCountry("Deutsch"), Errors())
+        Assert.Equal(saved.CountryNbAllLabel("France"), saved.CountryNbAllLabel("Deutsch"))
+    End Sub
+
+    <Fact>
+    Public Sub Smoke()
+        Dim folder = NewFolder()
+        Dim db = SmallDb(folder)
+        Dim r = Editor(db, Sub(d)
+                               Application.DoEvents()
+                               Process.Start("import", "-window root /tmp/ld/smoke.png").WaitForExit()
+                           End Sub)
+        Assert.True(r = DialogResult.OK, r.ToString() & " " & Errors())
+    End Sub
+
+End Class
