@@ -85,6 +85,28 @@ Public Class LanguageDialogTests
                End Function
     End Function
 
+    ''' <summary>Answers a list dialog: types the text into its combo box and presses its default button.</summary>
+    Private Shared Function ComboAnswer(theText As String) As Func(Of Form, Boolean)
+        Return Function(f)
+                   Dim box = Modal.Controls(f).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.Visible)
+                   If box Is Nothing Then Return False
+                   box.Text = theText
+                   Return Modal.Click()(f)
+               End Function
+    End Function
+
+    ''' <summary>A second database to merge: English changed and one more label, and a third language.</summary>
+    Private Const OtherXml As String =
+"<?xml version=""1.0"" encoding=""utf-8""?>
+<Root major=""1"" minor=""1"">
+  <English changed=""2030-01-01"">English<Information>English language</Information>
+    <Message changed=""2030-01-01""><Label1>Hi there</Label1><Label3>Open the file</Label3></Message>
+  </English>
+  <Deutsch>Deutsch<Information>Deutsche Sprache</Information>
+    <Message><Label1>Hallo</Label1></Message>
+  </Deutsch>
+</Root>"
+
     Private Shared Function Errors() As String
         Dim c = CType(GetType(ErrorListMgnt.ErrorMgnt).GetField("errorList", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(ErrorListMgnt.theErrorList), Microsoft.VisualBasic.Collection)
         Return String.Join(" / ", c.Cast(Of Object)().Select(Function(o) o.ToString()))
@@ -110,6 +132,70 @@ Public Class LanguageDialogTests
         Dim saved = New Language(db.dataFile, , False, , Path.Combine(folder, "Backup"), False)
         Assert.True(saved.CheckCountry("Deutsch"), Errors())
         Assert.Equal(saved.CountryNbAllLabel("France"), saved.CountryNbAllLabel("Deutsch"))
+    End Sub
+
+    <Fact>
+    Public Sub LD1_Languages()
+        Dim folder = NewFolder()
+        Dim db = SmallDb(folder)
+        Dim englishFirst As String = Nothing
+        Dim r = Editor(db, Sub(d)
+                               Dim list = Item(Of ToolStripComboBox)(d, "CountryList")
+                               ' select
+                               list.SelectedItem = "English"
+                               englishFirst = CStr(Item(Of DataGridView)(d, "DataGridApplication").Rows(0).Cells(1).Value)
+                               ' add a language by cloning the one shown
+                               Using m As New Modal(ComboAnswer("Deutsch"), Modal.Click())
+                                   Item(Of ToolStripItem)(d, "ButtonChangeCountry").PerformClick()
+                               End Using
+                               Assert.Equal("Deutsch", list.Text)
+                               ' rename it
+                               Using m As New Modal(Modal.Enter("Allemand"))
+                                   Item(Of ToolStripItem)(d, "ButtonRenameCountry").PerformClick()
+                               End Using
+                               Assert.Equal("Allemand", list.Text)
+                               ' make it the default language
+                               Using m As New Modal(Modal.Click("Yes", "Oui"))
+                                   Item(Of ToolStripItem)(d, "ButtonSetCountry").PerformClick()
+                               End Using
+                               Assert.Equal("Allemand", db.currentCountry)
+                               ' delete English (leaving the renamed language asks first)
+                               Using m As New Modal(Modal.Click("Yes", "Oui"))
+                                   list.SelectedItem = "English"
+                               End Using
+                               Using m As New Modal(Modal.Click("Yes", "Oui"))
+                                   Item(Of ToolStripItem)(d, "ButtonDeleteCountry").PerformClick()
+                               End Using
+                           End Sub)
+        Assert.Equal("Hello", englishFirst)
+        Dim saved = New Language(db.dataFile, , False, , Path.Combine(folder, "Backup"), False)
+        Assert.True(saved.CheckCountry("Allemand", False), Errors())
+        Assert.False(saved.CheckCountry("Deutsch", False), "Deutsch " & File.ReadAllText(db.dataFile))
+        Assert.False(saved.CheckCountry("English", False), "English " & File.ReadAllText(db.dataFile))
+        Assert.Equal(7, saved.CountryNbAllLabel("Allemand"))
+    End Sub
+
+    <Fact>
+    Public Sub LD3_MergeAnotherDatabase()
+        Dim folder = NewFolder()
+        Dim db = SmallDb(folder)
+        Dim other = Path.Combine(folder, "Other.xml")
+        File.WriteAllText(other, OtherXml)
+        Dim r = Editor(db, Sub(d)
+                               Using m As New Modal(Function(f)
+                                                        Item(Of TextBox)(f, "DatabaseMergeFileText").Text = other
+                                                        Item(Of CheckBox)(f, "CheckMergeAll").Checked = True
+                                                        Item(Of CheckBox)(f, "CheckRecentMergeAll").Checked = False
+                                                        Return Modal.Click("OK")(f)
+                                                    End Function)
+                                   Item(Of ToolStripItem)(d, "ButtonMergeDatabase").PerformClick()
+                               End Using
+                           End Sub)
+        Dim saved = New Language(db.dataFile, , False, , Path.Combine(folder, "Backup"), False)
+        Assert.True(saved.CheckCountry("Deutsch", False), Errors())
+        Assert.Equal("Hi there", saved.GetMessage(1, "English"))
+        Assert.Equal("Open the file", saved.GetMessage(3, "English"))
+        Assert.Equal("File", saved.GetMessage(2, "English"))
     End Sub
 
     <Fact>

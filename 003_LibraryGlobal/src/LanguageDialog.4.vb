@@ -146,6 +146,8 @@ Partial Public Class LanguageDialog
 		Try
 			' Nothing to do when the chosen language is already the one displayed.
 			If CountryList.Text = CountryDisplay.Text Then Return
+			' Mono raises this event when the selected item is removed from the list (.NET does not).
+			If CountryList.SelectedItem Is Nothing Then Return
 
 			If (dataLanguageChanged Or dataGridApplicationChanged Or dataGridWindowChanged Or dataGridClassChanged) Then
 				' Any answer other than Yes, including Cancel, puts the list back on the displayed

@@ -595,6 +595,8 @@ Partial Public Module LanguageMgnt
                 ' its change date is set to now. If the removal fails, both names stay in the
                 ' database and False is returned.
                 If Clone(countryName, newCountryName, updateCreatedDate:=False) = True Then
+                    ' The old name leaves the file's data too, as in DeleteCountry; otherwise the next write keeps it.
+                    If _XmlData.isPathExist("/Root/" & countryName) > 0 Then _XmlData.DeleteElement("/Root/", countryName)
                     If _LabelsByCountry.Remove(countryName) = False Then
                         ErrorListMgnt.AddError(InfoLabel & "- unable to remove previous language|" & countryName & ":" & newCountryName, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
                     Else
