@@ -11,6 +11,12 @@ Imports Xunit
 ''' </summary>
 Public Class LanguageDialogTests
 
+    ''' <summary>Each test starts with the program's interface labels as a fresh default database and no errors.</summary>
+    Public Sub New()
+        LanguageMgnt.currentLanguage = New Language(Nothing, Nothing, False, False, Nothing, True, True)
+        ErrorListMgnt.theErrorList.initErrorList()
+    End Sub
+
     Private Shared Function NewFolder() As String
         Dim d = Path.Combine(Path.GetTempPath(), "ld-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(d)
@@ -21,15 +27,15 @@ Public Class LanguageDialogTests
 "<?xml version=""1.0"" encoding=""utf-8""?>
 <Root major=""1"" minor=""0"">
   <France>Français<Information>Langue française</Information>
-    <Message><Label1>Bonjour</Label1><Label2>Fichier</Label2><Label3>Ouvrir le fichier</Label3></Message>
+    <Message><Label1001>Bonjour</Label1001><Label1002>Fichier</Label1002><Label1003>Ouvrir le fichier</Label1003></Message>
     <GUI>
       <MainForm Title=""Fenêtre principale""><Control><ButtonOk>Valider</ButtonOk><LabelName>Nom</LabelName></Control><Tip><ButtonOk>Valider la saisie</ButtonOk></Tip><Message><Label1>Enregistrer</Label1><Label2>Fermer</Label2></Message></MainForm>
       <OtherForm Title=""Autre""><Control><ButtonCancel>Annuler</ButtonCancel></Control><Message><Label1>Ouvrir</Label1></Message></OtherForm>
     </GUI>
-    <CLASS><Worker Title=""Travail""><Message><Label1>Erreur de fichier</Label1><Label2>Bonjour</Label2></Message></Worker></CLASS>
+    <CLASS><Worker Title=""Travail""><Message><Label1>Erreur de fichier</Label1><Label2>Bonjour</Label2></Message></Worker><Tools Title=""Outils""><Message><Label1>Outil</Label1></Message></Tools></CLASS>
   </France>
   <English>English<Information>English language</Information>
-    <Message><Label1>Hello</Label1><Label2>File</Label2></Message>
+    <Message><Label1001>Hello</Label1001><Label1002>File</Label1002></Message>
     <GUI>
       <MainForm Title=""Main window""><Control><ButtonOk>OK</ButtonOk><LabelName>Name</LabelName></Control><Tip><ButtonOk>Accept the entry</ButtonOk></Tip><Message><Label1>Save</Label1><Label2>Close</Label2></Message></MainForm>
     </GUI>
@@ -41,7 +47,7 @@ Public Class LanguageDialogTests
     Private Shared Function SmallDb(folder As String) As Language
         Dim f = Path.Combine(folder, "Small.xml")
         File.WriteAllText(f, SmallXml)
-        Return New Language(f, , False, , Path.Combine(folder, "Backup"), False)
+        Return New Language(f, , False, , Path.Combine(folder, "Backup"))
     End Function
 
     ''' <summary>A control or tool strip item of the editor, by its name.</summary>
@@ -65,7 +71,11 @@ Public Class LanguageDialogTests
                                                    Catch ex As Exception
                                                        failure = ex
                                                    End Try
-                                                   If d.Visible Then Item(Of Button)(d, "ButtonRecord").PerformClick()
+                                                   If failure IsNot Nothing Then
+                                                       d.DialogResult = DialogResult.Abort
+                                                   ElseIf d.Visible Then
+                                                       Item(Of Button)(d, "ButtonRecord").PerformClick()
+                                                   End If
                                                End Sub)
                                  Return True
                              End Function)
@@ -90,7 +100,7 @@ Public Class LanguageDialogTests
         Return Function(f)
                    Dim box = Modal.Controls(f).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.Visible)
                    If box Is Nothing Then Return False
-                   box.Text = theText
+                   If box.DropDownStyle = ComboBoxStyle.DropDownList Then box.SelectedIndex = box.FindStringExact(theText) Else box.Text = theText
                    Return Modal.Click()(f)
                End Function
     End Function
@@ -100,12 +110,18 @@ Public Class LanguageDialogTests
 "<?xml version=""1.0"" encoding=""utf-8""?>
 <Root major=""1"" minor=""1"">
   <English changed=""2030-01-01"">English<Information>English language</Information>
-    <Message changed=""2030-01-01""><Label1>Hi there</Label1><Label3>Open the file</Label3></Message>
+    <Message changed=""2030-01-01""><Label1001>Hi there</Label1001><Label1003>Open the file</Label1003></Message>
   </English>
   <Deutsch>Deutsch<Information>Deutsche Sprache</Information>
-    <Message><Label1>Hallo</Label1></Message>
+    <Message><Label1001>Hallo</Label1001></Message>
   </Deutsch>
 </Root>"
+
+    ''' <summary>The text of the row whose first cell is the id (or Nothing).</summary>
+    Private Shared Function Cell(grid As DataGridView, id As String, Optional col As Integer = 1) As String
+        Dim row = grid.Rows.Cast(Of DataGridViewRow)().FirstOrDefault(Function(r) CStr(r.Cells(0).Value) = id)
+        Return If(row Is Nothing, Nothing, CStr(row.Cells(col).Value))
+    End Function
 
     Private Shared Function Errors() As String
         Dim c = CType(GetType(ErrorListMgnt.ErrorMgnt).GetField("errorList", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(ErrorListMgnt.theErrorList), Microsoft.VisualBasic.Collection)
@@ -143,7 +159,7 @@ Public Class LanguageDialogTests
                                Dim list = Item(Of ToolStripComboBox)(d, "CountryList")
                                ' select
                                list.SelectedItem = "English"
-                               englishFirst = CStr(Item(Of DataGridView)(d, "DataGridApplication").Rows(0).Cells(1).Value)
+                               englishFirst = Cell(Item(Of DataGridView)(d, "DataGridApplication"), "1001")
                                ' add a language by cloning the one shown
                                Using m As New Modal(ComboAnswer("Deutsch"), Modal.Click())
                                    Item(Of ToolStripItem)(d, "ButtonChangeCountry").PerformClick()
@@ -172,7 +188,7 @@ Public Class LanguageDialogTests
         Assert.True(saved.CheckCountry("Allemand", False), Errors())
         Assert.False(saved.CheckCountry("Deutsch", False), "Deutsch " & File.ReadAllText(db.dataFile))
         Assert.False(saved.CheckCountry("English", False), "English " & File.ReadAllText(db.dataFile))
-        Assert.Equal(7, saved.CountryNbAllLabel("Allemand"))
+        Assert.Equal("Hello", saved.GetMessage(1001, "Allemand"))
     End Sub
 
     <Fact>
@@ -184,8 +200,7 @@ Public Class LanguageDialogTests
         Dim r = Editor(db, Sub(d)
                                Using m As New Modal(Function(f)
                                                         Item(Of TextBox)(f, "DatabaseMergeFileText").Text = other
-                                                        Item(Of CheckBox)(f, "CheckMergeAll").Checked = True
-                                                        Item(Of CheckBox)(f, "CheckRecentMergeAll").Checked = False
+                                                        Item(Of RadioButton)(f, "CheckMergeAll").Checked = True
                                                         Return Modal.Click("OK")(f)
                                                     End Function)
                                    Item(Of ToolStripItem)(d, "ButtonMergeDatabase").PerformClick()
@@ -193,9 +208,71 @@ Public Class LanguageDialogTests
                            End Sub)
         Dim saved = New Language(db.dataFile, , False, , Path.Combine(folder, "Backup"), False)
         Assert.True(saved.CheckCountry("Deutsch", False), Errors())
-        Assert.Equal("Hi there", saved.GetMessage(1, "English"))
-        Assert.Equal("Open the file", saved.GetMessage(3, "English"))
-        Assert.Equal("File", saved.GetMessage(2, "English"))
+        Assert.Equal("Hi there", saved.GetMessage(1001, "English"))
+        Assert.Equal("Open the file", saved.GetMessage(1003, "English"))
+        Assert.Equal("File", saved.GetMessage(1002, "English"))
+    End Sub
+
+    <Fact>
+    Public Sub LD4_ScreensAndClasses()
+        Dim folder = NewFolder()
+        Dim db = SmallDb(folder)
+        Dim r = Editor(db, Sub(d)
+                               Item(Of ToolStripComboBox)(d, "CountryList").SelectedItem = "English"
+                               Dim windows = Item(Of ToolStripComboBox)(d, "WindowList")
+                               Using m As New Modal(Modal.Enter("NewForm"))
+                                   Item(Of ToolStripItem)(d, "ButtonAddWindow").PerformClick()
+                               End Using
+                               Assert.Equal("NewForm", windows.Text)
+                               Item(Of ToolStripItem)(d, "ButtonApplyWindow").PerformClick()
+                               Using m As New Modal(Modal.Enter("RenamedForm"))
+                                   Item(Of ToolStripItem)(d, "ButtonChangeWindow").PerformClick()
+                               End Using
+                               Assert.Equal("RenamedForm", windows.Text)
+                               Item(Of ToolStripItem)(d, "ButtonApplyWindow").PerformClick()
+                               Using m As New Modal(Modal.Click("Yes", "Oui"))
+                                   Item(Of ToolStripSplitButton)(d, "ButtonDeleteWindow").PerformButtonClick()
+                               End Using
+                               Assert.DoesNotContain("RenamedForm", windows.Items.Cast(Of String)())
+                               Dim answers As New List(Of Func(Of Form, Boolean))
+                               If d.dataGridWindowChanged Then answers.Add(Modal.Click("No", "Non"))
+                               answers.Add(ComboAnswer("France")) : answers.Add(ComboAnswer("OtherForm"))
+                               Using m As New Modal(answers.ToArray())
+                                   Item(Of ToolStripItem)(d, "ButtonImportWindowLanguage").PerformClick()
+                               End Using
+                               Assert.Equal("OtherForm", windows.Text)
+                               Item(Of ToolStripItem)(d, "ButtonApplyWindow").PerformClick()
+
+                               Dim classes = Item(Of ToolStripComboBox)(d, "ClassList")
+                               Using m As New Modal(Modal.Enter("Helper"))
+                                   Item(Of ToolStripItem)(d, "ButtonAddClass").PerformClick()
+                               End Using
+                               Item(Of ToolStripItem)(d, "ButtonApplyClass").PerformClick()
+                               Using m As New Modal(Modal.Enter("Helper2"))
+                                   Item(Of ToolStripItem)(d, "ButtonChangeClass").PerformClick()
+                               End Using
+                               Assert.Equal("Helper2", classes.Text)
+                               Item(Of ToolStripItem)(d, "ButtonApplyClass").PerformClick()
+                               Using m As New Modal(Modal.Click("Yes", "Oui"))
+                                   Item(Of ToolStripSplitButton)(d, "ButtonDeleteClass").PerformButtonClick()
+                               End Using
+                               Assert.DoesNotContain("Helper2", classes.Items.Cast(Of String)())
+                               answers.Clear()
+                               If d.dataGridClassChanged Then answers.Add(Modal.Click("No", "Non"))
+                               answers.Add(ComboAnswer("France")) : answers.Add(ComboAnswer("Tools"))
+                               Using m As New Modal(answers.ToArray())
+                                   Item(Of ToolStripItem)(d, "ButtonImportClassLanguage").PerformClick()
+                               End Using
+                               Assert.Equal("Tools", classes.Text)
+                               Item(Of ToolStripItem)(d, "ButtonApplyClass").PerformClick()
+                           End Sub, "English")
+        Dim saved = New Language(db.dataFile, , False, , Path.Combine(folder, "Backup"), False)
+        Dim forms = saved.GetForms("English").Cast(Of String)().ToList()
+        Assert.Contains("OtherForm", forms) : Assert.DoesNotContain("NewForm", forms) : Assert.DoesNotContain("RenamedForm", forms)
+        Dim savedClasses = saved.GetClasses("English").Cast(Of String)().ToList()
+        Assert.Contains("Tools", savedClasses) : Assert.Contains("Worker", savedClasses) : Assert.DoesNotContain("Helper", savedClasses) : Assert.DoesNotContain("Helper2", savedClasses)
+        Assert.Equal("Annuler", saved.GetControlLabels("English", "OtherForm")("ButtonCancel"))
+        Assert.Equal("Outil", saved.GetClassMessage("Tools", 1, "English"))
     End Sub
 
     <Fact>

@@ -56,6 +56,9 @@ Partial Public Class LanguageDialog
 
         Dim ret As Integer
 
+        ' Mono raises this event when the selected item is removed from the list (.NET does not).
+        If WindowList.SelectedItem Is Nothing Then Return
+
         Try
 
             ButtonDeleteWindow.Enabled = False

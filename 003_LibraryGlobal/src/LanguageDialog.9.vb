@@ -303,7 +303,7 @@ Partial Public Class LanguageDialog
         Try
             Dim theClass As String = DialogMgnt.DialogText(LanguageMgnt.GetFormMessage(Name, 14))
             If Len(theClass) > 0 Then
-                If Not theLanguageDB.CheckCountryAndClass(CountryDisplay.Text, theClass) Then
+                If Not theLanguageDB.CheckCountryAndClass(CountryDisplay.Text, theClass, True) Then
                     logIt("Adding Class operation failed: " & theClass, True)
                     Exit Sub
                 End If
@@ -350,7 +350,7 @@ Partial Public Class LanguageDialog
                     Dim theClass As String = DialogMgnt.DialogList(ClassNameLabel.Text, theLabelClasses, VbGUImgnt.GetCollFromCombo(ClassList))
                     ' The class must pass the check in both the source country and the current one
                     ' before it is added.
-                    If theLanguageDB.CheckCountryAndClass(theCountry, theClass, False) AndAlso theLanguageDB.CheckCountryAndClass(CountryDisplay.Text, theClass) Then
+                    If theLanguageDB.CheckCountryAndClass(theCountry, theClass, False) AndAlso theLanguageDB.CheckCountryAndClass(CountryDisplay.Text, theClass, True) Then
                         ' Items.Add returns the new index. Setting SelectedIndex raises
                         ' ClassList_SelectedIndexChanged, which loads this class from the current
                         ' country and clears dataGridClassChanged. The push from the source
@@ -386,6 +386,8 @@ Partial Public Class LanguageDialog
     End Sub
 
     Private Sub ClassList_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ClassList.SelectedIndexChanged
+        ' Mono raises this event when the selected item is removed from the list (.NET does not).
+        If ClassList.SelectedItem Is Nothing Then Return
         Try
             ' These are turned off first so they stay off when the list is empty or the user
             ' cancels.

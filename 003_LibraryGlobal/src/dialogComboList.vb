@@ -217,7 +217,8 @@ Public Class DialogComboList
     ''' <param name="e">list selection changed event information</param>
     ''' <remarks></remarks>
     ''' --------------------------------------------------------------------------------------------
-    Private Sub TheComboList_TextChanged(sender As Object, e As EventArgs) Handles TheComboList.TextChanged
+    ' Mono raises no TextChanged when the selection of a DropDownList changes: SelectedIndexChanged too.
+    Private Sub TheComboList_TextChanged(sender As Object, e As EventArgs) Handles TheComboList.TextChanged, TheComboList.SelectedIndexChanged
 
         ' Len gives 0 for both an empty and a Nothing text, so Confirm stays disabled until at
         ' least one character is present. Text made only of spaces still enables it. Because
