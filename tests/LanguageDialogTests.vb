@@ -74,7 +74,9 @@ Public Class LanguageDialogTests
                                                    If failure IsNot Nothing Then
                                                        d.DialogResult = DialogResult.Abort
                                                    ElseIf d.Visible Then
-                                                       Item(Of Button)(d, "ButtonRecord").PerformClick()
+                                                       Using m2 As New Modal(Modal.Click("Yes", "Oui"))
+                                                           Item(Of Button)(d, "ButtonRecord").PerformClick()
+                                                       End Using
                                                    End If
                                                End Sub)
                                  Return True
@@ -122,6 +124,23 @@ Public Class LanguageDialogTests
         Dim row = grid.Rows.Cast(Of DataGridViewRow)().FirstOrDefault(Function(r) CStr(r.Cells(0).Value) = id)
         Return If(row Is Nothing, Nothing, CStr(row.Cells(col).Value))
     End Function
+
+    ''' <summary>Answers whatever the job asks: a file dialog gets the path, a question Yes, any other dialog its default button.</summary>
+    Private Shared Function Auto(thePath As String) As Func(Of Form, Boolean)
+        Return Function(f)
+                   If f.GetType().FullName.Contains("CommonDialog") Then Return FileAnswer(thePath)(f)
+                   Return Modal.Click("Yes", "Oui")(f)
+               End Function
+    End Function
+
+    ''' <summary>Clicks the editor's button (a split button's own part) and answers its dialogs with Auto(thePath).</summary>
+    Private Shared Sub Run(d As LanguageDialog, button As String, Optional thePath As String = Nothing)
+        Using m As New Modal(Auto(thePath), Auto(thePath), Auto(thePath))
+            Dim b = Item(Of ToolStripItem)(d, button)
+            If TypeOf b Is ToolStripSplitButton Then DirectCast(b, ToolStripSplitButton).PerformButtonClick() Else b.PerformClick()
+            For i = 1 To 5 : Application.DoEvents() : Next
+        End Using
+    End Sub
 
     Private Shared Function Errors() As String
         Dim c = CType(GetType(ErrorListMgnt.ErrorMgnt).GetField("errorList", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(ErrorListMgnt.theErrorList), Microsoft.VisualBasic.Collection)
@@ -276,14 +295,81 @@ Public Class LanguageDialogTests
     End Sub
 
     <Fact>
-    Public Sub Smoke()
+    Public Sub LD12_ExportAndImportGrids()
+        Dim folder = NewFolder()
+        Dim db = SmallDb(folder)
+        Dim missing As New List(Of String)
+        Dim afterCsv As String = Nothing, afterIni As String = Nothing
+        Dim r = Editor(db, Sub(d)
+                               Item(Of ToolStripComboBox)(d, "WindowList").SelectedItem = "MainForm"
+                               Item(Of ToolStripComboBox)(d, "ClassList").SelectedItem = "Worker"
+                               For Each b In {"ButtonExportApplication", "ButtonExportApplicationHTML", "ButtonExportApplicationINI", "ButtonExportApplicationJSON", "ButtonExportApplicationRC",
+                                              "ButtonExportMessage", "ButtonExportMessageHTML", "ButtonExportMessageINI", "ButtonExportMessageJSON", "ButtonExportMessageRC",
+                                              "ButtonExportControl", "ButtonExportControlHTML", "ButtonExportControlINI", "ButtonExportControlJSON", "ButtonExportControlXSLT", "ButtonExportControlGreenshot", "ButtonExportControlPeaZip",
+                                              "ButtonExportClass", "ButtonExportClassHTML", "ButtonExportClassINI", "ButtonExportClassJSON", "ButtonExportClassRC", "ButtonExportStatScreen"}
+                                   Dim f = Path.Combine(folder, b & ".out")
+                                   Run(d, b, f)
+                                   If Not Directory.GetFiles(folder, b & ".*").Any() Then missing.Add(b)
+                               Next
+                               ' CSV round trip: a changed cell comes back from the exported file
+                               Dim grid = Item(Of DataGridView)(d, "DataGridApplication")
+                               grid.Rows.Cast(Of DataGridViewRow)().First(Function(x) CStr(x.Cells(0).Value) = "1001").Cells(1).Value = "changed"
+                               Run(d, "ButtonImportApplication", Directory.GetFiles(folder, "ButtonExportApplication.*").First())
+                               afterCsv = Cell(grid, "1001")
+                               Run(d, "ButtonApplyApplicationChange")
+                           End Sub)
+        Assert.Empty(missing)
+        Assert.Equal("Bonjour", afterCsv)
+    End Sub
+
+    <Fact>
+    Public Sub LD5_EditCellsAndRows()
         Dim folder = NewFolder()
         Dim db = SmallDb(folder)
         Dim r = Editor(db, Sub(d)
-                               Application.DoEvents()
-                               Process.Start("import", "-window root /tmp/ld/smoke.png").WaitForExit()
-                           End Sub)
-        Assert.True(r = DialogResult.OK, r.ToString() & " " & Errors())
+                               Dim grid = Item(Of DataGridView)(d, "DataGridApplication")
+                               Assert.True(grid.AllowUserToAddRows)
+                               grid.Rows.Cast(Of DataGridViewRow)().First(Function(x) CStr(x.Cells(0).Value) = "1001").Cells(1).Value = "Salut"
+                               grid.Rows.RemoveAt(grid.Rows.Cast(Of DataGridViewRow)().First(Function(x) CStr(x.Cells(0).Value) = "1002").Index)
+                               grid.Rows.Add("1010", "Nouveau")
+                               Run(d, "ButtonApplyApplicationChange")
+                               Assert.False(Item(Of ToolStripItem)(d, "ButtonApplyApplicationChange").Enabled, Errors())
+                           End Sub, allowAdd:=True)
+        Dim saved = New Language(db.dataFile, , False, , Path.Combine(folder, "Backup"), False)
+        Assert.Equal("Salut", saved.GetMessage(1001, "France"))
+        Assert.Equal("Nouveau", saved.GetMessage(1010, "France"))
+        Assert.False(saved.GetGenericLabels("France").ContainsKey(1002))
     End Sub
+
+    <Fact>
+    Public Sub LD6_Search()
+        Dim folder = NewFolder()
+        Dim db = SmallDb(folder)
+        Dim found As String = Nothing
+        Dim r = Editor(db, Sub(d)
+                               Dim grid = Item(Of DataGridView)(d, "DataGridApplication")
+                               grid.ClearSelection()
+                               Using m As New Modal(Modal.Enter("Ouvrir le"))
+                                   Item(Of ToolStripSplitButton)(d, "ButtonSearchApplication").PerformButtonClick()
+                               End Using
+                               found = CStr(grid.SelectedRows(0).Cells(0).Value)
+                               Run(d, "ButtonApplyApplicationChange")
+                           End Sub)
+        Assert.Equal("1003", found)
+    End Sub
+
+    <Fact>
+    Public Sub LD8_CopyRowToClipboard()
+        Dim folder = NewFolder()
+        Dim db = SmallDb(folder)
+        Dim r = Editor(db, Sub(d)
+                               Dim grid = Item(Of DataGridView)(d, "DataGridApplication")
+                               grid.ClearSelection()
+                               grid.Rows.Cast(Of DataGridViewRow)().First(Function(x) CStr(x.Cells(0).Value) = "1003").Selected = True
+                               Item(Of ToolStripItem)(d, "ButtonCopyApplication").PerformClick()
+                           End Sub)
+        Assert.Contains("Ouvrir le fichier", Clipboard.GetText())
+    End Sub
+
 
 End Class

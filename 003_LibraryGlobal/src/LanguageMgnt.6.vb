@@ -399,6 +399,8 @@ Partial Public Module LanguageMgnt
                 ' The stored list is rebuilt from the whole grid, so an entry missing from the
                 ' grid is gone after this call.
                 listLabel.Clear()
+                ' The file's data lose them too, so a row deleted from the grid does not come back on the next write.
+                If _XmlData.isPathExist("/Root/" & theCountry & XmlMessage) > 0 Then _XmlData.DeleteElement("/Root/" & theCountry & "/", "Message")
 
                 '//Read file for next language data in the Update process
                 For Each theRow As DataGridViewRow In theLanguageWindow.DataGridApplication.Rows
