@@ -372,4 +372,44 @@ Public Class LanguageDialogTests
     End Sub
 
 
+    ''' <summary>Starts the translation stand-in (stubs/translate) unless something already answers on its port.</summary>
+    Private Shared Sub TranslateStandIn()
+        Try
+            Using c As New Net.Sockets.TcpClient("127.0.0.1", 8089)
+                Return
+            End Using
+        Catch ex As Net.Sockets.SocketException
+        End Try
+        Dim d = New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        While d IsNot Nothing AndAlso Not File.Exists(Path.Combine(d.FullName, "stubs", "translate", "start.sh"))
+            d = d.Parent
+        End While
+        Process.Start("bash", """" & Path.Combine(d.FullName, "stubs", "translate", "start.sh") & """").WaitForExit()
+    End Sub
+
+    <Fact>
+    Public Sub LD9_TranslateWithTheStandInService()
+        TranslateStandIn()
+        Dim folder = NewFolder()
+        PreferencesMgnt.StartPreferences(Path.Combine(folder, "Preferences_Test.xml"))
+        Dim db = SmallDb(folder)
+        Dim one As String = Nothing, all As String = Nothing
+        Dim r = Editor(db, Sub(d)
+                               Using m As New Modal(Modal.Enter("http://127.0.0.1:8089/translate_a/single"))
+                                   Item(Of ToolStripSplitButton)(d, "ButtonGoogleConfigurationCountry").PerformButtonClick()
+                               End Using
+                               Using m As New Modal(ComboAnswer("French"))
+                                   Item(Of ToolStripItem)(d, "ButtonGoogleConfigurationCountrySource").PerformClick()
+                               End Using
+                               Using m As New Modal(ComboAnswer("English"))
+                                   Item(Of ToolStripItem)(d, "ButtonGoogleConfigurationCountryDestination").PerformClick()
+                               End Using
+                               Dim grid = Item(Of DataGridView)(d, "DataGridApplication")
+                               Run(d, "ButtonGoogleTranslateAllApplication")
+                               all = Cell(grid, "1001")
+                           End Sub)
+        Assert.Equal("http://127.0.0.1:8089/translate_a/single", PreferencesMgnt.GetPreferences("ButtonGoogleConfigurationCountry", "", GoogleTranslator.TranslatorG.GoogleTitlePrefs))
+        Assert.Equal("Hello", all)
+    End Sub
+
 End Class
