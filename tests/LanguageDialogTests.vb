@@ -412,4 +412,27 @@ Public Class LanguageDialogTests
         Assert.Equal("Hello", all)
     End Sub
 
+    <Fact>
+    Public Sub LD11_PrintPreview()
+        Dim folder = NewFolder()
+        Dim db = SmallDb(folder)
+        Dim shown As New List(Of String)
+        Dim r = Editor(db, Sub(d)
+                               Using m As New Modal(Function(f)
+                                                        shown.Add(f.GetType().Name)
+                                                        If TypeOf f Is PrintPreviewDialog Then f.Close() : Return True
+                                                        Return Modal.Click()(f)
+                                                    End Function, Function(f)
+                                                                      shown.Add(f.GetType().Name)
+                                                                      f.Close()
+                                                                      Return True
+                                                                  End Function)
+                                   Item(Of ToolStripItem)(d, "ButtonPreviewApplication").PerformClick()
+                               End Using
+                           End Sub)
+        Assert.Equal("GridViewPrinterOptionsDialog", shown(0))
+        ' With a printer the preview shows the pages; without one (no CUPS queue here) the printer check refuses.
+        Assert.True(shown.Contains("PrintPreviewDialog") OrElse Errors().Contains("no printer is installed"), Errors())
+    End Sub
+
 End Class
