@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Windows.Forms
 Imports LibraryGlobal
 Imports Xunit
 
@@ -27,6 +28,42 @@ Public Class LibraryTests
         Assert.Equal("none", PreferencesMgnt.GetPreferences("Colour", "none"))
         Assert.Equal(7, PreferencesMgnt.GetPreferences("Count", 0))
         Assert.True(PreferencesMgnt.GetPreferences("Shown", False))
+    End Sub
+
+    ''' <summary>A tree saved with a key is read back with it, refused with another, and stored unreadable.</summary>
+    <Fact>
+    Public Sub TreeSavedWithKeyOpensOnlyWithThatKey()
+        Dim theFile = Path.Combine(NewFolder(), "Tree.pwd")
+        Dim source As New TreeView
+        source.Nodes.Add("Bank").Nodes.Add("Account 1")
+        Dim writer As New TreeViewXmlMgnt.TreeXmlMgnt(theFile, source)
+        Assert.True(writer.SaveUnderFile(theFile, True, False, "secret key"))
+        Assert.False(File.ReadAllText(theFile).Contains("Bank"))
+
+        Dim refused As New TreeView
+        Assert.False(New TreeViewXmlMgnt.TreeXmlMgnt(refused).LoadTheFileToTree(theFile, False, "wrong key"))
+        Assert.Equal(0, refused.Nodes.Count)
+
+        Dim target As New TreeView
+        Assert.True(New TreeViewXmlMgnt.TreeXmlMgnt(target).LoadTheFileToTree(theFile, False, "secret key"))
+        Assert.Equal("Account 1", target.Nodes(0).Nodes(0).Text)
+    End Sub
+
+    ''' <summary>Each save with backups keeps the former versions, the newest first, up to the rotation count.</summary>
+    <Fact>
+    Public Sub SavingRotatesTheBackups()
+        Dim folder = NewFolder()
+        Dim theFile = Path.Combine(folder, "Data.xml")
+        Dim store As New XmlDataMgnt.XmlMgnt(theFile, True, Nothing, "Root", False, Nothing, True, folder, False)
+        store.backupRotation = 2
+        For version = 1 To 4
+            store.SetAttribute("/Root/Item", "Version", CStr(version))
+            Assert.True(store.SaveIt(True))
+        Next
+        Dim backups = Directory.GetFiles(folder, "*.bak").OrderBy(Function(f) f).ToArray()
+        Assert.Equal(2, backups.Length)
+        Assert.Contains("Version=""3""", File.ReadAllText(backups(0)))
+        Assert.Contains("Version=""2""", File.ReadAllText(backups(1)))
     End Sub
 
 End Class
