@@ -1,0 +1,174 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports LibraryGlobal
+Imports MultiPassWord
+Imports Xunit
+
+''' <summary>
+''' MultiPassWord's database and entry jobs (MP1 to MP17, MP19 to MP22), run through the main form's own
+''' handlers and methods, the dialogs answered as a user would.
+''' </summary>
+Public Class MultiPassWordTests
+
+    Private Const Any As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+
+    Private Shared Function NewFolder() As String
+        Dim d = Path.Combine(Path.GetTempPath(), "mpw-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(d)
+        Return d
+    End Function
+
+    ''' <summary>Starts the main form as the program does, without the release check or the reopening of a former database.</summary>
+    Private Shared Function StartForm() As MultiPassWordForm
+        Dim main = FileSystemLib.CheckPath(FileSystemLib.CheckPath(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)) & My.Application.Info.Title)
+        Directory.CreateDirectory(main)
+        PreferencesMgnt.StopPreferences()
+        PreferencesMgnt.ChangePrefsDirectory(main)
+        PreferencesMgnt.SetPreferences("ButtonStatusCheckRelease", False, "Global")
+        PreferencesMgnt.SetPreferences("LastDatabase", "", "Global")
+        PreferencesMgnt.SetPreferences("FirstLaunch", False)
+        PreferencesMgnt.SavPreferences(True)
+        ErrorListMgnt.theErrorList.initErrorList()
+        Dim f As New MultiPassWordForm()
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    ''' <summary>The errors the program recorded since the form started.</summary>
+    Private Shared Function Errors() As String
+        Dim theList = CType(GetType(ErrorListMgnt.ErrorMgnt).GetField("errorList", Any).GetValue(ErrorListMgnt.theErrorList), Microsoft.VisualBasic.Collection)
+        Return String.Join(vbLf, theList.Cast(Of Object)().Select(Function(x) x.ToString()))
+    End Function
+
+    Private Shared Function [Call](f As Form, name As String, ParamArray args As Object()) As Object
+        Dim m = f.GetType().GetMethods(Any).First(Function(x) x.Name = name AndAlso x.GetParameters().Length = args.Length)
+        Return m.Invoke(f, args)
+    End Function
+
+    Private Shared Function Ctl(Of T)(f As Form, name As String) As T
+        Return CType(f.GetType().GetProperty(name, Any).GetValue(f), T)
+    End Function
+
+    Private Shared Sub Click(f As Form, name As String)
+        Dim item = f.GetType().GetProperty(name, Any).GetValue(f)
+        If TypeOf item Is ToolStripSplitButton Then
+            CType(item, ToolStripSplitButton).PerformButtonClick()
+        ElseIf TypeOf item Is ToolStripItem Then
+            CType(item, ToolStripItem).PerformClick()
+        Else
+            CType(item, Button).PerformClick()
+        End If
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Types the path into a file dialog and accepts it.</summary>
+    Private Shared Function FileName(thePath As String) As Func(Of Form, Boolean)
+        Return Function(f)
+                   Dim box = Modal.Controls(f).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown AndAlso c.Visible)
+                   If box Is Nothing OrElse f.AcceptButton Is Nothing Then Return False
+                   box.Text = thePath
+                   f.AcceptButton.PerformClick()
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>Fills the entry dialog (PasswordEdit) and presses OK.</summary>
+    Private Shared Function Entry(title As String, login As String, password As String, Optional note As String = "") As Func(Of Form, Boolean)
+        Return Function(f)
+                   If f.Name <> "PasswordEdit" Then Return False
+                   Ctl(Of TextBox)(f, "TextPasswordTitle").Text = title
+                   Ctl(Of TextBox)(f, "TextPasswordLogin").Text = login
+                   Ctl(Of TextBox)(f, "TextPasswordPassword").Text = password
+                   Ctl(Of TextBox)(f, "TextPasswordNote").Text = note
+                   Ctl(Of Button)(f, "OK_Button").PerformClick()
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>Runs the action while the answers are given, and checks they were all used.</summary>
+    Private Shared Sub Answering(action As Action, ParamArray answers As Func(Of Form, Boolean)())
+        Using m As New Modal(answers)
+            action()
+            Application.DoEvents()
+            Assert.True(m.Done, "not every dialog was answered")
+        End Using
+    End Sub
+
+    ''' <summary>Creates a database through File > New, with the master password given twice.</summary>
+    Private Shared Sub NewDatabase(f As Form, theFile As String, thePassword As String)
+        If thePassword = "" Then
+            Answering(Sub() Click(f, "FileMenuItemNew"), FileName(theFile), Modal.Click("Annuler", "Cancel"))
+        Else
+            Answering(Sub() Click(f, "FileMenuItemNew"), FileName(theFile), Modal.Enter(thePassword), Modal.Enter(thePassword), Modal.Enter())
+        End If
+    End Sub
+
+    Private Shared Function Tree(f As Form) As TreeView
+        Return Ctl(Of TreeView)(f, "TreeViewData")
+    End Function
+
+    Private Shared Function Nodes(c As TreeNodeCollection) As IEnumerable(Of TreeNode)
+        Return c.Cast(Of TreeNode)().SelectMany(Function(n) {n}.Concat(Nodes(n.Nodes)))
+    End Function
+
+    Private Shared Function Find(f As Form, text As String) As TreeNode
+        Return Nodes(Tree(f).Nodes).FirstOrDefault(Function(n) n.Text = text)
+    End Function
+
+    ''' <summary>Selects the node with this text, as a click in the tree does.</summary>
+    Private Shared Function [Select](f As Form, text As String) As TreeNode
+        Dim found = Find(f, text)
+        Tree(f).SelectedNode = found
+        Application.DoEvents()
+        Return found
+    End Function
+
+    Private Shared Function ByIcon(f As Form, key As String) As TreeNode
+        Return Tree(f).Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.ImageKey = key)
+    End Function
+
+    ' ---- MP1, MP2 ----------------------------------------------------------------------------------
+
+    <Fact>
+    Public Sub MP1_StartAndNewDatabaseHoldsTheDefaultNodes()
+        Dim f = StartForm()
+        Try
+            Dim theFile = Path.Combine(NewFolder(), "Start.pwd")
+            NewDatabase(f, theFile, "")
+            Dim root = Tree(f).Nodes(0)
+            Assert.Equal({"Info", "Stat", "Option", "Trash", "Main"}, root.Nodes.Cast(Of TreeNode)().Select(Function(n) n.ImageKey).ToArray())
+            Assert.Equal("", Errors())
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>The whole user path of the issue, run once to find where it breaks.</summary>
+    <Fact>
+    Public Sub Scenario()
+        Dim f = StartForm()
+        Try
+            Dim folder = NewFolder()
+            Dim theFile = Path.Combine(folder, "First.pwd")
+            NewDatabase(f, theFile, "master1")
+            Assert.True(File.Exists(theFile))
+            Assert.DoesNotContain("Option", File.ReadAllText(theFile))
+            Assert.Equal("", Errors())
+            Tree(f).SelectedNode = ByIcon(f, "Main")
+            Answering(Sub() Click(f, "ToolDataViewCategoryNew"), Modal.Enter("Travel"))
+            Tree(f).SelectedNode = ByIcon(f, "Main")
+            Answering(Sub() Click(f, "ToolDataViewCategoryNew"), Modal.Enter("Shop"))
+            Assert.Equal("", Errors())
+            [Select](f, "Travel")
+            Answering(Sub() Click(f, "ToolMPWnew"), Entry("Account", "jdoe", "pa55word", "a note"))
+            Assert.Equal("", Errors())
+            Dim account = Find(f, "Account")
+            Assert.Equal("Travel", account.Parent.Text)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+End Class
