@@ -42,6 +42,11 @@ Public Class MultiPassWordTests
         Return String.Join(vbLf, theList.Cast(Of Object)().Select(Function(x) x.ToString()))
     End Function
 
+    Private Shared Sub NoErrors()
+        Dim found = Errors()
+        Assert.True(found = "", found)
+    End Sub
+
     Private Shared Function [Call](f As Form, name As String, ParamArray args As Object()) As Object
         Dim m = f.GetType().GetMethods(Any).First(Function(x) x.Name = name AndAlso x.GetParameters().Length = args.Length)
         Return m.Invoke(f, args)
@@ -87,12 +92,15 @@ Public Class MultiPassWordTests
                End Function
     End Function
 
+    Private Shared calls As Integer
+
     ''' <summary>Runs the action while the answers are given, and checks they were all used.</summary>
     Private Shared Sub Answering(action As Action, ParamArray answers As Func(Of Form, Boolean)())
+        calls += 1
         Using m As New Modal(answers)
             action()
             Application.DoEvents()
-            Assert.True(m.Done, "not every dialog was answered")
+            Assert.True(m.Done, "not every dialog was answered, call " & calls)
         End Using
     End Sub
 
@@ -139,7 +147,7 @@ Public Class MultiPassWordTests
             NewDatabase(f, theFile, "")
             Dim root = Tree(f).Nodes(0)
             Assert.Equal({"Info", "Stat", "Option", "Trash", "Main"}, root.Nodes.Cast(Of TreeNode)().Select(Function(n) n.ImageKey).ToArray())
-            Assert.Equal("", Errors())
+            NoErrors()
         Finally
             f.Dispose()
         End Try
@@ -155,17 +163,49 @@ Public Class MultiPassWordTests
             NewDatabase(f, theFile, "master1")
             Assert.True(File.Exists(theFile))
             Assert.DoesNotContain("Option", File.ReadAllText(theFile))
-            Assert.Equal("", Errors())
+            NoErrors()
             Tree(f).SelectedNode = ByIcon(f, "Main")
             Answering(Sub() Click(f, "ToolDataViewCategoryNew"), Modal.Enter("Travel"))
             Tree(f).SelectedNode = ByIcon(f, "Main")
             Answering(Sub() Click(f, "ToolDataViewCategoryNew"), Modal.Enter("Shop"))
-            Assert.Equal("", Errors())
+            NoErrors()
             [Select](f, "Travel")
             Answering(Sub() Click(f, "ToolMPWnew"), Entry("Account", "jdoe", "pa55word", "a note"))
-            Assert.Equal("", Errors())
+            NoErrors()
             Dim account = Find(f, "Account")
             Assert.Equal("Travel", account.Parent.Text)
+            [Select](f, "Shop")
+            Click(f, "ToolMPWinit")
+            Answering(Sub() Click(f, "ToolMPWnew"), Entry("Mailbox", "jd", "x1"))
+            [Select](f, "Shop")
+            Click(f, "ToolMPWinit")
+            Answering(Sub() Click(f, "ToolMPWnew"), Entry("Market", "jd2", "x2"))
+            Click(f, "FileMenuItemSave")
+            NoErrors()
+            Answering(Sub() Click(f, "FileMenuItemClose"))
+            Assert.Equal(0, Tree(f).Nodes.Count)
+            ' wrong password refused (message 35), then the right one
+            Answering(Sub() Click(f, "FileMenuItemOpen"), FileName(theFile), Modal.Enter("wrong"), Modal.Enter())
+            Assert.Equal(0, Tree(f).Nodes.Count)
+            Answering(Sub() Click(f, "FileMenuItemOpen"), FileName(theFile), Modal.Enter("master1"))
+            Assert.NotNull(Find(f, "Mailbox"))
+            NoErrors()
+            ' move
+            [Select](f, "Account")
+            Answering(Sub() Click(f, "ToolMPWmove"), FileName("Shop"))
+            Assert.Equal("Shop", Find(f, "Account").Parent.Text)
+            ' delete to the trash, empty it
+            [Select](f, "Market")
+            Answering(Sub() Click(f, "ToolMPWdelete"), Modal.Click("Oui", "Yes"))
+            Assert.Equal("Trash", Find(f, "Market").Parent.ImageKey)
+            Tree(f).SelectedNode = ByIcon(f, "Trash")
+            Answering(Sub() Click(f, "ButtonEmptyTrash"), Modal.Click("Oui", "Yes"))
+            Assert.Null(Find(f, "Market"))
+            ' search
+            Tree(f).SelectedNode = ByIcon(f, "Main")
+            Answering(Sub() Click(f, "ToolDataViewSearch"), Modal.Enter("Mailbox"))
+            Assert.Equal("Mailbox", Tree(f).SelectedNode.Text)
+            NoErrors()
         Finally
             f.Dispose()
         End Try
