@@ -100,7 +100,7 @@ Public Class MultiPassWordTests
         Using m As New Modal(answers)
             action()
             Application.DoEvents()
-            Assert.True(m.Done, "not every dialog was answered, call " & calls)
+            Assert.True(m.Done, "not every dialog was answered, call " & calls & ": " & String.Join(", ", Application.OpenForms.Cast(Of Form)().Select(Function(x) x.Name & "/" & x.Text)))
         End Using
     End Sub
 
@@ -113,6 +113,39 @@ Public Class MultiPassWordTests
         End If
     End Sub
 
+    ''' <summary>Fills the two text boxes of a double entry dialog and presses OK.</summary>
+    Private Shared Function Texts(first As String, second As String) As Func(Of Form, Boolean)
+        Return Function(f)
+                   Ctl(Of TextBox)(f, "TextInfo1").Text = first
+                   Ctl(Of TextBox)(f, "TextInfo2").Text = second
+                   f.AcceptButton.PerformClick()
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>In the merge dialog: picks the option, then the file through its button (its dialogs answered next), then OK.</summary>
+    Private Shared Function Merge(theOption As String) As Func(Of Form, Boolean)
+        Return Function(f)
+                   If f.Name <> "PasswordMerge" Then Return False
+                   Ctl(Of RadioButton)(f, theOption).Checked = True
+                   f.BeginInvoke(Sub()
+                                     Ctl(Of Button)(f, "DatabaseMergeFileButton").PerformClick()
+                                     Ctl(Of Button)(f, "OK_Button").PerformClick()
+                                 End Sub)
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>A small picture file.</summary>
+    Private Shared Function Picture(folder As String) As String
+        Dim thePath = Path.Combine(folder, "face.png")
+        Using b As New Drawing.Bitmap(8, 8)
+            b.SetPixel(1, 1, Drawing.Color.Red)
+            b.Save(thePath, Drawing.Imaging.ImageFormat.Png)
+        End Using
+        Return thePath
+    End Function
+
     Private Shared Function Tree(f As Form) As TreeView
         Return Ctl(Of TreeView)(f, "TreeViewData")
     End Function
@@ -122,7 +155,7 @@ Public Class MultiPassWordTests
     End Function
 
     Private Shared Function Find(f As Form, text As String) As TreeNode
-        Return Nodes(Tree(f).Nodes).FirstOrDefault(Function(n) n.Text = text)
+        Return Nodes(Tree(f).Nodes).FirstOrDefault(Function(n) n.Text = text AndAlso Not n.FullPath.Contains(ByIcon(f, "Option").FullPath))
     End Function
 
     ''' <summary>Selects the node with this text, as a click in the tree does.</summary>
@@ -205,6 +238,36 @@ Public Class MultiPassWordTests
             Tree(f).SelectedNode = ByIcon(f, "Main")
             Answering(Sub() Click(f, "ToolDataViewSearch"), Modal.Enter("Mailbox"))
             Assert.Equal("Mailbox", Tree(f).SelectedNode.Text)
+            NoErrors()
+            ' an entry with a custom field, a note and a picture
+            [Select](f, "Travel")
+            Click(f, "ToolMPWinit")
+            Answering(Sub() Click(f, "ToolMPWdataCustomAdd"), Texts("Pin", "1234"))
+            Answering(Sub() Click(f, "ToolMPWimageFile"), FileName(Picture(folder)))
+            Answering(Sub() Click(f, "ToolMPWnew"), Entry("Card", "jdoe", "c4rd", "blue card"))
+            NoErrors()
+            Dim card = Find(f, "Card")
+            Assert.Equal({"Login", "Key", "FolderCustom", "Note", "Photo"}, card.Nodes.Cast(Of TreeNode)().Select(Function(n) n.ImageKey).ToArray())
+            Assert.Equal("Pin:1234", card.Nodes(2).Nodes(0).Text)
+            ' options changed, found again after reopening
+            Tree(f).SelectedNode = ByIcon(f, "Option")
+            Ctl(Of CheckBox)(f, "CheckBoxDatabaseAutosave").Checked = True
+            Ctl(Of TrackBar)(f, "OptionNumberAutoBackup").Value = 5
+            Click(f, "ButtonOkOption")
+            ' a second database, merged into the first
+            Dim second = Path.Combine(folder, "Second.pwd")
+            Click(f, "FileMenuItemClose")
+            NewDatabase(f, second, "master2")
+            [Select](f, "Bank")
+            Click(f, "ToolMPWinit")
+            Answering(Sub() Click(f, "ToolMPWnew"), Entry("Broker", "jd3", "x3"))
+            Click(f, "FileMenuItemSave")
+            Click(f, "FileMenuItemClose")
+            Answering(Sub() Click(f, "FileMenuItemOpen"), FileName(theFile), Modal.Enter("master1"))
+            Assert.True(Ctl(Of CheckBox)(f, "CheckBoxDatabaseAutosave").Checked)
+            Assert.Equal(5, Ctl(Of TrackBar)(f, "OptionNumberAutoBackup").Value)
+            Answering(Sub() Click(f, "FileMenuItemMerge"), Merge("DatabaseMergeOptionMergeEmpty"), FileName(second), Modal.Enter("master2"))
+            Assert.Equal("Bank", Find(f, "Broker").Parent.Text)
             NoErrors()
         Finally
             f.Dispose()
