@@ -80,9 +80,14 @@ Public Class MultiPassWordTests
     End Function
 
     ''' <summary>Fills the entry dialog (PasswordEdit) and presses OK.</summary>
-    Private Shared Function Entry(title As String, login As String, password As String, Optional note As String = "") As Func(Of Form, Boolean)
+    Private Shared Function Entry(title As String, login As String, password As String, Optional note As String = "", Optional web As String = "", Optional expiry As Date = Nothing) As Func(Of Form, Boolean)
         Return Function(f)
                    If f.Name <> "PasswordEdit" Then Return False
+                   Ctl(Of TextBox)(f, "TextPasswordWeb").Text = web
+                   If expiry <> Nothing Then
+                       Ctl(Of CheckBox)(f, "CheckPasswordDate").Checked = True
+                       Ctl(Of DateTimePicker)(f, "TextPasswordDate").Value = expiry
+                   End If
                    Ctl(Of TextBox)(f, "TextPasswordTitle").Text = title
                    Ctl(Of TextBox)(f, "TextPasswordLogin").Text = login
                    Ctl(Of TextBox)(f, "TextPasswordPassword").Text = password
@@ -112,6 +117,18 @@ Public Class MultiPassWordTests
             Answering(Sub() Click(f, "FileMenuItemNew"), FileName(theFile), Modal.Enter(thePassword), Modal.Enter(thePassword), Modal.Enter())
         End If
     End Sub
+
+    ''' <summary>Clicks a day in the date dialog's calendar and presses OK.</summary>
+    Private Shared Function Day(theDay As Date) As Func(Of Form, Boolean)
+        Return Function(f)
+                   Dim calendar = Modal.Controls(f).OfType(Of MonthCalendar)().FirstOrDefault()
+                   If calendar Is Nothing Then Return False
+                   calendar.SetDate(theDay)
+                   GetType(MonthCalendar).GetMethod("OnDateSelected", Any).Invoke(calendar, {New DateRangeEventArgs(theDay, theDay)})
+                   f.AcceptButton.PerformClick()
+                   Return True
+               End Function
+    End Function
 
     ''' <summary>Fills the two text boxes of a double entry dialog and presses OK.</summary>
     Private Shared Function Texts(first As String, second As String) As Func(Of Form, Boolean)
@@ -180,6 +197,91 @@ Public Class MultiPassWordTests
             NewDatabase(f, theFile, "")
             Dim root = Tree(f).Nodes(0)
             Assert.Equal({"Info", "Stat", "Option", "Trash", "Main"}, root.Nodes.Cast(Of TreeNode)().Select(Function(n) n.ImageKey).ToArray())
+            NoErrors()
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>Adds an entry to a category, as the user does: select it, clear the fields, New, fill the dialog.</summary>
+    Private Shared Sub AddEntry(f As Form, category As String, answer As Func(Of Form, Boolean))
+        [Select](f, category)
+        Click(f, "ToolMPWinit")
+        Answering(Sub() Click(f, "ToolMPWnew"), answer)
+    End Sub
+
+    ''' <summary>MP19: each merge option, for an entry present in both databases.</summary>
+    <Theory>
+    <InlineData("DatabaseMergeOptionReplace", "other")>
+    <InlineData("DatabaseMergeOptionMergeEmpty", "jdoe")>
+    <InlineData("DatabaseMergeOptionErase", "other")>
+    Public Sub MP19_EachMergeOption(theOption As String, login As String)
+        Dim f = StartForm()
+        Try
+            Dim folder = NewFolder()
+            Dim source = Path.Combine(folder, "Source.pwd")
+            NewDatabase(f, source, "")
+            AddEntry(f, "Bank", Entry("Account", "other", "s1", web:="https://bank.example"))
+            AddEntry(f, "Bank", Entry("Loan", "l1", "s2"))
+            Click(f, "FileMenuItemSave")
+            Click(f, "FileMenuItemClose")
+            NewDatabase(f, Path.Combine(folder, "Target.pwd"), "")
+            AddEntry(f, "Bank", Entry("Account", "jdoe", "t1"))
+            Answering(Sub() Click(f, "FileMenuItemMerge"), Merge(theOption), FileName(source))
+            Dim account = Find(f, "Account")
+            Assert.Equal(1, account.Parent.Nodes.Cast(Of TreeNode)().Count(Function(n) n.Text = "Account"))
+            Assert.Equal(login, account.Nodes.Cast(Of TreeNode)().First(Function(n) n.ImageKey = "Login").Text)
+            Assert.Contains(account.Nodes.Cast(Of TreeNode)(), Function(n) n.ImageKey = "Web" AndAlso n.Text = "https://bank.example")
+            Assert.Equal("Bank", Find(f, "Loan").Parent.Text)
+            NoErrors()
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>MP17: the date search keeps entries expiring on the chosen day (today) and after; the expired search finds the one expiring today.</summary>
+    <Fact>
+    Public Sub MP17_SearchDatesAtTheirBoundaries()
+        Dim f = StartForm()
+        Try
+            NewDatabase(f, Path.Combine(NewFolder(), "Dates.pwd"), "")
+            AddEntry(f, "Bank", Entry("Today", "a", "p", expiry:=Date.Today))
+            AddEntry(f, "Internet", Entry("Yesterday", "b", "p", expiry:=Date.Today.AddDays(-1)))
+            Tree(f).SelectedNode = ByIcon(f, "Main")
+            Answering(Sub() Click(f, "ToolDataViewEndDate"), Day(Date.Today), Modal.Enter())
+            Assert.Equal("Today", Tree(f).SelectedNode.Text)
+            Tree(f).SelectedNode = ByIcon(f, "Main")
+            Answering(Sub() Click(f, "ToolDataViewEndDateList"))
+            Assert.Equal("Today", Tree(f).SelectedNode.Text)
+            NoErrors()
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>MP3: opening a database makes the rotating backups (kept to the chosen count) and the month's copy, in the backup folder of its options.</summary>
+    <Fact>
+    Public Sub MP3_OpeningMakesTheBackups()
+        Dim f = StartForm()
+        Try
+            Dim folder = NewFolder()
+            Dim backups = Path.Combine(folder, "Backup")
+            Directory.CreateDirectory(backups)
+            Dim theFile = Path.Combine(folder, "Kept.pwd")
+            NewDatabase(f, theFile, "")
+            Tree(f).SelectedNode = ByIcon(f, "Option")
+            Ctl(Of CheckBox)(f, "CheckBoxDatabaseAutoBackup").Checked = True
+            Ctl(Of CheckBox)(f, "CheckBoxDatabaseAutoBackupMonth").Checked = True
+            Ctl(Of TrackBar)(f, "OptionNumberAutoBackup").Value = 2
+            Ctl(Of TextBox)(f, "DatabaseBackupFolderText").Text = backups
+            Click(f, "ButtonOkOption")
+            For i = 1 To 3
+                Click(f, "FileMenuItemClose")
+                Answering(Sub() Click(f, "FileMenuItemOpen"), FileName(theFile))
+                Assert.NotEqual(0, Tree(f).Nodes.Count)
+            Next
+            Dim made = Directory.GetFiles(backups).Select(Function(x) Path.GetFileName(x)).OrderBy(Function(x) x).ToArray()
+            Assert.Equal({"1_Kept_bak.pwd", "2_Kept_bak.pwd", "Kept_bak_" & Now.ToString("MM") & ".pwd"}, made)
             NoErrors()
         Finally
             f.Dispose()

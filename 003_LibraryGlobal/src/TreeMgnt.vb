@@ -85,7 +85,7 @@ End_Sub:
         Exact = StringCompare
         StringCompareEgal = StringCompare
         DateCompareEgal = DateCompare
-        GreaterOrEqual = DateCompareMore
+        GreaterOrEqual = 100               'Compare date value more than or equal
     End Enum
 
 #Region "Drag'n Drop"
@@ -492,6 +492,9 @@ End_Function:
                         Case CompareType.DateCompareMore
                             If IsDate(tempNode.Text) And IsDate(theLabel) AndAlso CDate(tempNode.Text) > CDate(theLabel) Then bIsOk = True
 
+                        Case CompareType.GreaterOrEqual
+                            If IsDate(tempNode.Text) And IsDate(theLabel) AndAlso CDate(tempNode.Text) >= CDate(theLabel) Then bIsOk = True
+
                     End Select
 
                     '## Add it to collection
@@ -591,6 +594,12 @@ End_Function:
 
                     Case CompareType.DateCompareMore
                         If IsDate(tempNode.Text) And IsDate(theLabel) AndAlso CDate(tempNode.Text) > CDate(theLabel) Then
+                            theResult = CType(tempNode, TreeNode)
+                            Exit For
+                        End If
+
+                    Case CompareType.GreaterOrEqual
+                        If IsDate(tempNode.Text) And IsDate(theLabel) AndAlso CDate(tempNode.Text) >= CDate(theLabel) Then
                             theResult = CType(tempNode, TreeNode)
                             Exit For
                         End If
