@@ -288,6 +288,89 @@ Public Class MultiPassWordTests
         End Try
     End Sub
 
+    ''' <summary>MP6, MP7, MP13: an entry added through its dialog keeps its password; shown again, it is copied to the clipboard.</summary>
+    <Fact>
+    Public Sub MP6_EntryKeepsItsPasswordAndCopiesIt()
+        Dim f = StartForm()
+        Try
+            NewDatabase(f, Path.Combine(NewFolder(), "Entry.pwd"), "")
+            AddEntry(f, "Bank", Entry("Account", "jdoe", "pa55word"))
+            [Select](f, "Bank")
+            Click(f, "ToolMPWinit")
+            [Select](f, "Account")
+            Dim list = Ctl(Of ListView)(f, "ListMPWdata")
+            Assert.Equal("jdoe", list.Items(1).Text)
+            list.Items(2).Selected = True
+            Click(f, "ToolMPWdataCopy")
+            Assert.Equal("pa55word", Clipboard.GetText())
+            NoErrors()
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>MP5: a new master password in the properties is the key the file is saved under; the old one is then refused.</summary>
+    <Fact>
+    Public Sub MP5_NewMasterPasswordReplacesTheOld()
+        Dim f = StartForm()
+        Try
+            Dim theFile = Path.Combine(NewFolder(), "Key.pwd")
+            NewDatabase(f, theFile, "old1")
+            Click(f, "FileMenuItemProperties")
+            Ctl(Of TextBox)(f, "TextPropertyPassword").Text = "new2"
+            Ctl(Of TextBox)(f, "TextPropertyConfirm").Text = "new2"
+            Assert.NotNull(Ctl(Of PictureBox)(f, "PicturePasswordStrength").Image)
+            Answering(Sub() Click(f, "ButtonOkProperty"), Modal.Enter())
+            Click(f, "FileMenuItemClose")
+            Answering(Sub() Click(f, "FileMenuItemOpen"), FileName(theFile), Modal.Enter("old1"), Modal.Enter())
+            Assert.Equal(0, Tree(f).Nodes.Count)
+            Answering(Sub() Click(f, "FileMenuItemOpen"), FileName(theFile), Modal.Enter("new2"))
+            Assert.NotEqual(0, Tree(f).Nodes.Count)
+            NoErrors()
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>MP15: a category renamed, then deleted (it is empty), then all deleted.</summary>
+    <Fact>
+    Public Sub MP15_CategoriesRenamedAndDeleted()
+        Dim f = StartForm()
+        Try
+            NewDatabase(f, Path.Combine(NewFolder(), "Cat.pwd"), "")
+            [Select](f, "Bank")
+            Answering(Sub() Click(f, "ToolDataViewCategoryChange"), Modal.Enter("Money"))
+            Assert.Null(Find(f, "Bank"))
+            [Select](f, "Money")
+            Answering(Sub() Click(f, "ToolDataViewCategoryDelete"), Modal.Click("Oui", "Yes", "OK", "Valider"))
+            Assert.Equal("Trash", Find(f, "Money").Parent.ImageKey)
+            Tree(f).SelectedNode = ByIcon(f, "Main")
+            Answering(Sub() Click(f, "ToolDataViewAllCategoryDelete"), Modal.Click("Oui", "Yes", "OK", "Valider"))
+            Assert.Equal(0, ByIcon(f, "Main").Nodes.Count)
+            NoErrors()
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>MP21: the statistics count the entries.</summary>
+    <Fact>
+    Public Sub MP21_StatisticsCountTheEntries()
+        Dim f = StartForm()
+        Try
+            NewDatabase(f, Path.Combine(NewFolder(), "Stat.pwd"), "")
+            AddEntry(f, "Bank", Entry("One", "a", "p"))
+            AddEntry(f, "Bank", Entry("Two", "b", "p"))
+            Tree(f).SelectedNode = ByIcon(f, "Stat")
+            Application.DoEvents()
+            Dim stats = Ctl(Of ListView)(f, "ListViewStatistic")
+            Assert.Equal("2", stats.Items.Cast(Of ListViewItem)().First(Function(i) i.ImageKey = "Key").SubItems(1).Text)
+            NoErrors()
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
     ''' <summary>The whole user path of the issue, run once to find where it breaks.</summary>
     <Fact>
     Public Sub Scenario()

@@ -648,6 +648,7 @@ Partial Public Class MultiPassWordForm
                             ListMPWdata.Items(0).Text = editDialog.TextPasswordTitle.Text.Trim()
                             ListMPWdata.Items(1).Text = editDialog.TextPasswordLogin.Text.Trim()
                             ListMPWdata.Items(2).Text = editDialog.TextPasswordPassword.Text.Trim()
+                            ListMPWdata.Items(2).SubItems(0).Tag = ListMPWdata.Items(2).Text & "]|[" & ListMPWdata.Items(2).Text.GetHashCode.ToString
 
                             ' The date row is emptied unless the date checkbox was ticked, so
                             ' unticking it removes the date.
