@@ -371,6 +371,73 @@ Public Class MultiPassWordTests
         End Try
     End Sub
 
+    ''' <summary>MP8, MP12: a generated password, accepted in its dialog, changes the stored entry.</summary>
+    <Fact>
+    Public Sub MP12_GeneratedPasswordChangesTheEntry()
+        Dim f = StartForm()
+        Try
+            NewDatabase(f, Path.Combine(NewFolder(), "Gen.pwd"), "")
+            AddEntry(f, "Bank", Entry("Account", "jdoe", "old"))
+            [Select](f, "Account")
+            Dim list = Ctl(Of ListView)(f, "ListMPWdata")
+            list.Items(2).Selected = True
+            Answering(Sub() Click(f, "ToolMPWdataGenerate"), Modal.Enter())
+            Click(f, "ToolMPWchange")
+            Dim stored = Split(Find(f, "Account").Nodes.Cast(Of TreeNode)().First(Function(n) n.ImageKey = "Key").Tag.ToString(), "]|[")(0)
+            Assert.NotEqual("old", stored)
+            Assert.True(stored.Length >= 6, stored)
+            NoErrors()
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>MP9: an entry duplicated beside itself.</summary>
+    <Fact>
+    Public Sub MP9_DuplicateEntry()
+        Dim f = StartForm()
+        Try
+            NewDatabase(f, Path.Combine(NewFolder(), "Dup.pwd"), "")
+            AddEntry(f, "Bank", Entry("Account", "jdoe", "pw"))
+            [Select](f, "Account")
+            Click(f, "ToolMPWduplicate")
+            Dim copy = Find(f, "Account DOUBLE")
+            Assert.Equal("Bank", copy.Parent.Text)
+            Assert.Equal("jdoe", copy.Nodes(0).Text)
+            NoErrors()
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>MP14: an entry's link is handed to the browser program chosen in the settings.</summary>
+    <Fact>
+    Public Sub MP14_LinkGoesToTheBrowserProgram()
+        Dim f = StartForm()
+        Try
+            Dim folder = NewFolder()
+            Dim program = Path.Combine(folder, "browser.sh")
+            Dim received = Path.Combine(folder, "received.txt")
+            File.WriteAllText(program, "#!/bin/sh" & vbLf & "echo ""$1"" > " & received & vbLf)
+            Process.Start("chmod", "+x " & program).WaitForExit()
+            NewDatabase(f, Path.Combine(folder, "Link.pwd"), "")
+            AddEntry(f, "Bank", Entry("Site", "jdoe", "pw", web:="https://bank.example/login"))
+            [Select](f, "Site")
+            Ctl(Of ToolStripMenuItem)(f, "ButtonStatusBrowser").Checked = False
+            Ctl(Of ToolStripMenuItem)(f, "ButtonStatusBrowser").Tag = program
+            Ctl(Of ListView)(f, "ListMPWdata").Items(4).Selected = True
+            Click(f, "ToolMPWdataOpen")
+            Dim waited = 0
+            While Not File.Exists(received) AndAlso waited < 50
+                Threading.Thread.Sleep(100) : waited += 1
+            End While
+            Assert.Equal("https://bank.example/login", File.ReadAllText(received).Trim())
+            NoErrors()
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
     ''' <summary>The whole user path of the issue, run once to find where it breaks.</summary>
     <Fact>
     Public Sub Scenario()

@@ -160,11 +160,11 @@ Public Class DialogEnter
     ' on loading dialog
     Private Sub DialogEnter_Load(sender As Object, e As EventArgs) Handles Me.Load
 
-        ' This is only the starting state. The Activated handler recomputes it from the current
-        ' text.
+        ' The state is computed from the text given before showing, as the Activated handler
+        ' does; Mono without a window manager raises no Activated.
         Try
             ' enable or disable Ok button
-            OK_Button.Enabled = acceptEmptyValue
+            TextIsChanged()
 
         Catch ex As Exception
 
