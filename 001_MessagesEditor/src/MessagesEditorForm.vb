@@ -589,10 +589,10 @@ Ending:
             If currentLanguageDB IsNot Nothing Then
 
                 Dim aCountry As String = DialogText(GetMessage(6), GetMessage(7), currentLanguage.currentCountry)
-                ' A blank answer keeps the database's default country; any other answer is stored
-                ' in title case.
+                ' A blank answer keeps the database's default country; any other answer is added
+                ' in title case and made current.
                 If Len(Trim(aCountry)) > 0 Then
-                    currentLanguageDB.SetCountryUsing(TitleCase(aCountry))
+                    If currentLanguageDB.CheckCountry(TitleCase(aCountry), True) Then currentLanguageDB.SetCountryUsing(TitleCase(aCountry))
                 Else
                     logIt("Language checking cancelled, country field is empty. Default is used.")
                 End If
