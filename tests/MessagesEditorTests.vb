@@ -79,6 +79,115 @@ Public Class MessagesEditorTests
                End Function
     End Function
 
+    ''' <summary>A database with a second language, one screen and one class, written by the library.</summary>
+    Private Shared Function MakeDatabase(theFile As String) As String
+        Dim db As New LanguageMgnt.Language(theFile, , False, , Path.GetDirectoryName(theFile))
+        Assert.True(db.CheckCountry("Deutsch", True))
+        Assert.True(db.SetFormMessage("ScreenA", 1, "Hallo", "Deutsch", True))
+        Assert.True(db.SetClassMessage("ClassB", 2, "Welt", "Deutsch", True))
+        Assert.True(db.WriteToFile(theFile, False, True))
+        db.Dispose()
+        Return theFile
+    End Function
+
+    ''' <summary>Opens a database through File > Open and closes the editor that follows.</summary>
+    Private Shared Sub OpenThroughMenu(f As Form, theFile As String)
+        Answering(Sub() Part(Of ToolStripMenuItem)(f, "MenuDatabaseOpen").PerformClick(), FileName(theFile), Modal.Click("Fermer", "Close"))
+        Assert.Equal(theFile, Part(Of TextBox)(f, "DatabaseFileText").Text)
+    End Sub
+
+    <Fact>
+    Public Sub DatabaseWithTwoLanguagesScreensAndClassesIsReadBack()
+        Dim theFile = MakeDatabase(Path.Combine(NewFolder(), "Two.xml"))
+        Dim back As New LanguageMgnt.Language(theFile, , False, , Path.GetDirectoryName(theFile))
+        Assert.True(back.CheckCountry("Deutsch"))
+        Assert.True(back.CheckCountry("English"))
+        Assert.Equal("Hallo", back.GetFormMessage("ScreenA", 1, "Deutsch"))
+        Assert.Equal("Welt", back.GetClassMessage("ClassB", 2, "Deutsch"))
+        back.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub ME03_OpenShowsTheDatabaseBoard()
+        Dim theFile = MakeDatabase(Path.Combine(NewFolder(), "Open.xml"))
+        Dim f = StartForm()
+        Try
+            OpenThroughMenu(f, theFile)
+            Dim db As New LanguageMgnt.Language(theFile, , False, , Path.GetDirectoryName(theFile))
+            Assert.Equal(db.CountryAllLabelCount.ToString, Part(Of Label)(f, "LabelCountMsg").Text)
+            Assert.True(CBool(Invoke(f, "DisplayDatabaseBoard")))
+            Assert.True(Part(Of ToolStripMenuItem)(f, "MenuDatabaseClose").Enabled)
+        Finally
+            Finish(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ME04_RecentFileReopensAndAMissingOneIsDropped()
+        Dim kept = MakeDatabase(Path.Combine(NewFolder(), "Kept.xml"))
+        Dim gone = MakeDatabase(Path.Combine(NewFolder(), "Gone.xml"))
+        Dim f = StartForm()
+        Try
+            OpenThroughMenu(f, gone)
+            Part(Of ToolStripMenuItem)(f, "MenuDatabaseClose").PerformClick()
+            OpenThroughMenu(f, kept)
+            Part(Of ToolStripMenuItem)(f, "MenuDatabaseClose").PerformClick()
+            Answering(Sub() Part(Of ToolStripMenuItem)(f, "FileMenuRecentFile1").PerformClick(), Modal.Click("Fermer", "Close"))
+            Assert.Equal(kept, Part(Of TextBox)(f, "DatabaseFileText").Text)
+
+            Part(Of ToolStripMenuItem)(f, "MenuDatabaseClose").PerformClick()
+            File.Delete(gone)
+            Answering(Sub() Part(Of ToolStripMenuItem)(f, "FileMenuRecentFile2").PerformClick(), Modal.Click())
+            Assert.Equal("", Part(Of TextBox)(f, "DatabaseFileText").Text)
+            Assert.DoesNotContain("Gone.xml", File.ReadAllText(PreferencesMgnt.theAppPrefs.theXmlFile))
+            Assert.Contains("Kept.xml", File.ReadAllText(PreferencesMgnt.theAppPrefs.theXmlFile))
+        Finally
+            Finish(f)
+        End Try
+    End Sub
+
+    ''' <summary>In the database editor: types the text into the generic messages grid, then closes without recording.</summary>
+    Private Shared Function EditAndClose(theText As String) As Func(Of Form, Boolean)
+        Return Function(f)
+                   Dim grid = Part(Of DataGridView)(f, "DataGridApplication")
+                   grid.Rows(0).Cells(grid.ColumnCount - 1).Value = theText
+                   Dim close = Part(Of Button)(f, "ButtonCancel")
+                   f.BeginInvoke(New Action(AddressOf close.PerformClick))
+                   Return True
+               End Function
+    End Function
+
+    <Fact>
+    Public Sub ME05_EditorOkWritesTheEditAndCancelReloads()
+        Dim theFile = MakeDatabase(Path.Combine(NewFolder(), "Edit.xml"))
+        Dim f = StartForm()
+        Try
+            Answering(Sub() Part(Of ToolStripMenuItem)(f, "MenuDatabaseOpen").PerformClick(), FileName(theFile), EditAndRecord("Kept edit"))
+            Assert.Contains("Kept edit", File.ReadAllText(theFile))
+
+            Answering(Sub() Part(Of ToolStripMenuItem)(f, "MenuDatabaseDisplay").PerformClick(), EditAndClose("Dropped edit"), Modal.Click("No", "Non"))
+            Assert.DoesNotContain("Dropped edit", File.ReadAllText(theFile))
+            Assert.Equal(theFile, Part(Of TextBox)(f, "DatabaseFileText").Text)
+        Finally
+            Finish(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ME06_CloseLeavesNoDatabaseOpen()
+        Dim theFile = MakeDatabase(Path.Combine(NewFolder(), "Close.xml"))
+        Dim f = StartForm()
+        Try
+            OpenThroughMenu(f, theFile)
+            Part(Of ToolStripMenuItem)(f, "MenuDatabaseClose").PerformClick()
+            Assert.Equal("", Part(Of TextBox)(f, "DatabaseFileText").Text)
+            Assert.True(Part(Of ToolStripMenuItem)(f, "MenuDatabaseOpen").Enabled)
+            Assert.False(Part(Of ToolStripMenuItem)(f, "MenuDatabaseClose").Enabled)
+        Finally
+            Finish(f)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub ME01_StartOpensTheMainWindowWithItsLabels()
         Dim f = StartForm()

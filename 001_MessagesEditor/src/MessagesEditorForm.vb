@@ -964,12 +964,12 @@ Ending:
 
         Dim retour As Boolean = False
         Try
-            ' A missing file is reported and removed from the recent list, so the menu stops
-            ' offering it.
+            ' A missing file is reported and its slot (1 to 5) removed from the recent list, so
+            ' the menu stops offering it; a missing file can not be found by its name.
             If Not IO.File.Exists(GetRecentFile(theRecentFile, , getRecentPos - 1)) Then
                 logIt("Unable to open non existing file: " + theRecentFile)
                 DialogMessage(GetFormMessage(theFormName, 36) & vbCrLf & vbCrLf & GetRecentFile(theRecentFile, False, getRecentPos - 1))
-                RemoveRecentFile(theRecentFile, Me, getRecentPos - 1)
+                RemoveRecentFile(getRecentPos, Me)
             Else
                 retour = True
             End If
@@ -989,7 +989,7 @@ Ending:
         Try
 
             ' un des fichiers récents de la liste : ouverture si existe, destructions si inexistant 
-            If CheckExistRecentDatabase(theRecentFile.Substring(3), getRecentPos - 1) Then
+            If CheckExistRecentDatabase(theRecentFile.Substring(3), getRecentPos) Then
 
                 ' The current database is closed first. If the close fails, the current database
                 ' stays open and nothing else is attempted.
