@@ -31,6 +31,12 @@ Public Class MessagesEditorTests
 
     ''' <summary>The main window as the program starts it: constructor, then shown (Load).</summary>
     Private Shared Function StartForm() As MessagesEditor.MessagesEditorForm
+        ' The data folder is the runner's folder (the exe's folder), whatever another test stored.
+        Dim dataDir = FileSystemLib.CheckPath(Application.StartupPath)
+        PreferencesMgnt.ChangePrefsDirectory(dataDir)
+        PreferencesMgnt.SetPreferences("DefaultMainDirectory", dataDir)
+        PreferencesMgnt.SetPreferences("ButtonStatusMyDocuments", False)
+        PreferencesMgnt.SavPreferences(True)
         Dim f As New MessagesEditor.MessagesEditorForm()
         f.Show()
         Application.DoEvents()
@@ -55,11 +61,7 @@ Public Class MessagesEditorTests
 
     ''' <summary>Runs an action while Modal answers the dialogs it opens, and checks every answer acted.</summary>
     Private Shared Sub Answering(action As Action, ParamArray answers As Func(Of Form, Boolean)())
-        Dim traced = answers.Select(Function(a) New Func(Of Form, Boolean)(Function(x)
-                                                                               Console.WriteLine("DIALOG " & x.GetType().FullName & " [" & x.Text & "]")
-                                                                               Return a(x)
-                                                                           End Function)).ToArray()
-        Using m As New Modal(traced)
+        Using m As New Modal(answers)
             action()
             Assert.True(m.Done, "a dialog was not answered")
         End Using
@@ -70,7 +72,6 @@ Public Class MessagesEditorTests
         Return Function(f)
                    Dim grid = Part(Of DataGridView)(f, "DataGridApplication")
                    Dim cell = grid.Rows(0).Cells(grid.ColumnCount - 1)
-                   Console.WriteLine("EDIT " & grid.ColumnCount & " cols, row 0 was [" & String.Join("|", grid.Rows(0).Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value))) & "]")
                    cell.Value = theText
                    Part(Of ToolStripButton)(f, "ButtonApplyApplicationChange").PerformClick()
                    Dim record = Part(Of Button)(f, "ButtonRecord")
@@ -187,6 +188,248 @@ Public Class MessagesEditorTests
             Finish(f)
         End Try
     End Sub
+
+    ''' <summary>Answers a dialog of the given type: runs the step on it, the dialogs the step opens being answered by the inner answers.</summary>
+    Private Shared Function Within(typeName As String, theStep As Action(Of Form), ParamArray inner As Func(Of Form, Boolean)()) As Func(Of Form, Boolean)
+        Return Function(f)
+                   If f.GetType().Name <> typeName Then Return False
+                   Using m As New Modal(inner)
+                       theStep(f)
+                   End Using
+                   Return True
+               End Function
+    End Function
+
+    <Fact>
+    Public Sub ME07_QuitSavesTheWindowPlaceWhichTheNextStartRestores()
+        Dim f = StartForm()
+        f.SetBounds(123, 134, 777, 444)
+        Application.DoEvents()
+        Part(Of ToolStripMenuItem)(f, "MenuDatabaseExit").PerformClick()
+        Assert.True(f.IsDisposed)
+        Dim g = StartForm()
+        Try
+            Assert.Equal(New Drawing.Rectangle(123, 134, 777, 444), g.Bounds)
+        Finally
+            Finish(g)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ME08_ToolbarAndStatusBarAreShownOrHidden()
+        Dim f = StartForm()
+        Try
+            Dim toolBar = Part(Of ToolStrip)(f, "MainToolBar")
+            Dim statusBar = Part(Of StatusStrip)(f, "StatusMain")
+            Dim wasShown = toolBar.Visible
+            Part(Of ToolStripMenuItem)(f, "MenuDisplayToolBar").PerformClick()
+            Part(Of ToolStripMenuItem)(f, "MenuDisplayStatusBar").PerformClick()
+            Assert.NotEqual(wasShown, toolBar.Visible)
+            Assert.Equal(toolBar.Visible, PreferencesMgnt.GetPreferences("MenuDisplayToolBar", wasShown))
+            Assert.Equal(toolBar.Visible, statusBar.Visible)
+            Part(Of ToolStripMenuItem)(f, "MenuDisplayToolBar").PerformClick()
+            Part(Of ToolStripMenuItem)(f, "MenuDisplayStatusBar").PerformClick()
+            Assert.Equal(wasShown, toolBar.Visible)
+            Assert.Equal(wasShown, statusBar.Visible)
+        Finally
+            Finish(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ME09_InterfaceLanguageSwitchRelabelsTheWindow()
+        Dim f = StartForm()
+        Dim list = Part(Of ToolStripComboBox)(f, "MenuDisplayLanguageList")
+        Try
+            list.SelectedItem = "France"
+            Dim french = LanguageMgnt.GetFormMessage(f.Name, 1)
+            list.SelectedItem = "English"
+            Assert.Equal("English", LanguageMgnt.currentLanguage.currentCountry)
+            Assert.Equal("English", PreferencesMgnt.GetPreferences("Language", ""))
+            Assert.NotEqual(french, LanguageMgnt.GetFormMessage(f.Name, 1))
+            list.SelectedItem = "France"
+            Assert.Equal(french, LanguageMgnt.GetFormMessage(f.Name, 1))
+        Finally
+            list.SelectedItem = "France"
+            Finish(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ME10_ProgramLabelsAreEditedAndWindowLabelsOpenWithCtrlAltL()
+        Dim f = StartForm()
+        Dim labels = LanguageMgnt.currentLanguage.dataFile
+        Dim before = File.ReadAllText(labels)
+        Try
+            Answering(Sub() Part(Of ToolStripMenuItem)(f, "MenuDisplayLanguage").PerformClick(), EditAndRecord("Libellé essayé"), Modal.Click("Yes", "Oui"))
+            Assert.Contains("Libellé essayé", File.ReadAllText(labels))
+
+            Answering(Sub() Invoke(f, "MessagesEditorForm_KeyUp", f, New KeyEventArgs(Keys.L Or Keys.Control Or Keys.Alt)), Modal.Click("Fermer", "Close"))
+        Finally
+            Finish(f)
+            File.WriteAllText(labels, before)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ME13_LicenceDialogRefusesAFileWithoutAValidKey()
+        Dim bad = Path.Combine(NewFolder(), "Bad.lic")
+        Dim keys As New Data.DataSet("Licence")
+        Dim table = keys.Tables.Add("Licence")
+        For Each c In {"Option", "App", "Label1", "Label2", "Key1", "Key2", "Id", "Public"} : table.Columns.Add(c) : Next
+        table.Rows.Add("False", My.Application.Info.Title, "Someone", "Somewhere", "not a key", "not a key", "1", "")
+        Using w As New StreamWriter(bad)
+            Dim x As New Xml.Serialization.XmlSerializer(GetType(Data.DataSet))
+            x.Serialize(w, keys)
+        End Using
+        Dim okEnabled As Boolean = True
+        Dim chosen As String = Nothing
+        Dim f = StartForm()
+        Try
+            Answering(Sub() Part(Of ToolStripMenuItem)(f, "MenuHelpLicence").PerformClick(),
+                      Within("DialogLicence", Sub(d)
+                                                  Part(Of Button)(d, "ButtonOpenLicence").PerformClick()
+                                                  okEnabled = Part(Of Button)(d, "OK_Button").Enabled
+                                                  chosen = Part(Of Label)(d, "LabelLicenceFile").Text
+                                                  Part(Of Button)(d, "Cancel_Button").PerformClick()
+                                              End Sub, FileName(bad), Modal.Click()))
+            Assert.Equal(bad, chosen)
+            Assert.False(okEnabled)
+            Assert.True(LicenceKeyManagement.AdvertizingView)
+            Assert.False(File.Exists(Path.Combine(Part(Of ToolStripStatusLabel)(f, "LabelStatusDir").Text, "Licence.lic")))
+        Finally
+            Finish(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ME14_ME15_SystemInformationAndAboutOpen()
+        Dim f = StartForm()
+        Try
+            Answering(Sub() Part(Of ToolStripMenuItem)(f, "MenuHelpSystemInfo").PerformClick(), Modal.Click())
+            Answering(Sub() Part(Of ToolStripMenuItem)(f, "MenuHelpAbout").PerformClick(), Modal.Click("OK", "Fermer", "Close"))
+        Finally
+            Finish(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ME16_ErrorListAndAlertOpenFromTheStatusBar()
+        Dim f = StartForm()
+        Try
+            ErrorListMgnt.AddError("ME16 test error")
+            Invoke(f, "TimerStatusError_Tick", f, EventArgs.Empty)
+            Dim errorButton = Part(Of ToolStripItem)(f, "ButtonStatusError")
+            Assert.True(errorButton.Enabled)
+            Answering(Sub() errorButton.PerformClick(), Modal.Click("Fermer", "Close", "OK"))
+            Answering(Sub() Invoke(f, "ButtonStatusAlert_Click", f, EventArgs.Empty), Modal.Click())
+        Finally
+            Finish(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ME17_TraceIsSwitchedAndItsWindowOpens()
+        Dim f = StartForm()
+        Dim trace = Part(Of ToolStripItem)(f, "ButtonStatusTraceActivate")
+        Try
+            Dim wasOn = f.logActivity
+            trace.PerformClick()
+            Assert.NotEqual(wasOn, f.logActivity)
+            Assert.Equal(f.logActivity, Part(Of ToolStripItem)(f, "ButtonStatusTraceDisplay").Enabled)
+            Assert.Equal(f.logActivity, PreferencesMgnt.GetPreferences("ButtonStatusTraceActivate", wasOn))
+            If Not f.logActivity Then trace.PerformClick()
+            Answering(Sub() Part(Of ToolStripItem)(f, "ButtonStatusTraceDisplay").PerformClick(), Modal.Click("Fermer", "Close", "OK"))
+        Finally
+            Finish(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ME18_FullStatusTextAndDocumentsFolder()
+        Dim f = StartForm()
+        Dim home = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "MessagesEditor")
+        Dim homeWasThere = Directory.Exists(home)
+        Try
+            Dim status = Part(Of ToolStripStatusLabel)(f, "LabelStatusInfo")
+            status.Text = "ME18 status"
+            Answering(Sub() Invoke(f, "LabelStatusInfo_DoubleClick", f, EventArgs.Empty), Modal.Click())
+
+            Dim dir = Part(Of ToolStripStatusLabel)(f, "LabelStatusDir")
+            Dim first = dir.Text
+            Dim documents = Part(Of ToolStripMenuItem)(f, "ButtonStatusMyDocuments")
+            documents.PerformClick()
+            Assert.True(documents.Checked)
+            Assert.Equal(home & Path.DirectorySeparatorChar, dir.Text)
+            documents.PerformClick()
+            Assert.Equal(first, dir.Text)
+            Assert.True(File.Exists(PreferencesMgnt.theAppPrefs.theXmlFile))
+            Assert.Equal(first, Path.GetDirectoryName(PreferencesMgnt.theAppPrefs.theXmlFile) & Path.DirectorySeparatorChar)
+        Finally
+            Finish(f)
+            If Not homeWasThere AndAlso Directory.Exists(home) Then Directory.Delete(home, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ME19_EditorOpensOnTheChosenDatabaseLanguage()
+        Dim theFile = MakeDatabase(Path.Combine(NewFolder(), "Choose.xml"))
+        Dim f = StartForm()
+        Dim shown As String = Nothing
+        Try
+            OpenThroughMenu(f, theFile)
+            Part(Of ComboBox)(f, "DBListLanguage").SelectedItem = "Deutsch"
+            Answering(Sub() Part(Of ToolStripMenuItem)(f, "MenuDatabaseDisplay").PerformClick(),
+                      Function(d)
+                          shown = CStr(d.GetType().GetProperty("CountryDisplay", Flags).GetValue(d).Text)
+                          Return Modal.Click("Fermer", "Close")(d)
+                      End Function)
+            Assert.Equal("Deutsch", shown)
+        Finally
+            Finish(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SecondInstanceEndsAtOnce()
+        Dim exe = GetType(MessagesEditor.MessagesEditorForm).Assembly.Location
+        Dim lockDir = NewFolder()
+        Dim start = Function()
+                        Dim info As New ProcessStartInfo("mono", """" & exe & """") With {.UseShellExecute = False}
+                        info.EnvironmentVariables("TMPDIR") = lockDir
+                        info.EnvironmentVariables("MONO_IOMAP") = "all"
+                        Return Process.Start(info)
+                    End Function
+        Dim first = start()
+        Try
+            Dim lockFile = Path.Combine(lockDir, "MessagesEditor-" & Environment.UserName & ".lock")
+            Dim deadline = Now.AddSeconds(90)
+            Do While Not IsLocked(lockFile) AndAlso Now < deadline AndAlso Not first.HasExited
+                Threading.Thread.Sleep(250)
+            Loop
+            Assert.True(IsLocked(lockFile), "the first instance did not start")
+            Using second = start()
+                Assert.True(second.WaitForExit(60000), "the second instance still runs")
+            End Using
+            Assert.False(first.HasExited)
+        Finally
+            If Not first.HasExited Then first.Kill()
+            first.Dispose()
+        End Try
+    End Sub
+
+    Private Shared Function IsLocked(lockFile As String) As Boolean
+        If Not File.Exists(lockFile) Then Return False
+        Using s As New FileStream(lockFile, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
+            Try
+                s.Lock(0, 1)
+                s.Unlock(0, 1)
+                Return False
+            Catch ex As IOException
+                Return True
+            End Try
+        End Using
+    End Function
 
     <Fact>
     Public Sub ME01_StartOpensTheMainWindowWithItsLabels()

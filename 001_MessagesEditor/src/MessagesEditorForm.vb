@@ -1587,15 +1587,15 @@ Ending:
                 ' Si sur disque données, alors le principal est le produit de la db source (qui a son dossier)
                 ' Si pas de db source, alors le principal est le produit du dossier contenant l'EXE (pas le rep courant)
                 If Len(defaultDatabase) <= 0 Then
-                    defaultMainDir = IO.Path.GetDirectoryName(Application.ExecutablePath)
+                    defaultMainDir = CheckPath(IO.Path.GetDirectoryName(Application.ExecutablePath))
                 Else
-                    defaultMainDir = IO.Path.GetFileNameWithoutExtension(defaultDatabase)
+                    defaultMainDir = CheckPath(IO.Path.GetFileNameWithoutExtension(defaultDatabase))
                 End If
 
                 ChangeLogDirectory(defaultMainDir)
 
             Else
-                defaultMainDir = CheckPath(Environment.GetFolderPath(Environment.SpecialFolder.Personal)) + My.Application.Info.Title
+                defaultMainDir = CheckPath(CheckPath(Environment.GetFolderPath(Environment.SpecialFolder.Personal)) + My.Application.Info.Title)
                 ' When checked, data goes to the documents folder named after the application
                 ' title, with logs in its Log subfolder.
                 ChangeLogDirectory(CheckPath(defaultMainDir) + "Log")
