@@ -1,9 +1,13 @@
 #!/usr/bin/env bash
-# Builds the two programs, their library and the tests, then runs the tests under Mono and Xvfb.
+# Builds the two programs, their library and the tests, then runs the tests under Mono and Xvfb,
+# with the stand-ins of stubs/ (web site, SMTP, translation) running on 127.0.0.1 meanwhile.
 set -euo pipefail
 cd "$(dirname "$0")"
 dotnet build Build.sln -nologo -v q -clp:ErrorsOnly
 runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
+stubs="website smtp translate"
+for s in $stubs; do bash "stubs/$s/start.sh" >/dev/null; done
+trap 'for s in $stubs; do bash "stubs/$s/stop.sh" >/dev/null 2>&1 || true; done' EXIT
 cd tests/bin/Debug
 status=0
 MONO_IOMAP=all xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" Tests.dll -parallel none -noshadow -xml results.xml || status=$?
