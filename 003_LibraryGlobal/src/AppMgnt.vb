@@ -358,40 +358,30 @@ Public Module AppMgnt
 	Public Function CheckNewVersionProgram(ByVal contentVersionURL As String, Optional ByRef theWebVersion As String = Nothing, Optional ByVal activateLog As Boolean = False) As MsgBoxResult
 		Dim theResult As MsgBoxResult = No
 
-		Dim theHDM As HtmlDataMgnt.HtmlTable = Nothing
+		Dim theWebAccess As WebClient = Nothing
 		Try
 			If Len(contentVersionURL) > 0 Then
 				Dim theContentVersionURLFixed As String = HttpGetPostMgnt.CheckURL(contentVersionURL, False)
-				theHDM = New HtmlDataMgnt.HtmlTable(activateLog)
-				If theHDM Is Nothing = False Then
-					If theHDM.LoadHtmlUrl(theContentVersionURLFixed, HtmlDataMgnt.HtmlDataProcess.VersionData) = False Then
-						ErrorListMgnt.AddError("AppMgnt- unable to load the web page to check the software version.", False, False, True, True, LogEventManagement.TypeOfLog.LogError)
-					Else
-						' Pumps the message loop until the load sets isLoaded or isError. There is
-						' no timeout, so it waits as long as neither flag is set, and other UI
-						' handlers can run meanwhile.
-						Do
-							If theHDM.isLoaded Or theHDM.isError Then Exit Do
-							Application.DoEvents()
-						Loop
-
-						' Content equal to "ERROR" counts as a failed load.
-						If Len(theHDM.theContent) <= 0 Or theHDM.theContent = "ERROR" Or theHDM.isError Then
-							ErrorListMgnt.AddError("AppMgnt- unable to check application version web.|" + theHDM.GetContent(), False, False, True, True, LogEventManagement.TypeOfLog.LogError)
-						Else
-							' theWebVersion is set only when content arrived. On any failure it
-							' keeps the caller's value and the result is No.
-							theWebVersion = theHDM.GetContent
-							theResult = AppMgnt.CheckVersionProgram(theWebVersion)
-
-						End If
-					End If
+				' The page is read with a WebClient, as DialogCheckRelease reads it: a WebBrowser
+				' never completes under Mono, and a site that does not answer ends in an error here
+				' (after the WebClient's own time limit) instead of an endless wait.
+				theWebAccess = New WebClient
+				Dim theContent As String = theWebAccess.DownloadString(theContentVersionURLFixed)
+				' An empty reply or an HTML page (starting with "<!") is not a version.
+				If Len(theContent) <= 0 Or Strings.Left(theContent, 2) = "<!" Then
+					ErrorListMgnt.AddError("AppMgnt- unable to check application version web.|" + theContent, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
+				Else
+					' theWebVersion is set only when content arrived. On any failure it
+					' keeps the caller's value and the result is No.
+					theWebVersion = theContent
+					theResult = AppMgnt.CheckVersionProgram(theWebVersion)
 				End If
 			End If
 		Catch ex As Exception
-			ErrorListMgnt.AddError("AppMgnt- checking software update from web operation failed.|" + ex.Message, True, False, True, True, LogEventManagement.TypeOfLog.LogError)
+			' Listed, not shown: a site that does not answer is no reason to stop the user.
+			ErrorListMgnt.AddError("AppMgnt- checking software update from web operation failed.|" + ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
 		Finally
-			theHDM = Nothing
+			If theWebAccess IsNot Nothing Then theWebAccess.Dispose()
 		End Try
 
 		Return theResult
