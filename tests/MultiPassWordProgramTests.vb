@@ -236,4 +236,34 @@ Public Class MultiPassWordProgramTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub MP18_CategoryExportShowsTheGridAndWritesCsv()
+        Dim f = StartForm()
+        Try
+            Dim folder = NewFolder()
+            Dim csv = Path.Combine(folder, "Out.csv")
+            Tree(f).SelectedNode = Child(DatabaseWithEntries(f, folder), "Bank")
+            Dim shown As New List(Of String)
+            ' The grid dialog: its rows are read, then its own Export button writes the CSV file and it is closed.
+            Dim grid = Function(g As Form)
+                           If g.GetType().Name <> "GridViewDialog" Then Return False
+                           Dim view = Ctl(Of DataGridView)(g, "DataGVlist")
+                           shown.AddRange(view.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) r.Cells("Title").Value.ToString()))
+                           g.BeginInvoke(Sub()
+                                             Click(g, "ToolDataGVlistExport")
+                                             g.Close()
+                                         End Sub)
+                           Return True
+                       End Function
+            Answering(Sub() Click(f, "ToolDataViewCategoryExport"), grid, Modal.Click("Yes", "Oui"), FileName(csv))
+            Assert.Equal({"Account", "Visa"}, shown.OrderBy(Function(x) x).ToArray())
+            Dim lines = File.ReadAllLines(csv)
+            Assert.Contains(lines, Function(l) l.Contains(";Bank;Account;jane;pa55;"))
+            Assert.Contains(lines, Function(l) l.Contains(";Cards;Visa;john;s3cret;"))
+            Assert.Equal("", Errors())
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
 End Class
