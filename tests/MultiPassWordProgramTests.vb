@@ -266,4 +266,42 @@ Public Class MultiPassWordProgramTests
         End Try
     End Sub
 
+    ''' <summary>Pumps the messages until the condition holds or the seconds have passed.</summary>
+    Private Shared Function WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 10) As Boolean
+        Dim limit = Now.AddSeconds(seconds)
+        While Not condition() AndAlso Now < limit
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+        Return condition()
+    End Function
+
+    ' ---- MP23 ------------------------------------------------------------------------------------
+
+    <Fact>
+    Public Sub MP23_AutoCloseTimerClosesTheDatabaseAfterTheSetTime()
+        Dim f = StartForm()
+        Try
+            NewDatabase(f, Path.Combine(NewFolder(), "Timer.pwd"))
+            Tree(f).SelectedNode = Tree(f).Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.ImageKey = "Option")
+            Ctl(Of CheckBox)(f, "CheckBoxDatabaseAutoClose").Checked = True
+            Ctl(Of TrackBar)(f, "OptionDurationAutoClose").Value = 3
+            Click(f, "ButtonOkOption")
+            If Ctl(Of ToolStripItem)(f, "ButtonStatusAlert").Enabled Then Click(f, "FileMenuItemSave")
+
+            ' The window loses the focus: the timer starts, one tick a minute (made short here).
+            Dim timer = Ctl(Of Timer)(f, "TimerPWD")
+            [Call](f, "MultiPassWordForm_Deactivate", f, EventArgs.Empty)
+            Assert.True(timer.Enabled)
+            timer.Interval = 100
+            Dim started = Now
+            Assert.True(WaitFor(Function() Tree(f).Nodes.Count = 0))
+            Assert.True((Now - started).TotalMilliseconds >= 150, "closed before the set number of ticks")
+            Assert.False(timer.Enabled)
+            Assert.Equal("", Errors())
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
 End Class
