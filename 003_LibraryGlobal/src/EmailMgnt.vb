@@ -164,7 +164,7 @@ Public Module EmailMgnt
                         "@" &
                         "[a-zA-ZA-Z0-9.-]+" &
                         "\." &
-                        "[a-zA-ZA-Z]{2,4}$", RegexOptions.None) >= 0 Then
+                        "[a-zA-ZA-Z]{2,9}$", RegexOptions.None) >= 0 Then
                 IsEmail = True
             End If
 
