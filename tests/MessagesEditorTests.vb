@@ -271,17 +271,36 @@ Public Class MessagesEditorTests
         End Try
     End Sub
 
-    <Fact>
-    Public Sub ME13_LicenceDialogRefusesAFileWithoutAValidKey()
-        Dim bad = Path.Combine(NewFolder(), "Bad.lic")
-        Dim keys As New Data.DataSet("Licence")
+    ''' <summary>A licence file in the program's own format whose keys are no keys.</summary>
+    Private Shared Sub WriteBadLicence(bad As String)
+        Dim keys As New Data.DataSet("MessagesEditor")
         Dim table = keys.Tables.Add("Licence")
         For Each c In {"Option", "App", "Label1", "Label2", "Key1", "Key2", "Id", "Public"} : table.Columns.Add(c) : Next
-        table.Rows.Add("False", My.Application.Info.Title, "Someone", "Somewhere", "not a key", "not a key", "1", "")
+        table.Rows.Add("False", "MessagesEditor", "Someone", "Somewhere", "not a key", "not a key", "1", "")
         Using w As New StreamWriter(bad)
             Dim x As New Xml.Serialization.XmlSerializer(GetType(Data.DataSet))
             x.Serialize(w, keys)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub StartKeepsTheAdvertWithALicenceFileWithoutAValidKey()
+        Dim licence = Path.Combine(Application.StartupPath, "Licence.lic")
+        WriteBadLicence(licence)
+        Try
+            Dim f = StartForm()
+            Finish(f)
+            Assert.True(LicenceKeyManagement.AdvertizingView)
+            Assert.Equal("Freeware", PreferencesMgnt.GetPreferences("Label2", "", "Licence"))
+        Finally
+            File.Delete(licence)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ME13_LicenceDialogRefusesAFileWithoutAValidKey()
+        Dim bad = Path.Combine(NewFolder(), "Bad.lic")
+        WriteBadLicence(bad)
         Dim okEnabled As Boolean = True
         Dim chosen As String = Nothing
         Dim f = StartForm()
