@@ -567,7 +567,7 @@ Public Module TreeViewXmlMgnt
                             ' are written only when set, and the loader keeps the node defaults
                             ' for any that are missing.
                             AddAttribute(BaseForNodeKey, "Expanded", theNode.IsExpanded.ToString)
-                            If theNode.NodeFont IsNot Nothing Then AddAttribute(BaseForNodeKey, "Font", theNode.NodeFont.ToString)
+                            If theNode.NodeFont IsNot Nothing Then AddAttribute(BaseForNodeKey, "Font", System.ComponentModel.TypeDescriptor.GetConverter(GetType(System.Drawing.Font)).ConvertToString(theNode.NodeFont))
                             bDone = True
                             ' push recursively the branch data to the tree
                             For Each theNode In theNode.Nodes
