@@ -304,4 +304,49 @@ Public Class MultiPassWordProgramTests
         End Try
     End Sub
 
+    ' ---- MP24 ------------------------------------------------------------------------------------
+
+    <Fact>
+    Public Sub MP24_TrayHidesTheWindowAndItsMenuShowsOpensAndAbout()
+        Dim f = StartForm()
+        Try
+            Dim theFile = Path.Combine(NewFolder(), "Tray.pwd")
+            NewDatabase(f, theFile)
+            Click(f, "FileMenuItemClose")
+            Dim tray = Ctl(Of ToolStripMenuItem)(f, "ButtonStatusIconTray")
+            If Not tray.Checked Then Click(f, "ButtonStatusIconTray")
+            Dim icon = Ctl(Of NotifyIcon)(f, "NotifyIconMPW")
+            Assert.True(icon.Visible)
+            Assert.Same(Ctl(Of ContextMenuStrip)(f, "ContextMenuTray"), icon.ContextMenuStrip)
+
+            [Call](f, "ToIconProgram")
+            Assert.False(f.Visible)
+            Assert.True(Ctl(Of Timer)(f, "TimerPWD").Enabled)
+
+            ' About from the tray menu: the program's About box with its name and version.
+            Dim about As String = Nothing
+            Answering(Sub() Click(f, "MenuTrayAbout"), Function(d)
+                                                          about = String.Join("|", Modal.Controls(d).Select(Function(c) c.Text))
+                                                          d.Close()
+                                                          Return True
+                                                      End Function)
+            Assert.Contains("MultiPassWord", about)
+            Assert.Contains("1.0.0", about)
+
+            ' Open from the tray menu: the window comes back with the database opened.
+            Answering(Sub() Click(f, "MenuTrayOpen"), FileName(theFile), Modal.Enter("master"))
+            Assert.True(f.Visible)
+            Assert.Contains(Tree(f).Nodes(0).Nodes.Cast(Of TreeNode)(), Function(n) n.ImageKey = "Main")
+
+            [Call](f, "ToIconProgram")
+            Click(f, "MenuTrayMPW")
+            Assert.True(f.Visible)
+            Click(f, "ButtonStatusIconTray")
+            Assert.False(icon.Visible)
+            Assert.Equal("", Errors())
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
 End Class
