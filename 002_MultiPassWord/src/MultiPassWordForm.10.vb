@@ -83,9 +83,9 @@ Partial Public Class MultiPassWordForm
 
 	Private Sub SetEasyPasswordList(Optional ByVal displayIt As String = Nothing)
 		Try
-			' The list is cleared first, then filled from the main node under the root, then
-			' InitPWD runs.
-			Call ListViewMgnt.InititializeLV(ListViewEasyPassword)
+			' The list's items and groups are cleared first (its column stays), then filled from the main node
+			' under the root, then InitPWD runs.
+			Call ListViewMgnt.InititializeLV(ListViewEasyPassword, False)
 			If TreeViewData.Nodes.Count > 0 Then
 				Call SetEasyPasswordList(ListViewEasyPassword, TreeMgnt.SearchNodeChildImage(cIcoMain, TreeViewData.Nodes(0)))
 			End If
