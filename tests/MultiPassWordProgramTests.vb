@@ -349,4 +349,67 @@ Public Class MultiPassWordProgramTests
         End Try
     End Sub
 
+    ' ---- MP25 ------------------------------------------------------------------------------------
+
+    <Fact>
+    Public Sub MP25_DisplayToolbarsSimpleGuiLanguageEditorAndSplitter()
+        Dim f = StartForm()
+        Try
+            NewDatabase(f, Path.Combine(NewFolder(), "Display.pwd"))
+            ' Toolbars: each menu item hides its bar and keeps the choice in the preferences.
+            For Each pair In {({"DisplayMenuItemMainIcon", "ToolMain"}), ({"DisplayMenuItemCategoryIcon", "ToolDataView"})}
+                Dim bar = Ctl(Of ToolStrip)(f, pair(1))
+                Dim was = bar.Visible
+                Click(f, pair(0))
+                Assert.NotEqual(was, bar.Visible)
+                Assert.Equal(bar.Visible, CBool(PreferencesMgnt.GetPreferences(pair(0), Not bar.Visible, "Global")))
+                Click(f, pair(0))
+                Assert.Equal(was, bar.Visible)
+            Next
+
+            ' Simple GUI: the tree gives way to the simple list, and back.
+            Dim easy = Ctl(Of ListView)(f, "ListViewEasyPassword")
+            Dim wasEasy = easy.Visible
+            Click(f, "DisplayMenuItemSimplyGUI")
+            Assert.NotEqual(wasEasy, easy.Visible)
+            Click(f, "DisplayMenuItemSimplyGUI")
+            Assert.Equal(wasEasy, easy.Visible)
+
+            ' Interface language: the program's texts follow the language chosen in the list, and back.
+            ' (The labels of the window itself come from the language file, which holds one set of them
+            ' until the shipped Language-backup.xml is there.)
+            Dim list = Ctl(Of ToolStripComboBox)(f, "DisplayMenuItemListLanguage")
+            Dim first = list.Text
+            Dim firstTitle = LanguageMgnt.GetFormMessage("MultiPassWordForm", 21, Nothing, False)
+            Dim other = list.Items.Cast(Of Object)().Select(Function(x) x.ToString()).First(Function(x) x <> first)
+            list.SelectedItem = other
+            Application.DoEvents()
+            Assert.Equal(other, LanguageMgnt.currentLanguage.currentCountry)
+            Assert.Equal(other, PreferencesMgnt.GetPreferences("Language", ""))
+            Assert.NotEqual(firstTitle, LanguageMgnt.GetFormMessage("MultiPassWordForm", 21, Nothing, False))
+            list.SelectedItem = first
+            Application.DoEvents()
+            Assert.Equal(firstTitle, LanguageMgnt.GetFormMessage("MultiPassWordForm", 21, Nothing, False))
+
+            ' The labels editor opens on the program's language file; closing it unsaved reloads the file.
+            Dim editor As String = Nothing
+            Answering(Sub() Click(f, "DisplayMenuItemLanguage"), Function(d)
+                                                                     editor = d.GetType().Name
+                                                                     Return Modal.Click("Fermer", "Close")(d)
+                                                                 End Function)
+            Assert.Equal("LanguageDialog", editor)
+            Assert.Equal(firstTitle, LanguageMgnt.GetFormMessage("MultiPassWordForm", 21, Nothing, False))
+
+            ' Splitter images on or off, kept in the preferences.
+            Dim splitter = Ctl(Of ToolStripMenuItem)(f, "ButtonStatusSeparator")
+            Dim wasSplit = splitter.Checked
+            Click(f, "ButtonStatusSeparator")
+            Assert.Equal(Not wasSplit, CBool(PreferencesMgnt.GetPreferences("Splitter", wasSplit, "Global")))
+            Click(f, "ButtonStatusSeparator")
+            Assert.Equal("", Errors())
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
 End Class
