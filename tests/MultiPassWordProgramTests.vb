@@ -412,4 +412,87 @@ Public Class MultiPassWordProgramTests
         End Try
     End Sub
 
+    ''' <summary>Closes the dialog, after reading its type name.</summary>
+    Private Shared Function CloseIt(names As List(Of String)) As Func(Of Form, Boolean)
+        Return Function(d)
+                   names.Add(d.GetType().Name)
+                   d.Close()
+                   Return True
+               End Function
+    End Function
+
+    ' ---- MP26 ------------------------------------------------------------------------------------
+
+    <Fact>
+    Public Sub MP26_StatusBarSettings()
+        Dim f = StartForm()
+        Dim theFile = Path.Combine(NewFolder(), "Status.pwd")
+        Try
+            NewDatabase(f, theFile)
+            ' Trace on/off: the trace window button follows, the choice is kept.
+            Dim trace = Ctl(Of ToolStripMenuItem)(f, "ButtonStatusTraceActivate")
+            If Not trace.Checked Then Click(f, "ButtonStatusTraceActivate")
+            Click(f, "ButtonStatusTraceActivate")
+            Assert.False(Ctl(Of ToolStripItem)(f, "ButtonStatusTraceDisplay").Enabled)
+            Assert.False(CBool(PreferencesMgnt.GetPreferences("ButtonStatusTraceActivate", True, "Global")))
+            Click(f, "ButtonStatusTraceActivate")
+            Assert.True(Ctl(Of ToolStripItem)(f, "ButtonStatusTraceDisplay").Enabled)
+
+            ' The trace window and the error list open and close.
+            Dim shown As New List(Of String)
+            Answering(Sub() Click(f, "ButtonStatusTraceDisplay"), CloseIt(shown))
+            ErrorListMgnt.AddError("MP26 error shown in the list", False, False, False, False)
+            Answering(Sub() Click(f, "ButtonStatusError"), CloseIt(shown))
+            Assert.Equal(2, shown.Count)
+            ErrorListMgnt.theErrorList.initErrorList()
+
+            ' Browser program: unchecking the default browser asks for the program, kept in the preferences.
+            Dim browser = Ctl(Of ToolStripMenuItem)(f, "ButtonStatusBrowser")
+            If Not browser.Checked Then Click(f, "ButtonStatusBrowser")
+            Dim program = Path.Combine(NewFolder(), "browser")
+            File.WriteAllText(program, "")
+            Answering(Sub() Click(f, "ButtonStatusBrowser"), FileName(program))
+            Assert.False(browser.Checked)
+            Assert.Equal(program, PreferencesMgnt.GetPreferences("DefaultBrowser", "", "Global"))
+            Click(f, "ButtonStatusBrowser")
+            Assert.Equal("", PreferencesMgnt.GetPreferences("DefaultBrowser", "x", "Global"))
+
+            ' Loading the web page is for licensed users only: without a licence it does not change.
+            Dim web = Ctl(Of ToolStripMenuItem)(f, "ButtonStatusLoadWeb")
+            Dim wasWeb = web.Checked
+            Click(f, "ButtonStatusLoadWeb")
+            Assert.Equal(wasWeb, web.Checked)
+
+            ' Check release: the choice and today's date are kept.
+            Click(f, "ButtonStatusCheckRelease")
+            Assert.True(CBool(PreferencesMgnt.GetPreferences("ButtonStatusCheckRelease", False, "Global")))
+            Assert.True(IsDate(PreferencesMgnt.GetPreferences("LastCheckRelease", "", "Global")))
+            Click(f, "ButtonStatusCheckRelease")
+
+            ' Open the last file: the next start opens it again (after its master password).
+            Dim last = Ctl(Of ToolStripMenuItem)(f, "ButtonStatusOpenLastFile")
+            Assert.False(last.Checked)
+            Click(f, "ButtonStatusOpenLastFile")
+            Assert.Equal(theFile, PreferencesMgnt.GetPreferences("LastDatabase", "", "Global"))
+            PreferencesMgnt.SavPreferences(True)
+            Assert.Equal("", Errors())
+        Finally
+            f.Dispose()
+        End Try
+        Dim g As MultiPassWordForm = Nothing
+        Try
+            PreferencesMgnt.FormIsLoading = True ' as in a new process
+            Answering(Sub()
+                          g = New MultiPassWordForm()
+                          g.Show()
+                      End Sub, Modal.Enter("master"))
+            Assert.Contains(Tree(g).Nodes(0).Nodes.Cast(Of TreeNode)(), Function(n) n.ImageKey = "Main")
+            Assert.Contains("Status.pwd", g.Text)
+        Finally
+            PreferencesMgnt.SetPreferences("ButtonStatusOpenLastFile", False, "Global")
+            PreferencesMgnt.SavPreferences(True)
+            If g IsNot Nothing Then g.Dispose()
+        End Try
+    End Sub
+
 End Class
