@@ -20,9 +20,14 @@ Public Class MultiPassWordProgramTests
         Return d
     End Function
 
+    ''' <summary>The program's main folder: its preferences, log, language file and licence.</summary>
+    Private Shared Function MainDir() As String
+        Return FileSystemLib.CheckPath(FileSystemLib.CheckPath(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)) & GetType(MultiPassWordForm).Assembly.GetName().Name)
+    End Function
+
     ''' <summary>Starts the main form as the program does, without the release check or the reopening of a former database.</summary>
     Private Shared Function StartForm() As MultiPassWordForm
-        Dim main = FileSystemLib.CheckPath(FileSystemLib.CheckPath(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)) & My.Application.Info.Title)
+        Dim main = MainDir()
         Directory.CreateDirectory(main)
         PreferencesMgnt.StopPreferences()
         PreferencesMgnt.ChangePrefsDirectory(main)
@@ -492,6 +497,75 @@ Public Class MultiPassWordProgramTests
             PreferencesMgnt.SetPreferences("ButtonStatusOpenLastFile", False, "Global")
             PreferencesMgnt.SavPreferences(True)
             If g IsNot Nothing Then g.Dispose()
+        End Try
+    End Sub
+
+    ' ---- MP29 ------------------------------------------------------------------------------------
+
+    <Fact>
+    Public Sub MP29_LicenceDialogRefusesAFileWithoutAValidKey()
+        Dim f = StartForm()
+        Try
+            ' A licence file in the program's own form, whose keys were made by no one.
+            Dim lic = Path.Combine(NewFolder(), "Forged.lic")
+            Dim ds As New System.Data.DataSet("MultiPassWord")
+            Dim t = ds.Tables.Add(LicenceKeyManagement.cXmlLicence)
+            For Each c In {"Option", "App", "Label1", "Label2", "Key1", "Key2", "Id", "Public"}
+                t.Columns.Add(c)
+            Next
+            t.Rows.Add("False", "MultiPassWord", "Customer", "Pro", Convert.ToBase64String(New Byte(31) {}), Convert.ToBase64String(New Byte(31) {}), "1", "")
+            Using w As New StreamWriter(lic)
+                Call New Xml.Serialization.XmlSerializer(GetType(System.Data.DataSet)).Serialize(w, ds)
+            End Using
+
+            Dim okEnabled As Boolean = True
+            Dim licence = Function(d As Form)
+                              If d.GetType().Name <> "DialogLicence" Then Return False
+                              d.BeginInvoke(Sub()
+                                                Click(d, "ButtonOpenLicence")
+                                                okEnabled = Ctl(Of Button)(d, "OK_Button").Enabled
+                                                Click(d, "Cancel_Button")
+                                            End Sub)
+                              Return True
+                          End Function
+            Dim refusal As String = Nothing
+            Answering(Sub() Click(f, "HelpMenuItemInternetKey"), licence, FileName(lic), Function(d)
+                                                                                             refusal = String.Join(" ", Modal.Controls(d).Select(Function(c) c.Text))
+                                                                                             Return Modal.Click("OK")(d)
+                                                                                         End Function)
+            WaitFor(Function() Application.OpenForms.Count = 1)
+            Assert.False(String.IsNullOrEmpty(refusal))
+            Assert.False(okEnabled)
+            Assert.True(LicenceKeyManagement.AdvertizingView)
+            Assert.False(File.Exists(MainDir() & "Licence.lic"))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    ' ---- MP30 ------------------------------------------------------------------------------------
+
+    <Fact>
+    Public Sub MP30_ExitSavesThePreferencesAndClearsTheClipboard()
+        Dim f = StartForm()
+        Try
+            NewDatabase(f, Path.Combine(NewFolder(), "Exit.pwd"))
+            Dim clear = Ctl(Of ToolStripMenuItem)(f, "ButtonStatusClearClipboard")
+            If Not clear.Checked Then Click(f, "ButtonStatusClearClipboard")
+            Dim split = Ctl(Of SplitContainer)(f, "SplitMainForm")
+            split.SplitterDistance = 321
+            Clipboard.SetText("a copied password")
+            Click(f, "FileMenuItemExit")
+            Assert.True(f.IsDisposed)
+            Assert.False(Clipboard.ContainsText())
+            ' The preferences were written to the file: read back as the next start does.
+            PreferencesMgnt.ChangePrefsDirectory(MainDir())
+            Assert.Equal(321, CInt(PreferencesMgnt.GetPreferences("SplitMainForm", 0, "Global")))
+            Assert.True(CBool(PreferencesMgnt.GetPreferences("ButtonStatusClearClipboard", False, "Global")))
+        Finally
+            f.Dispose()
+            ' The exit ended the program's error list as the process end would: the next test starts as a new process does.
+            If ErrorListMgnt.theErrorList Is Nothing Then ErrorListMgnt.theErrorList = New ErrorListMgnt.ErrorMgnt()
         End Try
     End Sub
 
