@@ -20,9 +20,14 @@ Public Class MultiPassWordProgramTests
         Return d
     End Function
 
+    ''' <summary>The program's main folder: its preferences, log, language file and licence.</summary>
+    Private Shared Function MainDir() As String
+        Return FileSystemLib.CheckPath(FileSystemLib.CheckPath(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)) & GetType(MultiPassWordForm).Assembly.GetName().Name)
+    End Function
+
     ''' <summary>Starts the main form as the program does, without the release check or the reopening of a former database.</summary>
     Private Shared Function StartForm() As MultiPassWordForm
-        Dim main = FileSystemLib.CheckPath(FileSystemLib.CheckPath(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)) & My.Application.Info.Title)
+        Dim main = MainDir()
         Directory.CreateDirectory(main)
         PreferencesMgnt.StopPreferences()
         PreferencesMgnt.ChangePrefsDirectory(main)
@@ -301,6 +306,266 @@ Public Class MultiPassWordProgramTests
             Assert.Equal("", Errors())
         Finally
             f.Dispose()
+        End Try
+    End Sub
+
+    ' ---- MP24 ------------------------------------------------------------------------------------
+
+    <Fact>
+    Public Sub MP24_TrayHidesTheWindowAndItsMenuShowsOpensAndAbout()
+        Dim f = StartForm()
+        Try
+            Dim theFile = Path.Combine(NewFolder(), "Tray.pwd")
+            NewDatabase(f, theFile)
+            Click(f, "FileMenuItemClose")
+            Dim tray = Ctl(Of ToolStripMenuItem)(f, "ButtonStatusIconTray")
+            If Not tray.Checked Then Click(f, "ButtonStatusIconTray")
+            Dim icon = Ctl(Of NotifyIcon)(f, "NotifyIconMPW")
+            Assert.True(icon.Visible)
+            Assert.Same(Ctl(Of ContextMenuStrip)(f, "ContextMenuTray"), icon.ContextMenuStrip)
+
+            [Call](f, "ToIconProgram")
+            Assert.False(f.Visible)
+            Assert.True(Ctl(Of Timer)(f, "TimerPWD").Enabled)
+
+            ' About from the tray menu: the program's About box with its name and version.
+            Dim about As String = Nothing
+            Answering(Sub() Click(f, "MenuTrayAbout"), Function(d)
+                                                          about = String.Join("|", Modal.Controls(d).Select(Function(c) c.Text))
+                                                          d.Close()
+                                                          Return True
+                                                      End Function)
+            Assert.Contains("MultiPassWord", about)
+            Assert.Contains("1.0.0", about)
+
+            ' Open from the tray menu: the window comes back with the database opened.
+            Answering(Sub() Click(f, "MenuTrayOpen"), FileName(theFile), Modal.Enter("master"))
+            Assert.True(f.Visible)
+            Assert.Contains(Tree(f).Nodes(0).Nodes.Cast(Of TreeNode)(), Function(n) n.ImageKey = "Main")
+
+            [Call](f, "ToIconProgram")
+            Click(f, "MenuTrayMPW")
+            Assert.True(f.Visible)
+            Click(f, "ButtonStatusIconTray")
+            Assert.False(icon.Visible)
+            Assert.Equal("", Errors())
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    ' ---- MP25 ------------------------------------------------------------------------------------
+
+    <Fact>
+    Public Sub MP25_DisplayToolbarsSimpleGuiLanguageEditorAndSplitter()
+        Dim f = StartForm()
+        Try
+            NewDatabase(f, Path.Combine(NewFolder(), "Display.pwd"))
+            ' Toolbars: each menu item hides its bar and keeps the choice in the preferences.
+            For Each pair In {({"DisplayMenuItemMainIcon", "ToolMain"}), ({"DisplayMenuItemCategoryIcon", "ToolDataView"})}
+                Dim bar = Ctl(Of ToolStrip)(f, pair(1))
+                Dim was = bar.Visible
+                Click(f, pair(0))
+                Assert.NotEqual(was, bar.Visible)
+                Assert.Equal(bar.Visible, CBool(PreferencesMgnt.GetPreferences(pair(0), Not bar.Visible, "Global")))
+                Click(f, pair(0))
+                Assert.Equal(was, bar.Visible)
+            Next
+
+            ' Simple GUI: the tree gives way to the simple list, and back.
+            Dim easy = Ctl(Of ListView)(f, "ListViewEasyPassword")
+            Dim wasEasy = easy.Visible
+            Click(f, "DisplayMenuItemSimplyGUI")
+            Assert.NotEqual(wasEasy, easy.Visible)
+            Click(f, "DisplayMenuItemSimplyGUI")
+            Assert.Equal(wasEasy, easy.Visible)
+
+            ' Interface language: the program's texts follow the language chosen in the list, and back.
+            ' (The labels of the window itself come from the language file, which holds one set of them
+            ' until the shipped Language-backup.xml is there.)
+            Dim list = Ctl(Of ToolStripComboBox)(f, "DisplayMenuItemListLanguage")
+            Dim first = list.Text
+            Dim firstTitle = LanguageMgnt.GetFormMessage("MultiPassWordForm", 21, Nothing, False)
+            Dim other = list.Items.Cast(Of Object)().Select(Function(x) x.ToString()).First(Function(x) x <> first)
+            list.SelectedItem = other
+            Application.DoEvents()
+            Assert.Equal(other, LanguageMgnt.currentLanguage.currentCountry)
+            Assert.Equal(other, PreferencesMgnt.GetPreferences("Language", ""))
+            Assert.NotEqual(firstTitle, LanguageMgnt.GetFormMessage("MultiPassWordForm", 21, Nothing, False))
+            list.SelectedItem = first
+            Application.DoEvents()
+            Assert.Equal(firstTitle, LanguageMgnt.GetFormMessage("MultiPassWordForm", 21, Nothing, False))
+
+            ' The labels editor opens on the program's language file; closing it unsaved reloads the file.
+            Dim editor As String = Nothing
+            Answering(Sub() Click(f, "DisplayMenuItemLanguage"), Function(d)
+                                                                     editor = d.GetType().Name
+                                                                     Return Modal.Click("Fermer", "Close")(d)
+                                                                 End Function)
+            Assert.Equal("LanguageDialog", editor)
+            Assert.Equal(firstTitle, LanguageMgnt.GetFormMessage("MultiPassWordForm", 21, Nothing, False))
+
+            ' Splitter images on or off, kept in the preferences.
+            Dim splitter = Ctl(Of ToolStripMenuItem)(f, "ButtonStatusSeparator")
+            Dim wasSplit = splitter.Checked
+            Click(f, "ButtonStatusSeparator")
+            Assert.Equal(Not wasSplit, CBool(PreferencesMgnt.GetPreferences("Splitter", wasSplit, "Global")))
+            Click(f, "ButtonStatusSeparator")
+            Assert.Equal("", Errors())
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>Closes the dialog, after reading its type name.</summary>
+    Private Shared Function CloseIt(names As List(Of String)) As Func(Of Form, Boolean)
+        Return Function(d)
+                   names.Add(d.GetType().Name)
+                   d.Close()
+                   Return True
+               End Function
+    End Function
+
+    ' ---- MP26 ------------------------------------------------------------------------------------
+
+    <Fact>
+    Public Sub MP26_StatusBarSettings()
+        Dim f = StartForm()
+        Dim theFile = Path.Combine(NewFolder(), "Status.pwd")
+        Try
+            NewDatabase(f, theFile)
+            ' Trace on/off: the trace window button follows, the choice is kept.
+            Dim trace = Ctl(Of ToolStripMenuItem)(f, "ButtonStatusTraceActivate")
+            If Not trace.Checked Then Click(f, "ButtonStatusTraceActivate")
+            Click(f, "ButtonStatusTraceActivate")
+            Assert.False(Ctl(Of ToolStripItem)(f, "ButtonStatusTraceDisplay").Enabled)
+            Assert.False(CBool(PreferencesMgnt.GetPreferences("ButtonStatusTraceActivate", True, "Global")))
+            Click(f, "ButtonStatusTraceActivate")
+            Assert.True(Ctl(Of ToolStripItem)(f, "ButtonStatusTraceDisplay").Enabled)
+
+            ' The trace window and the error list open and close.
+            Dim shown As New List(Of String)
+            Answering(Sub() Click(f, "ButtonStatusTraceDisplay"), CloseIt(shown))
+            ErrorListMgnt.AddError("MP26 error shown in the list", False, False, False, False)
+            Answering(Sub() Click(f, "ButtonStatusError"), CloseIt(shown))
+            Assert.Equal(2, shown.Count)
+            ErrorListMgnt.theErrorList.initErrorList()
+
+            ' Browser program: unchecking the default browser asks for the program, kept in the preferences.
+            Dim browser = Ctl(Of ToolStripMenuItem)(f, "ButtonStatusBrowser")
+            If Not browser.Checked Then Click(f, "ButtonStatusBrowser")
+            Dim program = Path.Combine(NewFolder(), "browser")
+            File.WriteAllText(program, "")
+            Answering(Sub() Click(f, "ButtonStatusBrowser"), FileName(program))
+            Assert.False(browser.Checked)
+            Assert.Equal(program, PreferencesMgnt.GetPreferences("DefaultBrowser", "", "Global"))
+            Click(f, "ButtonStatusBrowser")
+            Assert.Equal("", PreferencesMgnt.GetPreferences("DefaultBrowser", "x", "Global"))
+
+            ' Loading the web page is for licensed users only: without a licence it does not change.
+            Dim web = Ctl(Of ToolStripMenuItem)(f, "ButtonStatusLoadWeb")
+            Dim wasWeb = web.Checked
+            Click(f, "ButtonStatusLoadWeb")
+            Assert.Equal(wasWeb, web.Checked)
+
+            ' Check release: the choice and today's date are kept.
+            Click(f, "ButtonStatusCheckRelease")
+            Assert.True(CBool(PreferencesMgnt.GetPreferences("ButtonStatusCheckRelease", False, "Global")))
+            Assert.True(IsDate(PreferencesMgnt.GetPreferences("LastCheckRelease", "", "Global")))
+            Click(f, "ButtonStatusCheckRelease")
+
+            ' Open the last file: the next start opens it again (after its master password).
+            Dim last = Ctl(Of ToolStripMenuItem)(f, "ButtonStatusOpenLastFile")
+            Assert.False(last.Checked)
+            Click(f, "ButtonStatusOpenLastFile")
+            Assert.Equal(theFile, PreferencesMgnt.GetPreferences("LastDatabase", "", "Global"))
+            PreferencesMgnt.SavPreferences(True)
+            Assert.Equal("", Errors())
+        Finally
+            f.Dispose()
+        End Try
+        Dim g As MultiPassWordForm = Nothing
+        Try
+            PreferencesMgnt.FormIsLoading = True ' as in a new process
+            Answering(Sub()
+                          g = New MultiPassWordForm()
+                          g.Show()
+                      End Sub, Modal.Enter("master"))
+            Assert.Contains(Tree(g).Nodes(0).Nodes.Cast(Of TreeNode)(), Function(n) n.ImageKey = "Main")
+            Assert.Contains("Status.pwd", g.Text)
+        Finally
+            PreferencesMgnt.SetPreferences("ButtonStatusOpenLastFile", False, "Global")
+            PreferencesMgnt.SavPreferences(True)
+            If g IsNot Nothing Then g.Dispose()
+        End Try
+    End Sub
+
+    ' ---- MP29 ------------------------------------------------------------------------------------
+
+    <Fact>
+    Public Sub MP29_LicenceDialogRefusesAFileWithoutAValidKey()
+        Dim f = StartForm()
+        Try
+            ' A licence file in the program's own form, whose keys were made by no one.
+            Dim lic = Path.Combine(NewFolder(), "Forged.lic")
+            Dim ds As New System.Data.DataSet("MultiPassWord")
+            Dim t = ds.Tables.Add(LicenceKeyManagement.cXmlLicence)
+            For Each c In {"Option", "App", "Label1", "Label2", "Key1", "Key2", "Id", "Public"}
+                t.Columns.Add(c)
+            Next
+            t.Rows.Add("False", "MultiPassWord", "Customer", "Pro", Convert.ToBase64String(New Byte(31) {}), Convert.ToBase64String(New Byte(31) {}), "1", "")
+            Using w As New StreamWriter(lic)
+                Call New Xml.Serialization.XmlSerializer(GetType(System.Data.DataSet)).Serialize(w, ds)
+            End Using
+
+            Dim okEnabled As Boolean = True
+            Dim licence = Function(d As Form)
+                              If d.GetType().Name <> "DialogLicence" Then Return False
+                              d.BeginInvoke(Sub()
+                                                Click(d, "ButtonOpenLicence")
+                                                okEnabled = Ctl(Of Button)(d, "OK_Button").Enabled
+                                                Click(d, "Cancel_Button")
+                                            End Sub)
+                              Return True
+                          End Function
+            Dim refusal As String = Nothing
+            Answering(Sub() Click(f, "HelpMenuItemInternetKey"), licence, FileName(lic), Function(d)
+                                                                                             refusal = String.Join(" ", Modal.Controls(d).Select(Function(c) c.Text))
+                                                                                             Return Modal.Click("OK")(d)
+                                                                                         End Function)
+            WaitFor(Function() Application.OpenForms.Count = 1)
+            Assert.False(String.IsNullOrEmpty(refusal))
+            Assert.False(okEnabled)
+            Assert.True(LicenceKeyManagement.AdvertizingView)
+            Assert.False(File.Exists(MainDir() & "Licence.lic"))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    ' ---- MP30 ------------------------------------------------------------------------------------
+
+    <Fact>
+    Public Sub MP30_ExitSavesThePreferencesAndClearsTheClipboard()
+        Dim f = StartForm()
+        Try
+            NewDatabase(f, Path.Combine(NewFolder(), "Exit.pwd"))
+            Dim clear = Ctl(Of ToolStripMenuItem)(f, "ButtonStatusClearClipboard")
+            If Not clear.Checked Then Click(f, "ButtonStatusClearClipboard")
+            Dim split = Ctl(Of SplitContainer)(f, "SplitMainForm")
+            split.SplitterDistance = 321
+            Clipboard.SetText("a copied password")
+            Click(f, "FileMenuItemExit")
+            Assert.True(f.IsDisposed)
+            Assert.False(Clipboard.ContainsText())
+            ' The preferences were written to the file: read back as the next start does.
+            PreferencesMgnt.ChangePrefsDirectory(MainDir())
+            Assert.Equal(321, CInt(PreferencesMgnt.GetPreferences("SplitMainForm", 0, "Global")))
+            Assert.True(CBool(PreferencesMgnt.GetPreferences("ButtonStatusClearClipboard", False, "Global")))
+        Finally
+            f.Dispose()
+            ' The exit ended the program's error list as the process end would: the next test starts as a new process does.
+            If ErrorListMgnt.theErrorList Is Nothing Then ErrorListMgnt.theErrorList = New ErrorListMgnt.ErrorMgnt()
         End Try
     End Sub
 
