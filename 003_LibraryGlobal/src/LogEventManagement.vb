@@ -781,7 +781,11 @@ Public Module LogEventManagement
 
             Try
                 If Not tempList Is Nothing Then
-                    For Each varElement As String In tempList
+                    ' The list is taken out first: each WriteLog below flushes again when saving is
+                    ' on, and would otherwise write the same list again, without end.
+                    Dim theList As Collection = tempList
+                    tempList = Nothing
+                    For Each varElement As String In theList
                         Dim ColElement() As String = Split(varElement, "]|[")
                         ' A message that itself contains "]|[" splits into more than three parts
                         ' and is skipped without any report.
