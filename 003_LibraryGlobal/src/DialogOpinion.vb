@@ -227,9 +227,9 @@ Public Class DialogOpinion
   End Sub
 
   ''' <summary>
-  ''' OK is only re-evaluated when the subject, recipient, sender or server text changes.
+  ''' OK is re-evaluated whenever a text that CheckOk reads changes.
   ''' </summary>
-  Private Sub Text_TextChanged(sender As Object, e As EventArgs) Handles TextSubject.TextChanged, TextTo.TextChanged, TextFrom.TextChanged, TextSMTP.TextChanged
+  Private Sub Text_TextChanged(sender As Object, e As EventArgs) Handles TextSubject.TextChanged, TextTo.TextChanged, TextFrom.TextChanged, TextSMTP.TextChanged, TextPort.TextChanged, TextTimeOut.TextChanged, TextLogin.TextChanged, TextPassword.TextChanged
 
     Try
       CheckOk()
