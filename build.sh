@@ -9,8 +9,10 @@ stubs="website smtp translate"
 for s in $stubs; do bash "stubs/$s/start.sh" >/dev/null; done
 trap 'for s in $stubs; do bash "stubs/$s/stop.sh" >/dev/null 2>&1 || true; done' EXIT
 cd tests/bin/Debug
-# A temporary folder of this run's own: the programs' single-instance lock lies there.
+# A temporary folder of this run's own (the programs' single-instance lock lies there)
 export TMPDIR="$(mktemp -d)"
+# and a home folder of its own, so that a user's ~/MessagesEditor or ~/MultiPassWord is not used.
+export HOME="$(mktemp -d)"
 status=0
 MONO_IOMAP=all xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" Tests.dll -parallel none -noshadow -xml results.xml || status=$?
 # The closing line: counts read from the runner's report.
