@@ -589,10 +589,10 @@ Ending:
             If currentLanguageDB IsNot Nothing Then
 
                 Dim aCountry As String = DialogText(GetMessage(6), GetMessage(7), currentLanguage.currentCountry)
-                ' A blank answer keeps the database's default country; any other answer is stored
-                ' in title case.
+                ' A blank answer keeps the database's default country; any other answer is added
+                ' in title case and made current.
                 If Len(Trim(aCountry)) > 0 Then
-                    currentLanguageDB.SetCountryUsing(TitleCase(aCountry))
+                    If currentLanguageDB.CheckCountry(TitleCase(aCountry), True) Then currentLanguageDB.SetCountryUsing(TitleCase(aCountry))
                 Else
                     logIt("Language checking cancelled, country field is empty. Default is used.")
                 End If
@@ -964,12 +964,12 @@ Ending:
 
         Dim retour As Boolean = False
         Try
-            ' A missing file is reported and removed from the recent list, so the menu stops
-            ' offering it.
+            ' A missing file is reported and its slot (1 to 5) removed from the recent list, so
+            ' the menu stops offering it; a missing file can not be found by its name.
             If Not IO.File.Exists(GetRecentFile(theRecentFile, , getRecentPos - 1)) Then
                 logIt("Unable to open non existing file: " + theRecentFile)
                 DialogMessage(GetFormMessage(theFormName, 36) & vbCrLf & vbCrLf & GetRecentFile(theRecentFile, False, getRecentPos - 1))
-                RemoveRecentFile(theRecentFile, Me, getRecentPos - 1)
+                RemoveRecentFile(getRecentPos, Me)
             Else
                 retour = True
             End If
@@ -989,7 +989,7 @@ Ending:
         Try
 
             ' un des fichiers récents de la liste : ouverture si existe, destructions si inexistant 
-            If CheckExistRecentDatabase(theRecentFile.Substring(3), getRecentPos - 1) Then
+            If CheckExistRecentDatabase(theRecentFile.Substring(3), getRecentPos) Then
 
                 ' The current database is closed first. If the close fails, the current database
                 ' stays open and nothing else is attempted.
@@ -1587,15 +1587,15 @@ Ending:
                 ' Si sur disque données, alors le principal est le produit de la db source (qui a son dossier)
                 ' Si pas de db source, alors le principal est le produit du dossier contenant l'EXE (pas le rep courant)
                 If Len(defaultDatabase) <= 0 Then
-                    defaultMainDir = IO.Path.GetDirectoryName(Application.ExecutablePath)
+                    defaultMainDir = CheckPath(IO.Path.GetDirectoryName(Application.ExecutablePath))
                 Else
-                    defaultMainDir = IO.Path.GetFileNameWithoutExtension(defaultDatabase)
+                    defaultMainDir = CheckPath(IO.Path.GetFileNameWithoutExtension(defaultDatabase))
                 End If
 
                 ChangeLogDirectory(defaultMainDir)
 
             Else
-                defaultMainDir = CheckPath(Environment.GetFolderPath(Environment.SpecialFolder.Personal)) + My.Application.Info.Title
+                defaultMainDir = CheckPath(CheckPath(Environment.GetFolderPath(Environment.SpecialFolder.Personal)) + My.Application.Info.Title)
                 ' When checked, data goes to the documents folder named after the application
                 ' title, with logs in its Log subfolder.
                 ChangeLogDirectory(CheckPath(defaultMainDir) + "Log")
