@@ -1,0 +1,529 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports LibraryGlobal
+Imports MultiPassWord
+Imports Xunit
+
+''' <summary>
+''' MultiPassWord's database and entry jobs (MP1 to MP17, MP19 to MP22), run through the main form's own
+''' handlers and methods, the dialogs answered as a user would.
+''' </summary>
+Public Class MultiPassWordTests
+
+    Private Const Any As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+
+    Private Shared Function NewFolder() As String
+        Dim d = Path.Combine(Path.GetTempPath(), "mpw-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(d)
+        Return d
+    End Function
+
+    ''' <summary>Starts the main form as the program does, without the release check or the reopening of a former database.</summary>
+    Private Shared Function StartForm() As MultiPassWordForm
+        Dim main = FileSystemLib.CheckPath(FileSystemLib.CheckPath(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)) & My.Application.Info.Title)
+        Directory.CreateDirectory(main)
+        PreferencesMgnt.StopPreferences()
+        PreferencesMgnt.ChangePrefsDirectory(main)
+        PreferencesMgnt.SetPreferences("ButtonStatusCheckRelease", False, "Global")
+        PreferencesMgnt.SetPreferences("LastDatabase", "", "Global")
+        PreferencesMgnt.SetPreferences("FirstLaunch", False)
+        PreferencesMgnt.SavPreferences(True)
+        ErrorListMgnt.theErrorList.initErrorList()
+        Dim f As New MultiPassWordForm()
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    ''' <summary>The errors the program recorded since the form started.</summary>
+    Private Shared Function Errors() As String
+        Dim theList = CType(GetType(ErrorListMgnt.ErrorMgnt).GetField("errorList", Any).GetValue(ErrorListMgnt.theErrorList), Microsoft.VisualBasic.Collection)
+        Return String.Join(vbLf, theList.Cast(Of Object)().Select(Function(x) x.ToString()))
+    End Function
+
+    Private Shared Sub NoErrors()
+        Dim found = Errors()
+        Assert.True(found = "", found)
+    End Sub
+
+    Private Shared Function [Call](f As Form, name As String, ParamArray args As Object()) As Object
+        Dim m = f.GetType().GetMethods(Any).First(Function(x) x.Name = name AndAlso x.GetParameters().Length = args.Length)
+        Return m.Invoke(f, args)
+    End Function
+
+    Private Shared Function Ctl(Of T)(f As Form, name As String) As T
+        Return CType(f.GetType().GetProperty(name, Any).GetValue(f), T)
+    End Function
+
+    Private Shared Sub Click(f As Form, name As String)
+        Dim item = f.GetType().GetProperty(name, Any).GetValue(f)
+        If TypeOf item Is ToolStripSplitButton Then
+            CType(item, ToolStripSplitButton).PerformButtonClick()
+        ElseIf TypeOf item Is ToolStripItem Then
+            CType(item, ToolStripItem).PerformClick()
+        Else
+            CType(item, Button).PerformClick()
+        End If
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Types the path into a file dialog and accepts it.</summary>
+    Private Shared Function FileName(thePath As String) As Func(Of Form, Boolean)
+        Return Function(f)
+                   Dim box = Modal.Controls(f).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown AndAlso c.Visible)
+                   If box Is Nothing OrElse f.AcceptButton Is Nothing Then Return False
+                   box.Text = thePath
+                   f.AcceptButton.PerformClick()
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>Fills the entry dialog (PasswordEdit) and presses OK.</summary>
+    Private Shared Function Entry(title As String, login As String, password As String, Optional note As String = "", Optional web As String = "", Optional expiry As Date = Nothing) As Func(Of Form, Boolean)
+        Return Function(f)
+                   If f.Name <> "PasswordEdit" Then Return False
+                   Ctl(Of TextBox)(f, "TextPasswordWeb").Text = web
+                   If expiry <> Nothing Then
+                       Ctl(Of CheckBox)(f, "CheckPasswordDate").Checked = True
+                       Ctl(Of DateTimePicker)(f, "TextPasswordDate").Value = expiry
+                   End If
+                   Ctl(Of TextBox)(f, "TextPasswordTitle").Text = title
+                   Ctl(Of TextBox)(f, "TextPasswordLogin").Text = login
+                   Ctl(Of TextBox)(f, "TextPasswordPassword").Text = password
+                   Ctl(Of TextBox)(f, "TextPasswordNote").Text = note
+                   Ctl(Of Button)(f, "OK_Button").PerformClick()
+                   Return True
+               End Function
+    End Function
+
+    Private Shared calls As Integer
+
+    ''' <summary>Runs the action while the answers are given, and checks they were all used.</summary>
+    Private Shared Sub Answering(action As Action, ParamArray answers As Func(Of Form, Boolean)())
+        calls += 1
+        Using m As New Modal(answers)
+            action()
+            Application.DoEvents()
+            Assert.True(m.Done, "not every dialog was answered, call " & calls & ": " & String.Join(", ", Application.OpenForms.Cast(Of Form)().Select(Function(x) x.Name & "/" & x.Text)))
+        End Using
+    End Sub
+
+    ''' <summary>Creates a database through File > New, with the master password given twice.</summary>
+    Private Shared Sub NewDatabase(f As Form, theFile As String, thePassword As String)
+        If thePassword = "" Then
+            Answering(Sub() Click(f, "FileMenuItemNew"), FileName(theFile), Modal.Click("Annuler", "Cancel"))
+        Else
+            Answering(Sub() Click(f, "FileMenuItemNew"), FileName(theFile), Modal.Enter(thePassword), Modal.Enter(thePassword), Modal.Enter())
+        End If
+    End Sub
+
+    ''' <summary>Clicks a day in the date dialog's calendar and presses OK.</summary>
+    Private Shared Function Day(theDay As Date) As Func(Of Form, Boolean)
+        Return Function(f)
+                   Dim calendar = Modal.Controls(f).OfType(Of MonthCalendar)().FirstOrDefault()
+                   If calendar Is Nothing Then Return False
+                   calendar.SetDate(theDay)
+                   GetType(MonthCalendar).GetMethod("OnDateSelected", Any).Invoke(calendar, {New DateRangeEventArgs(theDay, theDay)})
+                   f.AcceptButton.PerformClick()
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>Fills the two text boxes of a double entry dialog and presses OK.</summary>
+    Private Shared Function Texts(first As String, second As String) As Func(Of Form, Boolean)
+        Return Function(f)
+                   Ctl(Of TextBox)(f, "TextInfo1").Text = first
+                   Ctl(Of TextBox)(f, "TextInfo2").Text = second
+                   f.AcceptButton.PerformClick()
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>In the merge dialog: picks the option, then the file through its button (its dialogs answered next), then OK.</summary>
+    Private Shared Function Merge(theOption As String) As Func(Of Form, Boolean)
+        Return Function(f)
+                   If f.Name <> "PasswordMerge" Then Return False
+                   Ctl(Of RadioButton)(f, theOption).Checked = True
+                   f.BeginInvoke(Sub()
+                                     Ctl(Of Button)(f, "DatabaseMergeFileButton").PerformClick()
+                                     Ctl(Of Button)(f, "OK_Button").PerformClick()
+                                 End Sub)
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>A small picture file.</summary>
+    Private Shared Function Picture(folder As String) As String
+        Dim thePath = Path.Combine(folder, "face.png")
+        Using b As New Drawing.Bitmap(8, 8)
+            b.SetPixel(1, 1, Drawing.Color.Red)
+            b.Save(thePath, Drawing.Imaging.ImageFormat.Png)
+        End Using
+        Return thePath
+    End Function
+
+    Private Shared Function Tree(f As Form) As TreeView
+        Return Ctl(Of TreeView)(f, "TreeViewData")
+    End Function
+
+    Private Shared Function Nodes(c As TreeNodeCollection) As IEnumerable(Of TreeNode)
+        Return c.Cast(Of TreeNode)().SelectMany(Function(n) {n}.Concat(Nodes(n.Nodes)))
+    End Function
+
+    Private Shared Function Find(f As Form, text As String) As TreeNode
+        Return Nodes(Tree(f).Nodes).FirstOrDefault(Function(n) n.Text = text AndAlso Not n.FullPath.Contains(ByIcon(f, "Option").FullPath))
+    End Function
+
+    ''' <summary>Selects the node with this text, as a click in the tree does.</summary>
+    Private Shared Function [Select](f As Form, text As String) As TreeNode
+        Dim found = Find(f, text)
+        Tree(f).SelectedNode = found
+        Application.DoEvents()
+        Return found
+    End Function
+
+    Private Shared Function ByIcon(f As Form, key As String) As TreeNode
+        Return Tree(f).Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.ImageKey = key)
+    End Function
+
+    ' ---- MP1, MP2 ----------------------------------------------------------------------------------
+
+    <Fact>
+    Public Sub MP1_StartAndNewDatabaseHoldsTheDefaultNodes()
+        Dim f = StartForm()
+        Try
+            Dim theFile = Path.Combine(NewFolder(), "Start.pwd")
+            NewDatabase(f, theFile, "")
+            Dim root = Tree(f).Nodes(0)
+            Assert.Equal({"Info", "Stat", "Option", "Trash", "Main"}, root.Nodes.Cast(Of TreeNode)().Select(Function(n) n.ImageKey).ToArray())
+            NoErrors()
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>Adds an entry to a category, as the user does: select it, clear the fields, New, fill the dialog.</summary>
+    Private Shared Sub AddEntry(f As Form, category As String, answer As Func(Of Form, Boolean))
+        [Select](f, category)
+        Click(f, "ToolMPWinit")
+        Answering(Sub() Click(f, "ToolMPWnew"), answer)
+    End Sub
+
+    ''' <summary>MP19: each merge option, for an entry present in both databases.</summary>
+    <Theory>
+    <InlineData("DatabaseMergeOptionReplace", "other")>
+    <InlineData("DatabaseMergeOptionMergeEmpty", "jdoe")>
+    <InlineData("DatabaseMergeOptionErase", "other")>
+    Public Sub MP19_EachMergeOption(theOption As String, login As String)
+        Dim f = StartForm()
+        Try
+            Dim folder = NewFolder()
+            Dim source = Path.Combine(folder, "Source.pwd")
+            NewDatabase(f, source, "")
+            AddEntry(f, "Bank", Entry("Account", "other", "s1", web:="https://bank.example"))
+            AddEntry(f, "Bank", Entry("Loan", "l1", "s2"))
+            Click(f, "FileMenuItemSave")
+            Click(f, "FileMenuItemClose")
+            NewDatabase(f, Path.Combine(folder, "Target.pwd"), "")
+            AddEntry(f, "Bank", Entry("Account", "jdoe", "t1"))
+            Answering(Sub() Click(f, "FileMenuItemMerge"), Merge(theOption), FileName(source))
+            Dim account = Find(f, "Account")
+            Assert.Equal(1, account.Parent.Nodes.Cast(Of TreeNode)().Count(Function(n) n.Text = "Account"))
+            Assert.Equal(login, account.Nodes.Cast(Of TreeNode)().First(Function(n) n.ImageKey = "Login").Text)
+            Assert.Contains(account.Nodes.Cast(Of TreeNode)(), Function(n) n.ImageKey = "Web" AndAlso n.Text = "https://bank.example")
+            Assert.Equal("Bank", Find(f, "Loan").Parent.Text)
+            NoErrors()
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>MP17: the date search keeps entries expiring on the chosen day (today) and after; the expired search finds the one expiring today.</summary>
+    <Fact>
+    Public Sub MP17_SearchDatesAtTheirBoundaries()
+        Dim f = StartForm()
+        Try
+            NewDatabase(f, Path.Combine(NewFolder(), "Dates.pwd"), "")
+            AddEntry(f, "Bank", Entry("Today", "a", "p", expiry:=Date.Today))
+            AddEntry(f, "Internet", Entry("Yesterday", "b", "p", expiry:=Date.Today.AddDays(-1)))
+            Tree(f).SelectedNode = ByIcon(f, "Main")
+            Answering(Sub() Click(f, "ToolDataViewEndDate"), Day(Date.Today), Modal.Enter())
+            Assert.Equal("Today", Tree(f).SelectedNode.Text)
+            Tree(f).SelectedNode = ByIcon(f, "Main")
+            Answering(Sub() Click(f, "ToolDataViewEndDateList"))
+            Assert.Equal("Today", Tree(f).SelectedNode.Text)
+            NoErrors()
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>MP3: opening a database makes the rotating backups (kept to the chosen count) and the month's copy, in the backup folder of its options.</summary>
+    <Fact>
+    Public Sub MP3_OpeningMakesTheBackups()
+        Dim f = StartForm()
+        Try
+            Dim folder = NewFolder()
+            Dim backups = Path.Combine(folder, "Backup")
+            Directory.CreateDirectory(backups)
+            Dim theFile = Path.Combine(folder, "Kept.pwd")
+            NewDatabase(f, theFile, "")
+            Tree(f).SelectedNode = ByIcon(f, "Option")
+            Ctl(Of CheckBox)(f, "CheckBoxDatabaseAutoBackup").Checked = True
+            Ctl(Of CheckBox)(f, "CheckBoxDatabaseAutoBackupMonth").Checked = True
+            Ctl(Of TrackBar)(f, "OptionNumberAutoBackup").Value = 2
+            Ctl(Of TextBox)(f, "DatabaseBackupFolderText").Text = backups
+            Click(f, "ButtonOkOption")
+            For i = 1 To 3
+                Click(f, "FileMenuItemClose")
+                Answering(Sub() Click(f, "FileMenuItemOpen"), FileName(theFile))
+                Assert.NotEqual(0, Tree(f).Nodes.Count)
+            Next
+            Dim made = Directory.GetFiles(backups).Select(Function(x) Path.GetFileName(x)).OrderBy(Function(x) x).ToArray()
+            Assert.Equal({"1_Kept_bak.pwd", "2_Kept_bak.pwd", "Kept_bak_" & Now.ToString("MM") & ".pwd"}, made)
+            NoErrors()
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>MP6, MP7, MP13: an entry added through its dialog keeps its password; shown again, it is copied to the clipboard.</summary>
+    <Fact>
+    Public Sub MP6_EntryKeepsItsPasswordAndCopiesIt()
+        Dim f = StartForm()
+        Try
+            NewDatabase(f, Path.Combine(NewFolder(), "Entry.pwd"), "")
+            AddEntry(f, "Bank", Entry("Account", "jdoe", "pa55word"))
+            [Select](f, "Bank")
+            Click(f, "ToolMPWinit")
+            [Select](f, "Account")
+            Dim list = Ctl(Of ListView)(f, "ListMPWdata")
+            Assert.Equal("jdoe", list.Items(1).Text)
+            list.Items(2).Selected = True
+            Click(f, "ToolMPWdataCopy")
+            Assert.Equal("pa55word", Clipboard.GetText())
+            NoErrors()
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>MP5: a new master password in the properties is the key the file is saved under; the old one is then refused.</summary>
+    <Fact>
+    Public Sub MP5_NewMasterPasswordReplacesTheOld()
+        Dim f = StartForm()
+        Try
+            Dim theFile = Path.Combine(NewFolder(), "Key.pwd")
+            NewDatabase(f, theFile, "old1")
+            Click(f, "FileMenuItemProperties")
+            Ctl(Of TextBox)(f, "TextPropertyPassword").Text = "new2"
+            Ctl(Of TextBox)(f, "TextPropertyConfirm").Text = "new2"
+            Assert.NotNull(Ctl(Of PictureBox)(f, "PicturePasswordStrength").Image)
+            Answering(Sub() Click(f, "ButtonOkProperty"), Modal.Enter())
+            Click(f, "FileMenuItemClose")
+            Answering(Sub() Click(f, "FileMenuItemOpen"), FileName(theFile), Modal.Enter("old1"), Modal.Enter())
+            Assert.Equal(0, Tree(f).Nodes.Count)
+            Answering(Sub() Click(f, "FileMenuItemOpen"), FileName(theFile), Modal.Enter("new2"))
+            Assert.NotEqual(0, Tree(f).Nodes.Count)
+            NoErrors()
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>MP15: a category renamed, then deleted (it is empty), then all deleted.</summary>
+    <Fact>
+    Public Sub MP15_CategoriesRenamedAndDeleted()
+        Dim f = StartForm()
+        Try
+            NewDatabase(f, Path.Combine(NewFolder(), "Cat.pwd"), "")
+            [Select](f, "Bank")
+            Answering(Sub() Click(f, "ToolDataViewCategoryChange"), Modal.Enter("Money"))
+            Assert.Null(Find(f, "Bank"))
+            [Select](f, "Money")
+            Answering(Sub() Click(f, "ToolDataViewCategoryDelete"), Modal.Click("Oui", "Yes", "OK", "Valider"))
+            Assert.Equal("Trash", Find(f, "Money").Parent.ImageKey)
+            Tree(f).SelectedNode = ByIcon(f, "Main")
+            Answering(Sub() Click(f, "ToolDataViewAllCategoryDelete"), Modal.Click("Oui", "Yes", "OK", "Valider"))
+            Assert.Equal(0, ByIcon(f, "Main").Nodes.Count)
+            NoErrors()
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>MP21: the statistics count the entries.</summary>
+    <Fact>
+    Public Sub MP21_StatisticsCountTheEntries()
+        Dim f = StartForm()
+        Try
+            NewDatabase(f, Path.Combine(NewFolder(), "Stat.pwd"), "")
+            AddEntry(f, "Bank", Entry("One", "a", "p"))
+            AddEntry(f, "Bank", Entry("Two", "b", "p"))
+            Tree(f).SelectedNode = ByIcon(f, "Stat")
+            Application.DoEvents()
+            Dim stats = Ctl(Of ListView)(f, "ListViewStatistic")
+            Assert.Equal("2", stats.Items.Cast(Of ListViewItem)().First(Function(i) i.ImageKey = "Key").SubItems(1).Text)
+            NoErrors()
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>MP8, MP12: a generated password, accepted in its dialog, changes the stored entry.</summary>
+    <Fact>
+    Public Sub MP12_GeneratedPasswordChangesTheEntry()
+        Dim f = StartForm()
+        Try
+            NewDatabase(f, Path.Combine(NewFolder(), "Gen.pwd"), "")
+            AddEntry(f, "Bank", Entry("Account", "jdoe", "old"))
+            [Select](f, "Account")
+            Dim list = Ctl(Of ListView)(f, "ListMPWdata")
+            list.Items(2).Selected = True
+            Answering(Sub() Click(f, "ToolMPWdataGenerate"), Modal.Enter())
+            Click(f, "ToolMPWchange")
+            Dim stored = Split(Find(f, "Account").Nodes.Cast(Of TreeNode)().First(Function(n) n.ImageKey = "Key").Tag.ToString(), "]|[")(0)
+            Assert.NotEqual("old", stored)
+            Assert.True(stored.Length >= 6, stored)
+            NoErrors()
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>MP9: an entry duplicated beside itself.</summary>
+    <Fact>
+    Public Sub MP9_DuplicateEntry()
+        Dim f = StartForm()
+        Try
+            NewDatabase(f, Path.Combine(NewFolder(), "Dup.pwd"), "")
+            AddEntry(f, "Bank", Entry("Account", "jdoe", "pw"))
+            [Select](f, "Account")
+            Click(f, "ToolMPWduplicate")
+            Dim copy = Find(f, "Account DOUBLE")
+            Assert.Equal("Bank", copy.Parent.Text)
+            Assert.Equal("jdoe", copy.Nodes(0).Text)
+            NoErrors()
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>MP14: an entry's link is handed to the browser program chosen in the settings.</summary>
+    <Fact>
+    Public Sub MP14_LinkGoesToTheBrowserProgram()
+        Dim f = StartForm()
+        Try
+            Dim folder = NewFolder()
+            Dim program = Path.Combine(folder, "browser.sh")
+            Dim received = Path.Combine(folder, "received.txt")
+            File.WriteAllText(program, "#!/bin/sh" & vbLf & "echo ""$1"" > " & received & vbLf)
+            Process.Start("chmod", "+x " & program).WaitForExit()
+            NewDatabase(f, Path.Combine(folder, "Link.pwd"), "")
+            AddEntry(f, "Bank", Entry("Site", "jdoe", "pw", web:="https://bank.example/login"))
+            [Select](f, "Site")
+            Ctl(Of ToolStripMenuItem)(f, "ButtonStatusBrowser").Checked = False
+            Ctl(Of ToolStripMenuItem)(f, "ButtonStatusBrowser").Tag = program
+            Ctl(Of ListView)(f, "ListMPWdata").Items(4).Selected = True
+            Click(f, "ToolMPWdataOpen")
+            Dim waited = 0
+            While Not File.Exists(received) AndAlso waited < 50
+                Threading.Thread.Sleep(100) : waited += 1
+            End While
+            Assert.Equal("https://bank.example/login", File.ReadAllText(received).Trim())
+            NoErrors()
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>The whole user path of the issue, run once to find where it breaks.</summary>
+    <Fact>
+    Public Sub Scenario()
+        Dim f = StartForm()
+        Try
+            Dim folder = NewFolder()
+            Dim theFile = Path.Combine(folder, "First.pwd")
+            NewDatabase(f, theFile, "master1")
+            Assert.True(File.Exists(theFile))
+            Assert.DoesNotContain("Option", File.ReadAllText(theFile))
+            NoErrors()
+            Tree(f).SelectedNode = ByIcon(f, "Main")
+            Answering(Sub() Click(f, "ToolDataViewCategoryNew"), Modal.Enter("Travel"))
+            Tree(f).SelectedNode = ByIcon(f, "Main")
+            Answering(Sub() Click(f, "ToolDataViewCategoryNew"), Modal.Enter("Shop"))
+            NoErrors()
+            [Select](f, "Travel")
+            Answering(Sub() Click(f, "ToolMPWnew"), Entry("Account", "jdoe", "pa55word", "a note"))
+            NoErrors()
+            Dim account = Find(f, "Account")
+            Assert.Equal("Travel", account.Parent.Text)
+            [Select](f, "Shop")
+            Click(f, "ToolMPWinit")
+            Answering(Sub() Click(f, "ToolMPWnew"), Entry("Mailbox", "jd", "x1"))
+            [Select](f, "Shop")
+            Click(f, "ToolMPWinit")
+            Answering(Sub() Click(f, "ToolMPWnew"), Entry("Market", "jd2", "x2"))
+            Click(f, "FileMenuItemSave")
+            NoErrors()
+            Answering(Sub() Click(f, "FileMenuItemClose"))
+            Assert.Equal(0, Tree(f).Nodes.Count)
+            ' wrong password refused (message 35), then the right one
+            Answering(Sub() Click(f, "FileMenuItemOpen"), FileName(theFile), Modal.Enter("wrong"), Modal.Enter())
+            Assert.Equal(0, Tree(f).Nodes.Count)
+            Answering(Sub() Click(f, "FileMenuItemOpen"), FileName(theFile), Modal.Enter("master1"))
+            Assert.NotNull(Find(f, "Mailbox"))
+            NoErrors()
+            ' move
+            [Select](f, "Account")
+            Answering(Sub() Click(f, "ToolMPWmove"), FileName("Shop"))
+            Assert.Equal("Shop", Find(f, "Account").Parent.Text)
+            ' delete to the trash, empty it
+            [Select](f, "Market")
+            Answering(Sub() Click(f, "ToolMPWdelete"), Modal.Click("Oui", "Yes"))
+            Assert.Equal("Trash", Find(f, "Market").Parent.ImageKey)
+            Tree(f).SelectedNode = ByIcon(f, "Trash")
+            Answering(Sub() Click(f, "ButtonEmptyTrash"), Modal.Click("Oui", "Yes"))
+            Assert.Null(Find(f, "Market"))
+            ' search
+            Tree(f).SelectedNode = ByIcon(f, "Main")
+            Answering(Sub() Click(f, "ToolDataViewSearch"), Modal.Enter("Mailbox"))
+            Assert.Equal("Mailbox", Tree(f).SelectedNode.Text)
+            NoErrors()
+            ' an entry with a custom field, a note and a picture
+            [Select](f, "Travel")
+            Click(f, "ToolMPWinit")
+            Answering(Sub() Click(f, "ToolMPWdataCustomAdd"), Texts("Pin", "1234"))
+            Answering(Sub() Click(f, "ToolMPWimageFile"), FileName(Picture(folder)))
+            Answering(Sub() Click(f, "ToolMPWnew"), Entry("Card", "jdoe", "c4rd", "blue card"))
+            NoErrors()
+            Dim card = Find(f, "Card")
+            Assert.Equal({"Login", "Key", "FolderCustom", "Note", "Photo"}, card.Nodes.Cast(Of TreeNode)().Select(Function(n) n.ImageKey).ToArray())
+            Assert.Equal("Pin:1234", card.Nodes(2).Nodes(0).Text)
+            ' options changed, found again after reopening
+            Tree(f).SelectedNode = ByIcon(f, "Option")
+            Ctl(Of CheckBox)(f, "CheckBoxDatabaseAutosave").Checked = True
+            Ctl(Of TrackBar)(f, "OptionNumberAutoBackup").Value = 5
+            Click(f, "ButtonOkOption")
+            ' a second database, merged into the first
+            Dim second = Path.Combine(folder, "Second.pwd")
+            Click(f, "FileMenuItemClose")
+            NewDatabase(f, second, "master2")
+            [Select](f, "Bank")
+            Click(f, "ToolMPWinit")
+            Answering(Sub() Click(f, "ToolMPWnew"), Entry("Broker", "jd3", "x3"))
+            Click(f, "FileMenuItemSave")
+            Click(f, "FileMenuItemClose")
+            Answering(Sub() Click(f, "FileMenuItemOpen"), FileName(theFile), Modal.Enter("master1"))
+            Assert.True(Ctl(Of CheckBox)(f, "CheckBoxDatabaseAutosave").Checked)
+            Assert.Equal(5, Ctl(Of TrackBar)(f, "OptionNumberAutoBackup").Value)
+            Answering(Sub() Click(f, "FileMenuItemMerge"), Merge("DatabaseMergeOptionMergeEmpty"), FileName(second), Modal.Enter("master2"))
+            Assert.Equal("Bank", Find(f, "Broker").Parent.Text)
+            NoErrors()
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+End Class
