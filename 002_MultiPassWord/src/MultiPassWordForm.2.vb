@@ -299,10 +299,12 @@ Partial Public Class MultiPassWordForm
                 ' The separator is appended on every check, before the result is known.
                 LabelNewRelease.Text &= " - "
                 ' The host name comes from message 100 of the language database.
-                LabelNewRelease.Visible = LibraryGlobal.AppMgnt.CheckNewVersionProgram("https://" & LanguageMgnt.GetMessage(100, Nothing) & "/MultiPassWord/release.html", Nothing, False) = MsgBoxResult.Yes
+                Dim isNewer As Boolean = LibraryGlobal.AppMgnt.CheckNewVersionProgram("https://" & LanguageMgnt.GetMessage(100, Nothing) & "/MultiPassWord/release.html", Nothing, False) = MsgBoxResult.Yes
+                LabelNewRelease.Visible = isNewer
                 ' The date is saved only when no newer release is found, so an available release
-                ' keeps being reported at each start after the interval.
-                If Not LabelNewRelease.Visible Then
+                ' keeps being reported at each start after the interval. (Visible reads False
+                ' while the window is not shown yet, so the answer itself is tested.)
+                If Not isNewer Then
                     PreferencesMgnt.SetPreferences("LastCheckRelease", Format(Now, "yyyy-MM-dd"), "Global")
                 End If
             End If
