@@ -170,6 +170,34 @@ Public Class OutsideHostTests
         End Try
     End Sub
 
+    ' MP28 at start: the release check runs when the last one is more than 5 days old.
+    <Fact>
+    Public Sub MultiPassWordReportsTheNewerVersionAtStart()
+        UiContext()
+        Dim f As New MultiPassWord.MultiPassWordForm
+        Dim checkAtStart = Part(Of ToolStripMenuItem)(f, "ButtonStatusCheckRelease")
+        If Not checkAtStart.Checked Then checkAtStart.PerformClick()
+        PreferencesMgnt.SetPreferences("LastCheckRelease", "2000-01-01", "Global")
+        Assert.True(PreferencesMgnt.SavPreferences(True))
+        f.Close()
+        Try
+            WithWebSite(WebSite, Sub()
+                                     Dim started As New MultiPassWord.MultiPassWordForm
+                                     Try
+                                         ' A newer release found: LabelNewRelease is set visible, and the date of the
+                                         ' check is not kept, so the next start reports it again.
+                                         Assert.Equal("2000-01-01", PreferencesMgnt.GetPreferences("LastCheckRelease", "", "Global"))
+                                     Finally
+                                         started.Close()
+                                     End Try
+                                 End Sub)
+        Finally
+            ' The next start checks again in 5 days only, as after a check that finds nothing.
+            PreferencesMgnt.SetPreferences("LastCheckRelease", Format(Now, "yyyy-MM-dd"), "Global")
+            PreferencesMgnt.SavPreferences(True)
+        End Try
+    End Sub
+
     ' MP28 on demand: Help ▸ Internet ▸ version, against a site that holds the program's own version.
     <Fact>
     Public Sub MultiPassWordReleaseCheckAnswersUpToDateForItsOwnVersion()
