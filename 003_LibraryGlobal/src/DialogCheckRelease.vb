@@ -270,9 +270,11 @@ Public Class DialogCheckRelease
                 If Not TheDocument.LoadHtmlUrl(theUrl, HtmlDataMgnt.HtmlDataProcess.VersionData) Then
                     logIt("CheckReleaseDlg- unable to load the web page to check the software version with other method.")
                 Else
-                    ' This polls with DoEvents until the page is loaded or has failed. Clicks and
-                    ' key presses on this dialog, including Close, are processed during the wait.
-                    Do While Not TheDocument.isLoaded And Not TheDocument.isError
+                    ' This polls with DoEvents until the page is loaded or has failed, 30 seconds at
+                    ' most (a WebBrowser never completes under Mono). Clicks and key presses on this
+                    ' dialog, including Close, are processed during the wait.
+                    Dim theLimit As Date = Now.AddSeconds(30)
+                    Do While Not TheDocument.isLoaded And Not TheDocument.isError And Now < theLimit
                         System.Windows.Forms.Application.DoEvents()
                     Loop
                     ' if something is wrong get out
