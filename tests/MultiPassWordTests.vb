@@ -438,6 +438,32 @@ Public Class MultiPassWordTests
         End Try
     End Sub
 
+    ''' <summary>MP16, MP22: a default category added in the options, the phone program and the large font are kept in the database and found again after reopening; the new default category is then added.</summary>
+    <Fact>
+    Public Sub MP22_OptionsRoundTrip()
+        Dim f = StartForm()
+        Try
+            Dim theFile = Path.Combine(NewFolder(), "Options.pwd")
+            NewDatabase(f, theFile, "k")
+            Tree(f).SelectedNode = ByIcon(f, "Option")
+            Answering(Sub() Click(f, "ToolDefaultCategoryAdd"), Modal.Enter("Games"))
+            Ctl(Of TextBox)(f, "TextPhoneProgram").Text = "/usr/bin/phone"
+            Ctl(Of RadioButton)(f, "RadioDatabaseFontLarge").Checked = True
+            Click(f, "ButtonOkOption")
+            Click(f, "FileMenuItemClose")
+            Answering(Sub() Click(f, "FileMenuItemOpen"), FileName(theFile), Modal.Enter("k"))
+            Assert.Equal("/usr/bin/phone", Ctl(Of TextBox)(f, "TextPhoneProgram").Text)
+            Assert.True(Ctl(Of RadioButton)(f, "RadioDatabaseFontLarge").Checked)
+            Assert.Contains(Ctl(Of ListView)(f, "ListDefaultCategory").Items.Cast(Of ListViewItem)(), Function(i) i.Text = "Games")
+            Tree(f).SelectedNode = ByIcon(f, "Main")
+            Click(f, "ToolDataViewCategoryNewDefault")
+            Assert.Equal("Main", Find(f, "Games").Parent.ImageKey)
+            NoErrors()
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
     ''' <summary>The whole user path of the issue, run once to find where it breaks.</summary>
     <Fact>
     Public Sub Scenario()
