@@ -29,7 +29,7 @@ Public Class MultiPassWordTests
         PreferencesMgnt.SetPreferences("LastDatabase", "", "Global")
         PreferencesMgnt.SetPreferences("FirstLaunch", False)
         PreferencesMgnt.SavPreferences(True)
-        ErrorListMgnt.theErrorList.initErrorList()
+        If ErrorListMgnt.theErrorList IsNot Nothing Then ErrorListMgnt.theErrorList.initErrorList()
         Dim f As New MultiPassWordForm()
         f.Show()
         Application.DoEvents()
@@ -38,6 +38,7 @@ Public Class MultiPassWordTests
 
     ''' <summary>The errors the program recorded since the form started.</summary>
     Private Shared Function Errors() As String
+        If ErrorListMgnt.theErrorList Is Nothing Then Return ""
         Dim theList = CType(GetType(ErrorListMgnt.ErrorMgnt).GetField("errorList", Any).GetValue(ErrorListMgnt.theErrorList), Microsoft.VisualBasic.Collection)
         Return String.Join(vbLf, theList.Cast(Of Object)().Select(Function(x) x.ToString()))
     End Function
