@@ -29,7 +29,7 @@ Public Class MultiPassWordTests
         PreferencesMgnt.SetPreferences("LastDatabase", "", "Global")
         PreferencesMgnt.SetPreferences("FirstLaunch", False)
         PreferencesMgnt.SavPreferences(True)
-        ErrorListMgnt.theErrorList.initErrorList()
+        If ErrorListMgnt.theErrorList IsNot Nothing Then ErrorListMgnt.theErrorList.initErrorList()
         Dim f As New MultiPassWordForm()
         f.Show()
         Application.DoEvents()
@@ -38,6 +38,7 @@ Public Class MultiPassWordTests
 
     ''' <summary>The errors the program recorded since the form started.</summary>
     Private Shared Function Errors() As String
+        If ErrorListMgnt.theErrorList Is Nothing Then Return ""
         Dim theList = CType(GetType(ErrorListMgnt.ErrorMgnt).GetField("errorList", Any).GetValue(ErrorListMgnt.theErrorList), Microsoft.VisualBasic.Collection)
         Return String.Join(vbLf, theList.Cast(Of Object)().Select(Function(x) x.ToString()))
     End Function
@@ -432,6 +433,32 @@ Public Class MultiPassWordTests
                 Threading.Thread.Sleep(100) : waited += 1
             End While
             Assert.Equal("https://bank.example/login", File.ReadAllText(received).Trim())
+            NoErrors()
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>MP16, MP22: a default category added in the options, the phone program and the large font are kept in the database and found again after reopening; the new default category is then added.</summary>
+    <Fact>
+    Public Sub MP22_OptionsRoundTrip()
+        Dim f = StartForm()
+        Try
+            Dim theFile = Path.Combine(NewFolder(), "Options.pwd")
+            NewDatabase(f, theFile, "k")
+            Tree(f).SelectedNode = ByIcon(f, "Option")
+            Answering(Sub() Click(f, "ToolDefaultCategoryAdd"), Modal.Enter("Games"))
+            Ctl(Of TextBox)(f, "TextPhoneProgram").Text = "/usr/bin/phone"
+            Ctl(Of RadioButton)(f, "RadioDatabaseFontLarge").Checked = True
+            Click(f, "ButtonOkOption")
+            Click(f, "FileMenuItemClose")
+            Answering(Sub() Click(f, "FileMenuItemOpen"), FileName(theFile), Modal.Enter("k"))
+            Assert.Equal("/usr/bin/phone", Ctl(Of TextBox)(f, "TextPhoneProgram").Text)
+            Assert.True(Ctl(Of RadioButton)(f, "RadioDatabaseFontLarge").Checked)
+            Assert.Contains(Ctl(Of ListView)(f, "ListDefaultCategory").Items.Cast(Of ListViewItem)(), Function(i) i.Text = "Games")
+            Tree(f).SelectedNode = ByIcon(f, "Main")
+            Click(f, "ToolDataViewCategoryNewDefault")
+            Assert.Equal("Main", Find(f, "Games").Parent.ImageKey)
             NoErrors()
         Finally
             f.Dispose()
