@@ -14,7 +14,7 @@ Public Class LanguageDialogTests
     ''' <summary>Each test starts with the program's interface labels as a fresh default database and no errors.</summary>
     Public Sub New()
         LanguageMgnt.currentLanguage = New Language(Nothing, Nothing, False, False, Nothing, True, True)
-        ErrorListMgnt.theErrorList.initErrorList()
+        If ErrorListMgnt.theErrorList IsNot Nothing Then ErrorListMgnt.theErrorList.initErrorList()
     End Sub
 
     Private Shared Function NewFolder() As String

@@ -36,7 +36,7 @@ Public Class MultiPassWordProgramTests
         PreferencesMgnt.SetPreferences("LastDatabase", "", "Global")
         PreferencesMgnt.SetPreferences("FirstLaunch", False)
         PreferencesMgnt.SavPreferences(True)
-        ErrorListMgnt.theErrorList.initErrorList()
+        If ErrorListMgnt.theErrorList IsNot Nothing Then ErrorListMgnt.theErrorList.initErrorList()
         Dim f As New MultiPassWordForm()
         f.Show()
         Application.DoEvents()
@@ -449,7 +449,7 @@ Public Class MultiPassWordProgramTests
             ErrorListMgnt.AddError("MP26 error shown in the list", False, False, False, False)
             Answering(Sub() Click(f, "ButtonStatusError"), CloseIt(shown))
             Assert.Equal(2, shown.Count)
-            ErrorListMgnt.theErrorList.initErrorList()
+            If ErrorListMgnt.theErrorList IsNot Nothing Then ErrorListMgnt.theErrorList.initErrorList()
 
             ' Browser program: unchecking the default browser asks for the program, kept in the preferences.
             Dim browser = Ctl(Of ToolStripMenuItem)(f, "ButtonStatusBrowser")
