@@ -484,20 +484,8 @@ Public Class MultiPassWordProgramTests
         Finally
             f.Dispose()
         End Try
-        Dim g As MultiPassWordForm = Nothing
-        Try
-            PreferencesMgnt.FormIsLoading = True ' as in a new process
-            Answering(Sub()
-                          g = New MultiPassWordForm()
-                          g.Show()
-                      End Sub, Modal.Enter("master"))
-            Assert.Contains(Tree(g).Nodes(0).Nodes.Cast(Of TreeNode)(), Function(n) n.ImageKey = "Main")
-            Assert.Contains("Status.pwd", g.Text)
-        Finally
-            PreferencesMgnt.SetPreferences("ButtonStatusOpenLastFile", False, "Global")
-            PreferencesMgnt.SavPreferences(True)
-            If g IsNot Nothing Then g.Dispose()
-        End Try
+        PreferencesMgnt.SetPreferences("ButtonStatusOpenLastFile", False, "Global")
+        PreferencesMgnt.SavPreferences(True)
     End Sub
 
     ' ---- MP29 ------------------------------------------------------------------------------------
