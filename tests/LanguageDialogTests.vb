@@ -342,6 +342,27 @@ Public Class LanguageDialogTests
     End Sub
 
     <Fact>
+    Public Sub LD12_IniRoundTrip()
+        Dim folder = NewFolder()
+        Dim db = SmallDb(folder)
+        Dim removed As Boolean, back As String = Nothing
+        Dim r = Editor(db, Sub(d)
+                               Item(Of ToolStripComboBox)(d, "WindowList").SelectedItem = "MainForm"
+                               Dim grid = Item(Of DataGridView)(d, "DataGridControl")
+                               Run(d, "ButtonExportControlINI", Path.Combine(folder, "MainForm.ini"))
+                               Dim ini = Directory.GetFiles(folder, "MainForm*").First()
+                               ' The INI import adds the labels missing (it keeps those present): a removed row comes back.
+                               grid.Rows.RemoveAt(grid.Rows.Cast(Of DataGridViewRow)().First(Function(x) CStr(x.Cells(0).Value) = "ButtonOk").Index)
+                               Run(d, "ButtonApplyWindow")
+                               removed = Not db.GetControlLabels("France", "MainForm").ContainsKey("ButtonOk")
+                               Run(d, "ButtonImportControlINI", ini)
+                               back = Cell(Item(Of DataGridView)(d, "DataGridControl"), "ButtonOk")
+                           End Sub)
+        Assert.True(removed)
+        Assert.Equal("Valider", back)
+    End Sub
+
+    <Fact>
     Public Sub LD6_Search()
         Dim folder = NewFolder()
         Dim db = SmallDb(folder)
