@@ -363,6 +363,35 @@ Public Class LanguageDialogTests
     End Sub
 
     <Fact>
+    Public Sub LD7_CompareWithAnotherLanguage()
+        Dim folder = NewFolder()
+        Dim db = SmallDb(folder)
+        Dim status As New Dictionary(Of String, String), info As String = Nothing
+        ' The language list is answered when shown; the result list hides its OK button (also its default button): the user reads it and closes it.
+        Dim answer = Function(f As Form)
+                         If TypeOf f IsNot GridViewDialog Then Return ComboAnswer("English")(f)
+                         Dim list = Item(Of DataGridView)(f, "DataGVlist")
+                         For Each x As DataGridViewRow In list.Rows
+                             If Not x.IsNewRow Then status(CStr(x.Cells(0).Value)) = CStr(x.Cells(list.ColumnCount - 1).Value)
+                         Next
+                         info = Item(Of Label)(f, "LabelInfo").Text
+                         f.DialogResult = DialogResult.Cancel
+                         Return True
+                     End Function
+        Dim r = Editor(db, Sub(d)
+                               Using m As New Modal(answer, answer)
+                                   Item(Of ToolStripItem)(d, "ButtonCompareApplication").PerformClick()
+                                   For i = 1 To 5 : Application.DoEvents() : Next
+                               End Using
+                           End Sub)
+        Assert.Equal(LanguageMgnt.GetMessage(70, Nothing), status("1001"))
+        Assert.Equal(LanguageMgnt.GetMessage(70, Nothing), status("1002"))
+        Assert.Equal(LanguageMgnt.GetMessage(71, Nothing), status("1003"))
+        ' Both languages also hold the program's own interface labels, one fewer in English.
+        Assert.Equal("France #" & db.GetGenericLabels("France").Count & " vs English #" & db.GetGenericLabels("English").Count, info)
+    End Sub
+
+    <Fact>
     Public Sub LD6_Search()
         Dim folder = NewFolder()
         Dim db = SmallDb(folder)
