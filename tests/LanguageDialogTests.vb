@@ -409,6 +409,29 @@ Public Class LanguageDialogTests
     End Sub
 
     <Fact>
+    Public Sub LD6_SearchAndReplace()
+        Dim folder = NewFolder()
+        Dim db = SmallDb(folder)
+        Dim replaced As String = Nothing
+        Dim r = Editor(db, Sub(d)
+                               Dim grid = Item(Of DataGridView)(d, "DataGridApplication")
+                               grid.ClearSelection()
+                               grid.Rows.Cast(Of DataGridViewRow)().First(Function(x) CStr(x.Cells(0).Value) = "1003").Cells(1).Selected = True
+                               Using m As New Modal(Function(f)
+                                                        Item(Of TextBox)(f, "TextInfo1").Text = "fichier"
+                                                        Item(Of TextBox)(f, "TextInfo2").Text = "document"
+                                                        Return Modal.Click()(f)
+                                                    End Function)
+                                   Item(Of ToolStripItem)(d, "ButtonSearchReplaceApplication").PerformClick()
+                               End Using
+                               replaced = Cell(grid, "1003")
+                               Run(d, "ButtonApplyApplicationChange")
+                           End Sub)
+        Assert.Equal("Ouvrir le document", replaced)
+        Assert.Equal("Ouvrir le document", New Language(db.dataFile, , False, , Path.Combine(folder, "Backup"), False).GetMessage(1003, "France"))
+    End Sub
+
+    <Fact>
     Public Sub LD8_CopyRowToClipboard()
         Dim folder = NewFolder()
         Dim db = SmallDb(folder)
