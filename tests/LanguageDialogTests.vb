@@ -432,6 +432,30 @@ Public Class LanguageDialogTests
     End Sub
 
     <Fact>
+    Public Sub LD10_WordReferenceWritesTheCell()
+        Dim folder = NewFolder()
+        Dim db = SmallDb(folder)
+        Dim original As String = Nothing, written As String = Nothing
+        Dim r = Editor(db, Sub(d)
+                               Dim grid = Item(Of DataGridView)(d, "DataGridApplication")
+                               grid.ClearSelection()
+                               grid.Rows.Cast(Of DataGridViewRow)().First(Function(x) CStr(x.Cells(0).Value) = "1002").Cells(1).Selected = True
+                               ' Its Translate button first pings www.wordreference.com (no host here): the translation is typed in.
+                               Using m As New Modal(Function(f)
+                                                        If TypeOf f IsNot WordReferenceDialog Then Return False
+                                                        original = Item(Of TextBox)(f, "TextOriginalLanguage").Text
+                                                        Item(Of TextBox)(f, "TextTranslatedLanguage").Text = "File"
+                                                        Return Modal.Click("OK")(f)
+                                                    End Function)
+                                   Item(Of ToolStripItem)(d, "ButtonWRTranslateApplication").PerformClick()
+                               End Using
+                               written = Cell(grid, "1002")
+                           End Sub)
+        Assert.Equal("Fichier", original)
+        Assert.Equal("File", written)
+    End Sub
+
+    <Fact>
     Public Sub LD8_CopyRowToClipboard()
         Dim folder = NewFolder()
         Dim db = SmallDb(folder)
