@@ -342,6 +342,56 @@ Public Class LanguageDialogTests
     End Sub
 
     <Fact>
+    Public Sub LD12_IniRoundTrip()
+        Dim folder = NewFolder()
+        Dim db = SmallDb(folder)
+        Dim removed As Boolean, back As String = Nothing
+        Dim r = Editor(db, Sub(d)
+                               Item(Of ToolStripComboBox)(d, "WindowList").SelectedItem = "MainForm"
+                               Dim grid = Item(Of DataGridView)(d, "DataGridControl")
+                               Run(d, "ButtonExportControlINI", Path.Combine(folder, "MainForm.ini"))
+                               Dim ini = Directory.GetFiles(folder, "MainForm*").First()
+                               ' The INI import adds the labels missing (it keeps those present): a removed row comes back.
+                               grid.Rows.RemoveAt(grid.Rows.Cast(Of DataGridViewRow)().First(Function(x) CStr(x.Cells(0).Value) = "ButtonOk").Index)
+                               Run(d, "ButtonApplyWindow")
+                               removed = Not db.GetControlLabels("France", "MainForm").ContainsKey("ButtonOk")
+                               Run(d, "ButtonImportControlINI", ini)
+                               back = Cell(Item(Of DataGridView)(d, "DataGridControl"), "ButtonOk")
+                           End Sub)
+        Assert.True(removed)
+        Assert.Equal("Valider", back)
+    End Sub
+
+    <Fact>
+    Public Sub LD7_CompareWithAnotherLanguage()
+        Dim folder = NewFolder()
+        Dim db = SmallDb(folder)
+        Dim status As New Dictionary(Of String, String), info As String = Nothing
+        ' The language list is answered when shown; the result list hides its OK button (also its default button): the user reads it and closes it.
+        Dim answer = Function(f As Form)
+                         If TypeOf f IsNot GridViewDialog Then Return ComboAnswer("English")(f)
+                         Dim list = Item(Of DataGridView)(f, "DataGVlist")
+                         For Each x As DataGridViewRow In list.Rows
+                             If Not x.IsNewRow Then status(CStr(x.Cells(0).Value)) = CStr(x.Cells(list.ColumnCount - 1).Value)
+                         Next
+                         info = Item(Of Label)(f, "LabelInfo").Text
+                         f.DialogResult = DialogResult.Cancel
+                         Return True
+                     End Function
+        Dim r = Editor(db, Sub(d)
+                               Using m As New Modal(answer, answer)
+                                   Item(Of ToolStripItem)(d, "ButtonCompareApplication").PerformClick()
+                                   For i = 1 To 5 : Application.DoEvents() : Next
+                               End Using
+                           End Sub)
+        Assert.Equal(LanguageMgnt.GetMessage(70, Nothing), status("1001"))
+        Assert.Equal(LanguageMgnt.GetMessage(70, Nothing), status("1002"))
+        Assert.Equal(LanguageMgnt.GetMessage(71, Nothing), status("1003"))
+        ' Both languages also hold the program's own interface labels, one fewer in English.
+        Assert.Equal("France #" & db.GetGenericLabels("France").Count & " vs English #" & db.GetGenericLabels("English").Count, info)
+    End Sub
+
+    <Fact>
     Public Sub LD6_Search()
         Dim folder = NewFolder()
         Dim db = SmallDb(folder)
@@ -356,6 +406,53 @@ Public Class LanguageDialogTests
                                Run(d, "ButtonApplyApplicationChange")
                            End Sub)
         Assert.Equal("1003", found)
+    End Sub
+
+    <Fact>
+    Public Sub LD6_SearchAndReplace()
+        Dim folder = NewFolder()
+        Dim db = SmallDb(folder)
+        Dim replaced As String = Nothing
+        Dim r = Editor(db, Sub(d)
+                               Dim grid = Item(Of DataGridView)(d, "DataGridApplication")
+                               grid.ClearSelection()
+                               grid.Rows.Cast(Of DataGridViewRow)().First(Function(x) CStr(x.Cells(0).Value) = "1003").Cells(1).Selected = True
+                               Using m As New Modal(Function(f)
+                                                        Item(Of TextBox)(f, "TextInfo1").Text = "fichier"
+                                                        Item(Of TextBox)(f, "TextInfo2").Text = "document"
+                                                        Return Modal.Click()(f)
+                                                    End Function)
+                                   Item(Of ToolStripItem)(d, "ButtonSearchReplaceApplication").PerformClick()
+                               End Using
+                               replaced = Cell(grid, "1003")
+                               Run(d, "ButtonApplyApplicationChange")
+                           End Sub)
+        Assert.Equal("Ouvrir le document", replaced)
+        Assert.Equal("Ouvrir le document", New Language(db.dataFile, , False, , Path.Combine(folder, "Backup"), False).GetMessage(1003, "France"))
+    End Sub
+
+    <Fact>
+    Public Sub LD10_WordReferenceWritesTheCell()
+        Dim folder = NewFolder()
+        Dim db = SmallDb(folder)
+        Dim original As String = Nothing, written As String = Nothing
+        Dim r = Editor(db, Sub(d)
+                               Dim grid = Item(Of DataGridView)(d, "DataGridApplication")
+                               grid.ClearSelection()
+                               grid.Rows.Cast(Of DataGridViewRow)().First(Function(x) CStr(x.Cells(0).Value) = "1002").Cells(1).Selected = True
+                               ' Its Translate button first pings www.wordreference.com (no host here): the translation is typed in.
+                               Using m As New Modal(Function(f)
+                                                        If TypeOf f IsNot WordReferenceDialog Then Return False
+                                                        original = Item(Of TextBox)(f, "TextOriginalLanguage").Text
+                                                        Item(Of TextBox)(f, "TextTranslatedLanguage").Text = "File"
+                                                        Return Modal.Click("OK")(f)
+                                                    End Function)
+                                   Item(Of ToolStripItem)(d, "ButtonWRTranslateApplication").PerformClick()
+                               End Using
+                               written = Cell(grid, "1002")
+                           End Sub)
+        Assert.Equal("Fichier", original)
+        Assert.Equal("File", written)
     End Sub
 
     <Fact>
