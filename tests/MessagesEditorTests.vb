@@ -32,7 +32,9 @@ Public Class MessagesEditorTests
     ''' <summary>The main window as the program starts it: constructor, then shown (Load).</summary>
     Private Shared Function StartForm() As MessagesEditor.MessagesEditorForm
         ' The data folder is the runner's folder (the exe's folder), whatever another test stored.
+        ' A start has no preferences object yet (another test may have left one on its own file).
         Dim dataDir = FileSystemLib.CheckPath(Application.StartupPath)
+        PreferencesMgnt.StopPreferences()
         PreferencesMgnt.ChangePrefsDirectory(dataDir)
         PreferencesMgnt.SetPreferences("DefaultMainDirectory", dataDir)
         PreferencesMgnt.SetPreferences("ButtonStatusMyDocuments", False)
