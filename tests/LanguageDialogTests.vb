@@ -143,6 +143,7 @@ Public Class LanguageDialogTests
     End Sub
 
     Private Shared Function Errors() As String
+        If ErrorListMgnt.theErrorList Is Nothing Then Return ""
         Dim c = CType(GetType(ErrorListMgnt.ErrorMgnt).GetField("errorList", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(ErrorListMgnt.theErrorList), Microsoft.VisualBasic.Collection)
         Return String.Join(" / ", c.Cast(Of Object)().Select(Function(o) o.ToString()))
     End Function

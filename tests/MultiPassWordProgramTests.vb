@@ -45,6 +45,7 @@ Public Class MultiPassWordProgramTests
 
     ''' <summary>The errors the program recorded since the form started.</summary>
     Private Shared Function Errors() As String
+        If ErrorListMgnt.theErrorList Is Nothing Then Return ""
         Dim theList = CType(GetType(ErrorListMgnt.ErrorMgnt).GetField("errorList", Any).GetValue(ErrorListMgnt.theErrorList), Microsoft.VisualBasic.Collection)
         Return String.Join(vbLf, theList.Cast(Of Object)().Select(Function(x) x.ToString()))
     End Function
