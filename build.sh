@@ -4,7 +4,10 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 dotnet build Build.sln -nologo -v q -clp:ErrorsOnly
-runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
+# The runner's folder is the programs' start folder under the tests (their data lands there): a fresh copy each run.
+runner="$(mktemp -d)"
+cp -r "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/." "$runner/"
+runner="$runner/xunit.console.exe"
 stubs="website smtp translate"
 for s in $stubs; do bash "stubs/$s/start.sh" >/dev/null; done
 trap 'for s in $stubs; do bash "stubs/$s/stop.sh" >/dev/null 2>&1 || true; done' EXIT
