@@ -25,17 +25,21 @@ Public Class MultiPassWordProgramTests
         Return FileSystemLib.CheckPath(FileSystemLib.CheckPath(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)) & GetType(MultiPassWordForm).Assembly.GetName().Name)
     End Function
 
-    ''' <summary>Starts the main form as the program does, without the release check or the reopening of a former database.</summary>
-    Private Shared Function StartForm() As MultiPassWordForm
+    ''' <summary>Starts the main form as a new process of the program does, without the release check;
+    ''' the former database is reopened only when asked for (then its saved settings stay).</summary>
+    Private Shared Function StartForm(Optional reopen As Boolean = False) As MultiPassWordForm
         Dim main = MainDir()
         Directory.CreateDirectory(main)
         PreferencesMgnt.StopPreferences()
         PreferencesMgnt.ChangePrefsDirectory(main)
         PreferencesMgnt.SetPreferences("ButtonStatusCheckRelease", False, "Global")
-        PreferencesMgnt.SetPreferences("ButtonStatusOpenLastFile", False, "Global")
-        PreferencesMgnt.SetPreferences("LastDatabase", "", "Global")
+        If Not reopen Then
+            PreferencesMgnt.SetPreferences("ButtonStatusOpenLastFile", False, "Global")
+            PreferencesMgnt.SetPreferences("LastDatabase", "", "Global")
+        End If
         PreferencesMgnt.SetPreferences("FirstLaunch", False)
         PreferencesMgnt.SavPreferences(True)
+        PreferencesMgnt.FormIsLoading = True
         If ErrorListMgnt.theErrorList IsNot Nothing Then ErrorListMgnt.theErrorList.initErrorList()
         Dim f As New MultiPassWordForm()
         f.Show()
@@ -418,6 +422,29 @@ Public Class MultiPassWordProgramTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub MP25_RestoreTheDefaultLanguageFile()
+        ' The shipped backup beside the program: under the tests that is the runner's folder.
+        Dim backup = FileSystemLib.CheckPath(Application.StartupPath) & "Language-backup.xml"
+        Dim placed = Not File.Exists(backup)
+        If placed Then File.Copy(Path.Combine(Path.GetDirectoryName(GetType(MultiPassWordForm).Assembly.Location), "Language-backup.xml"), backup)
+        ' The program's language file with a damaged message 77 (the question of this job).
+        Dim language = Path.Combine(MainDir(), "Language", "Language.xml")
+        Directory.CreateDirectory(Path.GetDirectoryName(language))
+        File.WriteAllText(language, File.ReadAllText(backup).Replace("<Label77>", "<Label77>Damaged "))
+        Dim f = StartForm()
+        Try
+            Assert.StartsWith("Damaged", LanguageMgnt.GetMessage(77))
+            Answering(Sub() Click(f, "DisplayMenuItemLanguageInit"), Modal.Click("Yes", "Oui"))
+            Assert.DoesNotContain("Damaged", File.ReadAllText(language))
+            Assert.DoesNotContain("Damaged", LanguageMgnt.GetMessage(77))
+            Assert.Equal("", Errors())
+        Finally
+            f.Dispose()
+            If placed Then File.Delete(backup)
+        End Try
+    End Sub
+
     ''' <summary>Closes the dialog, after reading its type name.</summary>
     Private Shared Function CloseIt(names As List(Of String)) As Func(Of Form, Boolean)
         Return Function(d)
@@ -474,19 +501,35 @@ Public Class MultiPassWordProgramTests
             Assert.True(CBool(PreferencesMgnt.GetPreferences("ButtonStatusCheckRelease", False, "Global")))
             Assert.True(IsDate(PreferencesMgnt.GetPreferences("LastCheckRelease", "", "Global")))
             Click(f, "ButtonStatusCheckRelease")
-
-            ' Open the last file: the next start opens it again (after its master password).
-            Dim last = Ctl(Of ToolStripMenuItem)(f, "ButtonStatusOpenLastFile")
-            Assert.False(last.Checked)
-            Click(f, "ButtonStatusOpenLastFile")
-            Assert.Equal(theFile, PreferencesMgnt.GetPreferences("LastDatabase", "", "Global"))
-            PreferencesMgnt.SavPreferences(True)
             Assert.Equal("", Errors())
         Finally
             f.Dispose()
         End Try
-        PreferencesMgnt.SetPreferences("ButtonStatusOpenLastFile", False, "Global")
-        PreferencesMgnt.SavPreferences(True)
+    End Sub
+
+    <Fact>
+    Public Sub MP26_OpenLastFileReopensTheDatabaseAtTheNextStart()
+        Dim f = StartForm()
+        Dim g As MultiPassWordForm = Nothing
+        Try
+            NewDatabase(f, Path.Combine(NewFolder(), "Last.pwd"))
+            Click(f, "ButtonStatusOpenLastFile")
+            Click(f, "FileMenuItemExit")
+            Assert.True(f.IsDisposed)
+            ' The exit ended the error list as the process end would.
+            If ErrorListMgnt.theErrorList Is Nothing Then ErrorListMgnt.theErrorList = New ErrorListMgnt.ErrorMgnt()
+
+            ' The next start asks the master password of that file (only its own dialog is answered) and opens it.
+            Answering(Sub() g = StartForm(reopen:=True), Function(d) d.GetType().Name = "DialogEnter" AndAlso Modal.Enter("master")(d))
+            Assert.Contains(Tree(g).Nodes(0).Nodes.Cast(Of TreeNode)(), Function(n) n.ImageKey = "Main")
+            Assert.EndsWith("Last.pwd", g.Text)
+            Assert.Equal("", Errors())
+        Finally
+            f.Dispose()
+            If g IsNot Nothing Then g.Dispose()
+            PreferencesMgnt.SetPreferences("ButtonStatusOpenLastFile", False, "Global")
+            PreferencesMgnt.SavPreferences(True)
+        End Try
     End Sub
 
     ' ---- MP29 ------------------------------------------------------------------------------------
