@@ -21,7 +21,7 @@ Public Class MultiPassWordTests
 
     ''' <summary>Starts the main form as the program does, without the release check or the reopening of a former database.</summary>
     Private Shared Function StartForm() As MultiPassWordForm
-        Dim main = FileSystemLib.CheckPath(FileSystemLib.CheckPath(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)) & My.Application.Info.Title)
+        Dim main = FileSystemLib.CheckPath(FileSystemLib.CheckPath(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)) & GetType(MultiPassWordForm).Assembly.GetName().Name)
         Directory.CreateDirectory(main)
         PreferencesMgnt.StopPreferences()
         PreferencesMgnt.ChangePrefsDirectory(main)
