@@ -491,7 +491,7 @@ Public Class LanguageDialogTests
         Dim folder = NewFolder()
         PreferencesMgnt.StartPreferences(Path.Combine(folder, "Preferences_Test.xml"))
         Dim db = SmallDb(folder)
-        Dim one As String = Nothing, all As String = Nothing
+        Dim one As String = Nothing, selected As String = Nothing, all As String = Nothing
         Dim r = Editor(db, Sub(d)
                                Using m As New Modal(Modal.Enter("http://127.0.0.1:8089/translate_a/single"))
                                    Item(Of ToolStripSplitButton)(d, "ButtonGoogleConfigurationCountry").PerformButtonClick()
@@ -503,10 +503,29 @@ Public Class LanguageDialogTests
                                    Item(Of ToolStripItem)(d, "ButtonGoogleConfigurationCountryDestination").PerformClick()
                                End Using
                                Dim grid = Item(Of DataGridView)(d, "DataGridApplication")
+                               Dim pick = Sub(ids As String())
+                                              grid.ClearSelection()
+                                              For Each x As DataGridViewRow In grid.Rows
+                                                  If ids.Contains(CStr(x.Cells(0).Value)) Then x.Cells(1).Selected = True
+                                              Next
+                                          End Sub
+                               ' One cell: its translator window translates on opening; OK writes the cell back.
+                               pick({"1002"})
+                               Dim deadline = Now.AddSeconds(20) ' a silent service fails the test instead of hanging it
+                               Using m As New Modal(Function(f) TypeOf f Is GoogleTranslator.GoogleTranslatorFrm AndAlso (Item(Of TextBox)(f, "TextTranslated").Text <> "" OrElse Now > deadline) AndAlso Modal.Click("OK")(f))
+                                   Item(Of ToolStripSplitButton)(d, "ButtonGoogleTranslateApplication").PerformButtonClick()
+                               End Using
+                               one = Cell(grid, "1002") & "/" & Cell(grid, "1001")
+                               ' Several cells: translated in place after a question.
+                               pick({"1002", "1003"})
+                               Run(d, "ButtonGoogleTranslateApplication")
+                               selected = Cell(grid, "1003") & "/" & Cell(grid, "1001")
                                Run(d, "ButtonGoogleTranslateAllApplication")
                                all = Cell(grid, "1001")
                            End Sub)
         Assert.Equal("http://127.0.0.1:8089/translate_a/single", PreferencesMgnt.GetPreferences("ButtonGoogleConfigurationCountry", "", GoogleTranslator.TranslatorG.GoogleTitlePrefs))
+        Assert.Equal("File/Bonjour", one)
+        Assert.Equal("Open le file/Bonjour", selected)
         Assert.Equal("Hello", all)
     End Sub
 
@@ -531,6 +550,39 @@ Public Class LanguageDialogTests
         Assert.Equal("GridViewPrinterOptionsDialog", shown(0))
         ' With a printer the preview shows the pages; without one (no CUPS queue here) the printer check refuses.
         Assert.True(shown.Contains("PrintPreviewDialog") OrElse Errors().Contains("no printer is installed"), Errors())
+    End Sub
+
+    <Fact>
+    Public Sub LD13_DatabaseLinkAndErrorList()
+        Dim folder = NewFolder()
+        Dim db = SmallDb(folder)
+        Dim link As String = Nothing, shown As String = Nothing, states As String = ""
+        Dim r = Editor(db, Sub(d)
+                               ' The link names the database file (clicking it hands the file to the shell).
+                               link = Item(Of LinkLabel)(d, "LinkLanguageFile").Text
+                               Dim b = Item(Of ToolStripItem)(d, "ButtonStatusError")
+                               states &= b.Enabled & "/"
+                               ErrorListMgnt.AddError("LD13 probe|the detail")
+                               ' The editor's timer (every 5 s) turns the error button on.
+                               Dim t = Stopwatch.StartNew()
+                               While Not b.Enabled AndAlso t.ElapsedMilliseconds < 8000
+                                   Application.DoEvents() : Threading.Thread.Sleep(50)
+                               End While
+                               states &= b.Enabled & "/"
+                               ' Its click shows the error list; "Clear" empties it and turns the button off.
+                               Using m As New Modal(Function(f)
+                                                        If TypeOf f IsNot ErrorForm Then Return False
+                                                        shown = String.Join(" ", Item(Of DataGridView)(f, "DataGridError").Rows.Cast(Of DataGridViewRow)().Select(Function(x) x.Cells(2).Value & "|" & x.Cells(3).Value))
+                                                        Item(Of Button)(f, "Clear_Button").PerformClick()
+                                                        Return True
+                                                    End Function)
+                                   b.PerformClick()
+                               End Using
+                               states &= b.Enabled
+                           End Sub)
+        Assert.Equal(db.dataFile, link)
+        Assert.Equal("LD13 probe|the detail", shown)
+        Assert.Equal("False/True/False", states)
     End Sub
 
 End Class
