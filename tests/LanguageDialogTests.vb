@@ -234,6 +234,32 @@ Public Class LanguageDialogTests
     End Sub
 
     <Fact>
+    Public Sub LD3_MergeRecentKeepsTheNewerText()
+        Dim folder = NewFolder()
+        Dim db = SmallDb(folder)
+        Dim older = Path.Combine(folder, "Older.xml"), newer = Path.Combine(folder, "Newer.xml")
+        File.WriteAllText(older, OtherXml.Replace("2030-01-01", "2000-01-01"))
+        File.WriteAllText(newer, OtherXml)
+        Dim afterOlder As String = Nothing, added As String = Nothing
+        Dim r = Editor(db, Sub(d)
+                               ' "Only when more recent": a label both hold keeps the text of the newer message list.
+                               For Each other In {older, newer}
+                                   Using m As New Modal(Function(f)
+                                                            Item(Of TextBox)(f, "DatabaseMergeFileText").Text = other
+                                                            Item(Of RadioButton)(f, "CheckRecentMergeAll").Checked = True
+                                                            Return Modal.Click("OK")(f)
+                                                        End Function)
+                                       Item(Of ToolStripItem)(d, "ButtonMergeDatabase").PerformClick()
+                                   End Using
+                                   If other = older Then afterOlder = db.GetMessage(1001, "English") : added = db.GetMessage(1003, "English")
+                               Next
+                           End Sub)
+        Assert.Equal("Hello", afterOlder)
+        Assert.Equal("Open the file", added)
+        Assert.Equal("Hi there", New Language(db.dataFile, , False, , Path.Combine(folder, "Backup"), False).GetMessage(1001, "English"))
+    End Sub
+
+    <Fact>
     Public Sub LD4_ScreensAndClasses()
         Dim folder = NewFolder()
         Dim db = SmallDb(folder)
@@ -361,6 +387,52 @@ Public Class LanguageDialogTests
                            End Sub)
         Assert.True(removed)
         Assert.Equal("Valider", back)
+    End Sub
+
+    <Fact>
+    Public Sub LD12_ControlGridImports()
+        Dim folder = NewFolder()
+        Dim db = SmallDb(folder)
+        Dim php = Path.Combine(folder, "Labels.php")
+        File.WriteAllText(php, "<?php" & vbLf & "$_LANG['ButtonHelp'] = ""Aide"";" & vbLf & "?>")
+        Dim back As New Dictionary(Of String, String)
+        Dim title As String = Nothing
+        Dim r = Editor(db, Sub(d)
+                               Item(Of ToolStripComboBox)(d, "WindowList").SelectedItem = "MainForm"
+                               Dim grid = Item(Of DataGridView)(d, "DataGridControl")
+                               ' Round trip: export, change a row, import (replacing the rows): the row's text comes back.
+                               ' (The HTML import reads the file through a WebBrowser, which never completes a page under Mono.)
+                               For Each kind In {"XSLT", "Greenshot"}
+                                   Run(d, "ButtonExportControl" & kind, Path.Combine(folder, kind & ".out"))
+                                   Dim written = Directory.GetFiles(folder, kind & ".*").First()
+                                   grid.Rows.Cast(Of DataGridViewRow)().First(Function(x) CStr(x.Cells(0).Value) = "ButtonOk").Cells(1).Value = "changed"
+                                   Run(d, "ButtonImportControl" & kind, written)
+                                   back(kind) = Cell(grid, "ButtonOk")
+                               Next
+                               title = Item(Of ToolStripTextBox)(d, "WindowTitle").Text
+                               Run(d, "ButtonImportControlPHP", php)
+                               back("PHP") = Cell(grid, "ButtonHelp")
+                           End Sub)
+        Assert.Equal("Valider", back("XSLT")) : Assert.Equal("Valider", back("Greenshot"))
+        Assert.Equal("Fenêtre principale", title)
+        Assert.Equal("Aide", back("PHP"))
+    End Sub
+
+    <Fact>
+    Public Sub LD12_ClassGridImportFromLng()
+        Dim folder = NewFolder()
+        Dim db = SmallDb(folder)
+        Dim lng = Path.Combine(folder, "Import.lng")
+        File.WriteAllText(lng, "; comment" & vbLf & "[Worker]" & vbLf & "5=Nouveau" & vbLf & "[Imported]" & vbLf & "1=Autre")
+        Dim added As String = Nothing, classes As String() = Nothing
+        Dim r = Editor(db, Sub(d)
+                               Item(Of ToolStripComboBox)(d, "ClassList").SelectedItem = "Worker"
+                               Run(d, "ButtonImportClassLNG", lng)
+                               added = Cell(Item(Of DataGridView)(d, "DataGridClass"), "5")
+                               classes = Item(Of ToolStripComboBox)(d, "ClassList").Items.Cast(Of String)().ToArray()
+                           End Sub)
+        Assert.Equal("Nouveau", added)
+        Assert.Contains("Imported", classes)
     End Sub
 
     <Fact>
