@@ -12,6 +12,9 @@ Public NotInheritable Class Modal
     Private WithEvents ticker As New Timer With {.Interval = 150}
 
     Public Sub New(ParamArray theAnswers As Func(Of Form, Boolean)())
+        ' A program that ended in an earlier test (AppMgnt.CloseProgram) left Application.Exit's quit
+        ' pending in this one process: it would end the next modal loop at once, so it is taken first.
+        Application.DoEvents()
         For Each f As Form In Application.OpenForms : seen.Add(f) : Next
         For Each a In theAnswers : answers.Enqueue(a) : Next
         ticker.Start()
