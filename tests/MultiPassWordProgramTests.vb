@@ -12,100 +12,6 @@ Imports Xunit
 ''' </summary>
 Public Class MultiPassWordProgramTests
 
-    Private Const Any As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
-
-    Private Shared Function NewFolder() As String
-        Dim d = Path.Combine(Path.GetTempPath(), "mp2-" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(d)
-        Return d
-    End Function
-
-    ''' <summary>The program's main folder: its preferences, log, language file and licence.</summary>
-    Private Shared Function MainDir() As String
-        Return FileSystemLib.CheckPath(FileSystemLib.CheckPath(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)) & GetType(MultiPassWordForm).Assembly.GetName().Name)
-    End Function
-
-    ''' <summary>Starts the main form as a new process of the program does, without the release check;
-    ''' the former database is reopened only when asked for (then its saved settings stay).</summary>
-    Private Shared Function StartForm(Optional reopen As Boolean = False) As MultiPassWordForm
-        Dim main = MainDir()
-        Directory.CreateDirectory(main)
-        PreferencesMgnt.StopPreferences()
-        PreferencesMgnt.ChangePrefsDirectory(main)
-        PreferencesMgnt.SetPreferences("ButtonStatusCheckRelease", False, "Global")
-        If Not reopen Then
-            PreferencesMgnt.SetPreferences("ButtonStatusOpenLastFile", False, "Global")
-            PreferencesMgnt.SetPreferences("LastDatabase", "", "Global")
-        End If
-        PreferencesMgnt.SetPreferences("FirstLaunch", False)
-        PreferencesMgnt.SavPreferences(True)
-        PreferencesMgnt.FormIsLoading = True
-        If ErrorListMgnt.theErrorList IsNot Nothing Then ErrorListMgnt.theErrorList.initErrorList()
-        Dim f As New MultiPassWordForm()
-        f.Show()
-        Application.DoEvents()
-        Return f
-    End Function
-
-    ''' <summary>The errors the program recorded since the form started.</summary>
-    Private Shared Function Errors() As String
-        If ErrorListMgnt.theErrorList Is Nothing Then Return ""
-        Dim theList = CType(GetType(ErrorListMgnt.ErrorMgnt).GetField("errorList", Any).GetValue(ErrorListMgnt.theErrorList), Microsoft.VisualBasic.Collection)
-        Return String.Join(vbLf, theList.Cast(Of Object)().Select(Function(x) x.ToString()))
-    End Function
-
-    Private Shared Function [Call](o As Object, name As String, ParamArray args As Object()) As Object
-        Dim m = o.GetType().GetMethods(Any).First(Function(x) x.Name = name AndAlso x.GetParameters().Length = args.Length)
-        Return m.Invoke(o, args)
-    End Function
-
-    Private Shared Function Ctl(Of T)(o As Object, name As String) As T
-        Dim p = o.GetType().GetProperty(name, Any)
-        If p IsNot Nothing Then Return CType(p.GetValue(o), T)
-        Return CType(o.GetType().GetField(name, Any).GetValue(o), T)
-    End Function
-
-    Private Shared Sub Click(o As Object, name As String)
-        Dim item = Ctl(Of Object)(o, name)
-        If TypeOf item Is ToolStripSplitButton Then
-            CType(item, ToolStripSplitButton).PerformButtonClick()
-        ElseIf TypeOf item Is ToolStripItem Then
-            CType(item, ToolStripItem).PerformClick()
-        Else
-            CType(item, Button).PerformClick()
-        End If
-        Application.DoEvents()
-    End Sub
-
-    ''' <summary>Types the path into a file dialog and accepts it.</summary>
-    Private Shared Function FileName(thePath As String) As Func(Of Form, Boolean)
-        Return Function(f)
-                   Dim box = Modal.Controls(f).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown AndAlso c.Visible)
-                   If box Is Nothing OrElse f.AcceptButton Is Nothing Then Return False
-                   box.Text = thePath
-                   f.AcceptButton.PerformClick()
-                   Return True
-               End Function
-    End Function
-
-    ''' <summary>Runs the action while the answers are given, and checks they were all used.</summary>
-    Private Shared Sub Answering(action As Action, ParamArray answers As Func(Of Form, Boolean)())
-        Using m As New Modal(answers)
-            action()
-            Application.DoEvents()
-            Assert.True(m.Done, "not every dialog was answered")
-        End Using
-    End Sub
-
-    ''' <summary>Creates a database through File > New, with its master password given twice.</summary>
-    Private Shared Sub NewDatabase(f As Form, theFile As String)
-        Answering(Sub() Click(f, "FileMenuItemNew"), FileName(theFile), Modal.Enter("master"), Modal.Enter("master"), Modal.Enter())
-    End Sub
-
-    Private Shared Function Tree(f As Form) As TreeView
-        Return Ctl(Of TreeView)(f, "TreeViewData")
-    End Function
-
     Private Shared Function Main(f As Form) As TreeNode
         Return Tree(f).Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.ImageKey = "Main")
     End Function
@@ -131,7 +37,7 @@ Public Class MultiPassWordProgramTests
 
     ''' <summary>A database with the entries of a CSV file imported in its Main category.</summary>
     Private Shared Function DatabaseWithEntries(f As Form, folder As String) As TreeNode
-        NewDatabase(f, Path.Combine(folder, "Data.pwd"))
+        NewDatabase(f, Path.Combine(folder, "Data.pwd"), "master")
         Dim csv = Path.Combine(folder, "In.csv")
         File.WriteAllLines(csv, {
             String.Join(";", CsvHeaders()),
@@ -292,7 +198,7 @@ Public Class MultiPassWordProgramTests
     Public Sub MP23_AutoCloseTimerClosesTheDatabaseAfterTheSetTime()
         Dim f = StartForm()
         Try
-            NewDatabase(f, Path.Combine(NewFolder(), "Timer.pwd"))
+            NewDatabase(f, Path.Combine(NewFolder(), "Timer.pwd"), "master")
             Tree(f).SelectedNode = Tree(f).Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.ImageKey = "Option")
             Ctl(Of CheckBox)(f, "CheckBoxDatabaseAutoClose").Checked = True
             Ctl(Of TrackBar)(f, "OptionDurationAutoClose").Value = 3
@@ -321,7 +227,7 @@ Public Class MultiPassWordProgramTests
         Dim f = StartForm()
         Try
             Dim theFile = Path.Combine(NewFolder(), "Tray.pwd")
-            NewDatabase(f, theFile)
+            NewDatabase(f, theFile, "master")
             Click(f, "FileMenuItemClose")
             Dim tray = Ctl(Of ToolStripMenuItem)(f, "ButtonStatusIconTray")
             If Not tray.Checked Then Click(f, "ButtonStatusIconTray")
@@ -365,7 +271,7 @@ Public Class MultiPassWordProgramTests
     Public Sub MP25_DisplayToolbarsSimpleGuiLanguageEditorAndSplitter()
         Dim f = StartForm()
         Try
-            NewDatabase(f, Path.Combine(NewFolder(), "Display.pwd"))
+            NewDatabase(f, Path.Combine(NewFolder(), "Display.pwd"), "master")
             ' Toolbars: each menu item hides its bar and keeps the choice in the preferences.
             For Each pair In {({"DisplayMenuItemMainIcon", "ToolMain"}), ({"DisplayMenuItemCategoryIcon", "ToolDataView"})}
                 Dim bar = Ctl(Of ToolStrip)(f, pair(1))
@@ -461,7 +367,7 @@ Public Class MultiPassWordProgramTests
         Dim f = StartForm()
         Dim theFile = Path.Combine(NewFolder(), "Status.pwd")
         Try
-            NewDatabase(f, theFile)
+            NewDatabase(f, theFile, "master")
             ' Trace on/off: the trace window button follows, the choice is kept.
             Dim trace = Ctl(Of ToolStripMenuItem)(f, "ButtonStatusTraceActivate")
             If Not trace.Checked Then Click(f, "ButtonStatusTraceActivate")
@@ -512,7 +418,7 @@ Public Class MultiPassWordProgramTests
         Dim f = StartForm()
         Dim g As MultiPassWordForm = Nothing
         Try
-            NewDatabase(f, Path.Combine(NewFolder(), "Last.pwd"))
+            NewDatabase(f, Path.Combine(NewFolder(), "Last.pwd"), "master")
             Click(f, "ButtonStatusOpenLastFile")
             Click(f, "FileMenuItemExit")
             Assert.True(f.IsDisposed)
@@ -581,7 +487,7 @@ Public Class MultiPassWordProgramTests
     Public Sub MP30_ExitSavesThePreferencesAndClearsTheClipboard()
         Dim f = StartForm()
         Try
-            NewDatabase(f, Path.Combine(NewFolder(), "Exit.pwd"))
+            NewDatabase(f, Path.Combine(NewFolder(), "Exit.pwd"), "master")
             Dim clear = Ctl(Of ToolStripMenuItem)(f, "ButtonStatusClearClipboard")
             If Not clear.Checked Then Click(f, "ButtonStatusClearClipboard")
             Dim split = Ctl(Of SplitContainer)(f, "SplitMainForm")

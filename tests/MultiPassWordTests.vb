@@ -11,75 +11,6 @@ Imports Xunit
 ''' </summary>
 Public Class MultiPassWordTests
 
-    Private Const Any As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
-
-    Private Shared Function NewFolder() As String
-        Dim d = Path.Combine(Path.GetTempPath(), "mpw-" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(d)
-        Return d
-    End Function
-
-    ''' <summary>Starts the main form as the program does, without the release check or the reopening of a former database.</summary>
-    Private Shared Function StartForm() As MultiPassWordForm
-        Dim main = FileSystemLib.CheckPath(FileSystemLib.CheckPath(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)) & GetType(MultiPassWordForm).Assembly.GetName().Name)
-        Directory.CreateDirectory(main)
-        PreferencesMgnt.StopPreferences()
-        PreferencesMgnt.ChangePrefsDirectory(main)
-        PreferencesMgnt.SetPreferences("ButtonStatusCheckRelease", False, "Global")
-        PreferencesMgnt.SetPreferences("LastDatabase", "", "Global")
-        PreferencesMgnt.SetPreferences("FirstLaunch", False)
-        PreferencesMgnt.SavPreferences(True)
-        If ErrorListMgnt.theErrorList IsNot Nothing Then ErrorListMgnt.theErrorList.initErrorList()
-        Dim f As New MultiPassWordForm()
-        f.Show()
-        Application.DoEvents()
-        Return f
-    End Function
-
-    ''' <summary>The errors the program recorded since the form started.</summary>
-    Private Shared Function Errors() As String
-        If ErrorListMgnt.theErrorList Is Nothing Then Return ""
-        Dim theList = CType(GetType(ErrorListMgnt.ErrorMgnt).GetField("errorList", Any).GetValue(ErrorListMgnt.theErrorList), Microsoft.VisualBasic.Collection)
-        Return String.Join(vbLf, theList.Cast(Of Object)().Select(Function(x) x.ToString()))
-    End Function
-
-    Private Shared Sub NoErrors()
-        Dim found = Errors()
-        Assert.True(found = "", found)
-    End Sub
-
-    Private Shared Function [Call](f As Form, name As String, ParamArray args As Object()) As Object
-        Dim m = f.GetType().GetMethods(Any).First(Function(x) x.Name = name AndAlso x.GetParameters().Length = args.Length)
-        Return m.Invoke(f, args)
-    End Function
-
-    Private Shared Function Ctl(Of T)(f As Form, name As String) As T
-        Return CType(f.GetType().GetProperty(name, Any).GetValue(f), T)
-    End Function
-
-    Private Shared Sub Click(f As Form, name As String)
-        Dim item = f.GetType().GetProperty(name, Any).GetValue(f)
-        If TypeOf item Is ToolStripSplitButton Then
-            CType(item, ToolStripSplitButton).PerformButtonClick()
-        ElseIf TypeOf item Is ToolStripItem Then
-            CType(item, ToolStripItem).PerformClick()
-        Else
-            CType(item, Button).PerformClick()
-        End If
-        Application.DoEvents()
-    End Sub
-
-    ''' <summary>Types the path into a file dialog and accepts it.</summary>
-    Private Shared Function FileName(thePath As String) As Func(Of Form, Boolean)
-        Return Function(f)
-                   Dim box = Modal.Controls(f).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown AndAlso c.Visible)
-                   If box Is Nothing OrElse f.AcceptButton Is Nothing Then Return False
-                   box.Text = thePath
-                   f.AcceptButton.PerformClick()
-                   Return True
-               End Function
-    End Function
-
     ''' <summary>Fills the entry dialog (PasswordEdit) and presses OK.</summary>
     Private Shared Function Entry(title As String, login As String, password As String, Optional note As String = "", Optional web As String = "", Optional expiry As Date = Nothing) As Func(Of Form, Boolean)
         Return Function(f)
@@ -97,27 +28,6 @@ Public Class MultiPassWordTests
                    Return True
                End Function
     End Function
-
-    Private Shared calls As Integer
-
-    ''' <summary>Runs the action while the answers are given, and checks they were all used.</summary>
-    Private Shared Sub Answering(action As Action, ParamArray answers As Func(Of Form, Boolean)())
-        calls += 1
-        Using m As New Modal(answers)
-            action()
-            Application.DoEvents()
-            Assert.True(m.Done, "not every dialog was answered, call " & calls & ": " & String.Join(", ", Application.OpenForms.Cast(Of Form)().Select(Function(x) x.Name & "/" & x.Text)))
-        End Using
-    End Sub
-
-    ''' <summary>Creates a database through File > New, with the master password given twice.</summary>
-    Private Shared Sub NewDatabase(f As Form, theFile As String, thePassword As String)
-        If thePassword = "" Then
-            Answering(Sub() Click(f, "FileMenuItemNew"), FileName(theFile), Modal.Click("Annuler", "Cancel"))
-        Else
-            Answering(Sub() Click(f, "FileMenuItemNew"), FileName(theFile), Modal.Enter(thePassword), Modal.Enter(thePassword), Modal.Enter())
-        End If
-    End Sub
 
     ''' <summary>Clicks a day in the date dialog's calendar and presses OK.</summary>
     Private Shared Function Day(theDay As Date) As Func(Of Form, Boolean)
@@ -162,10 +72,6 @@ Public Class MultiPassWordTests
             b.Save(thePath, Drawing.Imaging.ImageFormat.Png)
         End Using
         Return thePath
-    End Function
-
-    Private Shared Function Tree(f As Form) As TreeView
-        Return Ctl(Of TreeView)(f, "TreeViewData")
     End Function
 
     Private Shared Function Nodes(c As TreeNodeCollection) As IEnumerable(Of TreeNode)
