@@ -1,6 +1,6 @@
 #!/usr/bin/env bash
 # Builds the two programs, their library and the tests, then runs the tests under Mono and Xvfb,
-# with the stand-ins of stubs/ (web site, SMTP, translation) running on 127.0.0.1 meanwhile.
+# with the stand-ins of stubs/ (web site, SMTP, translation, printer) running on 127.0.0.1 meanwhile.
 set -euo pipefail
 cd "$(dirname "$0")"
 dotnet build Build.sln -nologo -v q -clp:ErrorsOnly
@@ -8,7 +8,7 @@ dotnet build Build.sln -nologo -v q -clp:ErrorsOnly
 runner="$(mktemp -d)"
 cp -r "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/." "$runner/"
 runner="$runner/xunit.console.exe"
-stubs="website smtp translate"
+stubs="website smtp translate printer"
 for s in $stubs; do bash "stubs/$s/start.sh" >/dev/null; done
 trap 'for s in $stubs; do bash "stubs/$s/stop.sh" >/dev/null 2>&1 || true; done' EXIT
 cd tests/bin/Debug

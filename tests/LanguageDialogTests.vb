@@ -174,7 +174,7 @@ Public Class LanguageDialogTests
     Public Sub LD1_Languages()
         Dim folder = NewFolder()
         Dim db = SmallDb(folder)
-        Dim englishFirst As String = Nothing
+        Dim englishFirst As String = Nothing, screen As String = Nothing
         Dim r = Editor(db, Sub(d)
                                Dim list = Item(Of ToolStripComboBox)(d, "CountryList")
                                ' select
@@ -202,6 +202,18 @@ Public Class LanguageDialogTests
                                Using m As New Modal(Modal.Click("Yes", "Oui"))
                                    Item(Of ToolStripItem)(d, "ButtonDeleteCountry").PerformClick()
                                End Using
+                               ' add a language with the current screen only (the third choice)
+                               screen = Item(Of ToolStripComboBox)(d, "WindowList").Text
+                               Dim answers As New List(Of Func(Of Form, Boolean))
+                               If d.dataLanguageChanged OrElse d.dataGridApplicationChanged OrElse d.dataGridWindowChanged OrElse d.dataGridClassChanged Then answers.Add(Modal.Click("Yes", "Oui"))
+                               answers.Add(ComboAnswer("Espanol"))
+                               answers.Add(Function(f)
+                                               Modal.Controls(f).OfType(Of RadioButton)().First(Function(x) x.Name = "RadioButton_3").Checked = True
+                                               Return Modal.Click()(f)
+                                           End Function)
+                               Using m As New Modal(answers.ToArray())
+                                   Item(Of ToolStripItem)(d, "ButtonChangeCountry").PerformClick()
+                               End Using
                            End Sub)
         Assert.Equal("Hello", englishFirst)
         Dim saved = New Language(db.dataFile, , False, , Path.Combine(folder, "Backup"), False)
@@ -209,6 +221,10 @@ Public Class LanguageDialogTests
         Assert.False(saved.CheckCountry("Deutsch", False), "Deutsch " & File.ReadAllText(db.dataFile))
         Assert.False(saved.CheckCountry("English", False), "English " & File.ReadAllText(db.dataFile))
         Assert.Equal("Hello", saved.GetMessage(1001, "Allemand"))
+        ' the copy keeps the classes of the language it was made from
+        Assert.Equal("File error", saved.GetClassMessage("Worker", 1, "Allemand"))
+        Assert.True(saved.CheckCountry("Espanol", False), Errors())
+        Assert.Contains(screen, saved.GetForms("Espanol").Cast(Of String)())
     End Sub
 
     <Fact>
@@ -541,25 +557,8 @@ Public Class LanguageDialogTests
         Assert.Contains("Ouvrir le fichier", Clipboard.GetText())
     End Sub
 
-
-    ''' <summary>Starts the translation stand-in (stubs/translate) unless something already answers on its port.</summary>
-    Private Shared Sub TranslateStandIn()
-        Try
-            Using c As New Net.Sockets.TcpClient("127.0.0.1", 8089)
-                Return
-            End Using
-        Catch ex As Net.Sockets.SocketException
-        End Try
-        Dim d = New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
-        While d IsNot Nothing AndAlso Not File.Exists(Path.Combine(d.FullName, "stubs", "translate", "start.sh"))
-            d = d.Parent
-        End While
-        Process.Start("bash", """" & Path.Combine(d.FullName, "stubs", "translate", "start.sh") & """").WaitForExit()
-    End Sub
-
     <Fact>
     Public Sub LD9_TranslateWithTheStandInService()
-        TranslateStandIn()
         Dim folder = NewFolder()
         PreferencesMgnt.StartPreferences(Path.Combine(folder, "Preferences_Test.xml"))
         Dim db = SmallDb(folder)
@@ -602,26 +601,67 @@ Public Class LanguageDialogTests
     End Sub
 
     <Fact>
-    Public Sub LD11_PrintPreview()
+    Public Sub LD10_BingTranslatesTheWholeGridUpToItsRequest()
         Dim folder = NewFolder()
         Dim db = SmallDb(folder)
-        Dim shown As New List(Of String)
+        Dim before As String = Nothing, after As String = Nothing
         Dim r = Editor(db, Sub(d)
-                               Using m As New Modal(Function(f)
-                                                        shown.Add(f.GetType().Name)
-                                                        If TypeOf f Is PrintPreviewDialog Then f.Close() : Return True
-                                                        Return Modal.Click()(f)
-                                                    End Function, Function(f)
-                                                                      shown.Add(f.GetType().Name)
-                                                                      f.Close()
-                                                                      Return True
-                                                                  End Function)
+                               Dim grid = Item(Of DataGridView)(d, "DataGridApplication")
+                               before = Cell(grid, "1001")
+                               ' Bing's hosts are constants of the code: here its access token is asked for and not had.
+                               Run(d, "ButtonBingTranslateAllApplication")
+                               after = Cell(grid, "1001")
+                           End Sub)
+        Assert.Contains("getting access token operation failed", Errors())
+        Assert.Equal(before, after)
+    End Sub
+
+    ''' <summary>The jobs of the printer stand-in's queue (stubs/printer), done or not.</summary>
+    Private Shared Function PrinterJobs() As Integer
+        Dim p = Process.Start(New ProcessStartInfo("lpstat", "-W all -o PDF") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim text = p.StandardOutput.ReadToEnd()
+        p.WaitForExit()
+        Return text.Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Length
+    End Function
+
+    <Fact>
+    Public Sub LD11_PrintPreviewAndPrint()
+        Dim folder = NewFolder()
+        Dim db = SmallDb(folder)
+        Dim rows As Integer, drawn As Integer, pages As Integer, inked As Integer
+        Dim jobs = PrinterJobs()
+        ' The preview's pages, as Mono's PrintPreviewControl keeps them once drawn.
+        Dim preview = Function(f As Form)
+                          If TypeOf f IsNot PrintPreviewDialog Then Return False
+                          Dim control = Modal.Controls(f).OfType(Of PrintPreviewControl)().First()
+                          Dim infos = CType(GetType(PrintPreviewControl).GetField("page_infos", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(control), Drawing.Printing.PreviewPageInfo())
+                          If infos Is Nothing Then Return False
+                          pages = infos.Length
+                          Dim page = CType(infos(0).Image, Drawing.Bitmap)
+                          For y = 0 To page.Height - 1 Step 2
+                              For x = 0 To page.Width - 1 Step 2
+                                  If page.GetPixel(x, y).GetBrightness() < 0.5 Then inked += 1
+                              Next
+                          Next
+                          ' the rows the printer laid out on the pages
+                          drawn = CInt(GetType(DataGridViewPrinter.GridView_Printer).GetField("nextRowIndex", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(GridViewMgnt.MyDataGridViewPrinter))
+                          f.Close()
+                          Return True
+                      End Function
+        Dim r = Editor(db, Sub(d)
+                               rows = Item(Of DataGridView)(d, "DataGridApplication").Rows.Cast(Of DataGridViewRow)().Count(Function(x) Not x.IsNewRow)
+                               Using m As New Modal(Modal.Click(), preview)
                                    Item(Of ToolStripItem)(d, "ButtonPreviewApplication").PerformClick()
                                End Using
+                               ' printing: the options, then the printer dialog
+                               Using m As New Modal(Modal.Click(), Modal.Click("Print", "Imprimer", "OK"))
+                                   Item(Of ToolStripItem)(d, "ButtonPrintApplication").PerformClick()
+                               End Using
                            End Sub)
-        Assert.Equal("GridViewPrinterOptionsDialog", shown(0))
-        ' With a printer the preview shows the pages; without one (no CUPS queue here) the printer check refuses.
-        Assert.True(shown.Contains("PrintPreviewDialog") OrElse Errors().Contains("no printer is installed"), Errors())
+        Assert.True(pages >= 1, Errors())
+        Assert.Equal(rows, drawn)
+        Assert.True(inked > 100, "ink: " & inked)
+        Assert.Equal(jobs + 1, PrinterJobs())
     End Sub
 
     <Fact>

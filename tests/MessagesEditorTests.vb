@@ -374,7 +374,19 @@ Public Class MessagesEditorTests
         Try
             Dim status = Part(Of ToolStripStatusLabel)(f, "LabelStatusInfo")
             status.Text = "ME18 status"
-            Answering(Sub() Invoke(f, "LabelStatusInfo_DoubleClick", f, EventArgs.Empty), Modal.Click())
+            ' A double-click on the status text, as the status bar receives it (mouse down and up, two clicks).
+            Dim strip = Part(Of StatusStrip)(f, "StatusMain")
+            Dim twice As New MouseEventArgs(MouseButtons.Left, 2, status.Bounds.X + 2, status.Bounds.Y + 2, 0)
+            Dim shown As String = Nothing
+            Answering(Sub()
+                          Invoke(strip, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, twice.X, twice.Y, 0))
+                          Invoke(strip, "OnMouseDown", twice)
+                          Invoke(strip, "OnMouseUp", twice)
+                      End Sub, Function(d)
+                                   shown = Modal.Said(d)
+                                   Return Modal.Click()(d)
+                               End Function)
+            Assert.Contains("ME18 status", shown)
 
             Dim dir = Part(Of ToolStripStatusLabel)(f, "LabelStatusDir")
             Dim first = dir.Text

@@ -60,6 +60,13 @@ Public NotInheritable Class Modal
         Return True
     End Function
 
+    ''' <summary>What a dialog says: a message box's text (Mono draws it, from its field msgbox_text), else its controls' texts.</summary>
+    Public Shared Function Said(f As Form) As String
+        Dim box = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        If box IsNot Nothing Then Return CStr(box.GetValue(f))
+        Return String.Join(" ", Controls(f).Select(Function(c) c.Text))
+    End Function
+
     ''' <summary>Every control of the form, nested ones included.</summary>
     Public Shared Function Controls(c As Control) As IEnumerable(Of Control)
         Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(Controls(x)))

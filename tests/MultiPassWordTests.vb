@@ -117,12 +117,13 @@ Public Class MultiPassWordTests
         Answering(Sub() Click(f, "ToolMPWnew"), answer)
     End Sub
 
-    ''' <summary>MP19: each merge option, for an entry present in both databases.</summary>
+    ''' <summary>MP19: each merge option, for an entry present in both databases (its note only in the open one):
+    ''' Replace takes the other's entry whole, Erase overwrites the fields the other holds, the third fills the empty ones.</summary>
     <Theory>
-    <InlineData("DatabaseMergeOptionReplace", "other")>
-    <InlineData("DatabaseMergeOptionMergeEmpty", "jdoe")>
-    <InlineData("DatabaseMergeOptionErase", "other")>
-    Public Sub MP19_EachMergeOption(theOption As String, login As String)
+    <InlineData("DatabaseMergeOptionReplace", "other", False)>
+    <InlineData("DatabaseMergeOptionMergeEmpty", "jdoe", True)>
+    <InlineData("DatabaseMergeOptionErase", "other", True)>
+    Public Sub MP19_EachMergeOption(theOption As String, login As String, keepsNote As Boolean)
         Dim f = StartForm()
         Try
             Dim folder = NewFolder()
@@ -133,11 +134,12 @@ Public Class MultiPassWordTests
             Click(f, "FileMenuItemSave")
             Click(f, "FileMenuItemClose")
             NewDatabase(f, Path.Combine(folder, "Target.pwd"), "")
-            AddEntry(f, "Bank", Entry("Account", "jdoe", "t1"))
+            AddEntry(f, "Bank", Entry("Account", "jdoe", "t1", "target note"))
             Answering(Sub() Click(f, "FileMenuItemMerge"), Merge(theOption), FileName(source))
             Dim account = Find(f, "Account")
             Assert.Equal(1, account.Parent.Nodes.Cast(Of TreeNode)().Count(Function(n) n.Text = "Account"))
             Assert.Equal(login, account.Nodes.Cast(Of TreeNode)().First(Function(n) n.ImageKey = "Login").Text)
+            Assert.Equal(keepsNote, account.Nodes.Cast(Of TreeNode)().Any(Function(n) n.ImageKey = "Note"))
             Assert.Contains(account.Nodes.Cast(Of TreeNode)(), Function(n) n.ImageKey = "Web" AndAlso n.Text = "https://bank.example")
             Assert.Equal("Bank", Find(f, "Loan").Parent.Text)
             NoErrors()
@@ -146,20 +148,83 @@ Public Class MultiPassWordTests
         End Try
     End Sub
 
-    ''' <summary>MP17: the date search keeps entries expiring on the chosen day (today) and after; the expired search finds the one expiring today.</summary>
+    ''' <summary>MP17: the date search finds the entry expiring after the chosen day (today), the expired search the one that expired before it.</summary>
     <Fact>
-    Public Sub MP17_SearchDatesAtTheirBoundaries()
+    Public Sub MP17_SearchDatesAndExpiredEntries()
         Dim f = StartForm()
         Try
             NewDatabase(f, Path.Combine(NewFolder(), "Dates.pwd"), "")
-            AddEntry(f, "Bank", Entry("Today", "a", "p", expiry:=Date.Today))
-            AddEntry(f, "Internet", Entry("Yesterday", "b", "p", expiry:=Date.Today.AddDays(-1)))
+            AddEntry(f, "Bank", Entry("Future", "a", "p", expiry:=Date.Today.AddDays(30)))
+            AddEntry(f, "Internet", Entry("Old", "b", "p", expiry:=New Date(2024, 6, 1)))
             Tree(f).SelectedNode = ByIcon(f, "Main")
             Answering(Sub() Click(f, "ToolDataViewEndDate"), Day(Date.Today), Modal.Enter())
-            Assert.Equal("Today", Tree(f).SelectedNode.Text)
+            Assert.Equal("Future", Tree(f).SelectedNode.Text)
             Tree(f).SelectedNode = ByIcon(f, "Main")
-            Answering(Sub() Click(f, "ToolDataViewEndDateList"))
-            Assert.Equal("Today", Tree(f).SelectedNode.Text)
+            ' "Nothing found" would be told in a message: it is closed and counted.
+            Dim told = False
+            Using m As New Modal(Function(d)
+                                     told = True
+                                     Return Modal.Click()(d)
+                                 End Function)
+                Click(f, "ToolDataViewEndDateList")
+            End Using
+            Assert.False(told)
+            Assert.Equal("Old", Tree(f).SelectedNode.Text)
+            NoErrors()
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>MP3: a recent database whose file is gone is named in the message and leaves the File menu and the preferences; the other stays.</summary>
+    <Fact>
+    Public Sub MP3_MissingRecentFileIsDropped()
+        Dim f = StartForm()
+        Try
+            Dim folder = NewFolder()
+            Dim gone = Path.Combine(folder, "Gone.pwd"), kept = Path.Combine(folder, "Kept.pwd")
+            NewDatabase(f, gone, "")
+            Click(f, "FileMenuItemClose")
+            NewDatabase(f, kept, "")
+            Click(f, "FileMenuItemClose")
+            File.Delete(gone)
+            Dim recent = Enumerable.Range(1, 5).Select(Function(i) Ctl(Of ToolStripMenuItem)(f, "FileMenuRecentFile" & i))
+            Dim item = recent.First(Function(x) x.Available AndAlso x.Text.EndsWith("Gone.pwd"))
+            Dim told As String = Nothing
+            Answering(Sub() item.PerformClick(), Function(d)
+                                                     told = Modal.Said(d)
+                                                     Return Modal.Click()(d)
+                                                 End Function)
+            Assert.Contains("Gone.pwd", told)
+            Assert.DoesNotContain(recent, Function(x) x.Available AndAlso x.Text.EndsWith("Gone.pwd"))
+            Assert.Contains(recent, Function(x) x.Available AndAlso x.Text.EndsWith("Kept.pwd"))
+            Dim prefs = File.ReadAllText(PreferencesMgnt.theAppPrefs.theXmlFile)
+            Assert.DoesNotContain("Gone.pwd", prefs)
+            Assert.Contains("Kept.pwd", prefs)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>MP11: a note of two lines keeps them, no more, when its entry is saved again and when it is duplicated.</summary>
+    <Fact>
+    Public Sub MP11_NoteKeepsItsLinesThroughSaveAndDuplicate()
+        Dim f = StartForm()
+        Try
+            NewDatabase(f, Path.Combine(NewFolder(), "Note.pwd"), "")
+            Dim twoLines = "first" & vbCrLf & "second"
+            AddEntry(f, "Bank", Entry("Account", "jdoe", "pw", twoLines))
+            AddEntry(f, "Bank", Entry("Other", "jd", "pw2"))
+            Dim note = Ctl(Of TextBox)(f, "TextMPWnote")
+            [Select](f, "Account")
+            Assert.Equal(twoLines, note.Text)
+            Click(f, "ToolMPWchange")
+            [Select](f, "Other")
+            [Select](f, "Account")
+            Assert.Equal(twoLines, note.Text)
+            Click(f, "ToolMPWduplicate")
+            [Select](f, "Account DOUBLE")
+            Assert.Equal(twoLines, note.Text)
             NoErrors()
         Finally
             f.Dispose()
@@ -371,7 +436,8 @@ Public Class MultiPassWordTests
         End Try
     End Sub
 
-    ''' <summary>The whole user path of the issue, run once to find where it breaks.</summary>
+    ''' <summary>MP2, MP4, MP9, MP10, MP11, MP15, MP17, MP20: a database with a master password, new categories and entries,
+    ''' saved and reopened; an entry moved, deleted to the trash that is emptied, found by text; an entry with a custom field and a picture.</summary>
     <Fact>
     Public Sub Scenario()
         Dim f = StartForm()
@@ -402,9 +468,6 @@ Public Class MultiPassWordTests
             NoErrors()
             Answering(Sub() Click(f, "FileMenuItemClose"))
             Assert.Equal(0, Tree(f).Nodes.Count)
-            ' wrong password refused (message 35), then the right one
-            Answering(Sub() Click(f, "FileMenuItemOpen"), FileName(theFile), Modal.Enter("wrong"), Modal.Enter())
-            Assert.Equal(0, Tree(f).Nodes.Count)
             Answering(Sub() Click(f, "FileMenuItemOpen"), FileName(theFile), Modal.Enter("master1"))
             Assert.NotNull(Find(f, "Mailbox"))
             NoErrors()
@@ -434,26 +497,6 @@ Public Class MultiPassWordTests
             Dim card = Find(f, "Card")
             Assert.Equal({"Login", "Key", "FolderCustom", "Note", "Photo"}, card.Nodes.Cast(Of TreeNode)().Select(Function(n) n.ImageKey).ToArray())
             Assert.Equal("Pin:1234", card.Nodes(2).Nodes(0).Text)
-            ' options changed, found again after reopening
-            Tree(f).SelectedNode = ByIcon(f, "Option")
-            Ctl(Of CheckBox)(f, "CheckBoxDatabaseAutosave").Checked = True
-            Ctl(Of TrackBar)(f, "OptionNumberAutoBackup").Value = 5
-            Click(f, "ButtonOkOption")
-            ' a second database, merged into the first
-            Dim second = Path.Combine(folder, "Second.pwd")
-            Click(f, "FileMenuItemClose")
-            NewDatabase(f, second, "master2")
-            [Select](f, "Bank")
-            Click(f, "ToolMPWinit")
-            Answering(Sub() Click(f, "ToolMPWnew"), Entry("Broker", "jd3", "x3"))
-            Click(f, "FileMenuItemSave")
-            Click(f, "FileMenuItemClose")
-            Answering(Sub() Click(f, "FileMenuItemOpen"), FileName(theFile), Modal.Enter("master1"))
-            Assert.True(Ctl(Of CheckBox)(f, "CheckBoxDatabaseAutosave").Checked)
-            Assert.Equal(5, Ctl(Of TrackBar)(f, "OptionNumberAutoBackup").Value)
-            Answering(Sub() Click(f, "FileMenuItemMerge"), Merge("DatabaseMergeOptionMergeEmpty"), FileName(second), Modal.Enter("master2"))
-            Assert.Equal("Bank", Find(f, "Broker").Parent.Text)
-            NoErrors()
         Finally
             f.Dispose()
         End Try

@@ -184,8 +184,11 @@ Public Class OutsideHostTests
             WithWebSite(WebSite, Sub()
                                      Dim started As New MultiPassWord.MultiPassWordForm
                                      Try
-                                         ' A newer release found: LabelNewRelease is set visible, and the date of the
-                                         ' check is not kept, so the next start reports it again.
+                                         ' A newer release found: LabelNewRelease is set visible (its own flag: Visible
+                                         ' reads False while the window is not shown), and the date of the check is not
+                                         ' kept, so the next start reports it again.
+                                         Dim label = Part(Of Label)(started, "LabelNewRelease")
+                                         Assert.True(CBool(GetType(Control).GetField("is_visible", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(label)))
                                          Assert.Equal("2000-01-01", PreferencesMgnt.GetPreferences("LastCheckRelease", "", "Global"))
                                      Finally
                                          started.Close()

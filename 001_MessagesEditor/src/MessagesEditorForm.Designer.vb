@@ -313,6 +313,7 @@ Partial Class MessagesEditorForm
         '
         'LabelStatusInfo
         '
+        Me.LabelStatusInfo.DoubleClickEnabled = True
         Me.LabelStatusInfo.Image = Global.MessagesEditor.My.Resources.Resources.comment_16x16
         Me.LabelStatusInfo.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.LabelStatusInfo.Name = "LabelStatusInfo"

@@ -474,7 +474,7 @@ continueLabel:
     End Function
 
     '#########################################################################
-    Private Function CheckExistRecentDatabase(ByVal theRecentFile As String) As Boolean
+    Private Function CheckExistRecentDatabase(ByVal theRecentFile As String, ByVal recentPos As Integer) As Boolean
         ' An exception while checking is logged, and False is returned, so the caller will not
         ' open the file.
         Dim theReturn As Boolean = False
@@ -484,12 +484,12 @@ continueLabel:
             If Not File.Exists(PreferencesMgnt.GetRecentFile(theRecentFile)) Then
                 'Inform about non existing file
                 Call logIt("Unable to open non existing file: " & theRecentFile)
-                ' The full path is shown to the user, taken through the second GetRecentFile form.
-                ' The log line above records only the entry as it was passed in.
-                Call DialogMgnt.DialogMessage(LanguageMgnt.GetFormMessage(theFormName, 36) & vbCrLf & vbCrLf & PreferencesMgnt.GetRecentFile(theRecentFile, False))
+                ' A missing file is found by no name lookup: it is named as its menu item shows it,
+                ' and removed by its place (1 to 5) in the list.
+                Call DialogMgnt.DialogMessage(LanguageMgnt.GetFormMessage(theFormName, 36) & vbCrLf & vbCrLf & theRecentFile)
 
                 'Remove the selected recent file
-                PreferencesMgnt.RemoveRecentFile(theRecentFile)
+                PreferencesMgnt.RemoveRecentFile(recentPos)
 
                 'Reset list of recent files
                 PreferencesMgnt.LoadRecentFiles(Me, "FileMenuRecentFile", "FileMenuSepRecentFile")

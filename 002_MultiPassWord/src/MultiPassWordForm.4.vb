@@ -41,7 +41,7 @@ Partial Public Class MultiPassWordForm
             End If
 
             ' Check if the recent database file exists
-            If (CheckExistRecentDatabase(theRecentFile.Substring(3)) = True) Then
+            If (CheckExistRecentDatabase(theRecentFile.Substring(3), CInt(theRecentFile.Substring(1, 1))) = True) Then
 
                 ' Try to close the current databse
                 If (CloseDataBase() = True) Then

@@ -138,8 +138,10 @@ Partial Public Class MultiPassWordForm
                             For Each cNode As TreeNode In aNode.Nodes
                                 Select Case cNode.ImageKey
                                     Case cIcoQuote
-                                        ' Each Quote child is one note line, joined with CRLF.
-                                        TextMPWnote.Text &= cNode.Text & vbCrLf
+                                        ' Each Quote child is one note line, joined with CRLF
+                                        ' (none after the last line).
+                                        If cNode.Index > 0 Then TextMPWnote.Text &= vbCrLf
+                                        TextMPWnote.Text &= cNode.Text
                                 End Select
                             Next
                         Case "Photo"

@@ -378,8 +378,7 @@ Public Module AppMgnt
 				End If
 			End If
 		Catch ex As Exception
-			' Listed, not shown: a site that does not answer is no reason to stop the user.
-			ErrorListMgnt.AddError("AppMgnt- checking software update from web operation failed.|" + ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
+			ErrorListMgnt.AddError("AppMgnt- checking software update from web operation failed.|" + ex.Message, True, False, True, True, LogEventManagement.TypeOfLog.LogError)
 		Finally
 			If theWebAccess IsNot Nothing Then theWebAccess.Dispose()
 		End Try

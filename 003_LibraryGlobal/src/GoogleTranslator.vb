@@ -14,8 +14,7 @@ Namespace Global.GoogleTranslator
 	''' ("&amp;" instead of "?" when the service URL already holds a query).
 	''' Answer: the JSON array of the service, whose first element lists the translated pieces
 	''' [[["translated piece","source piece",...],...],...]; the translation is the first strings
-	''' of these pieces put end to end. An answer that is not a JSON array is taken as the
-	''' translated text itself (plain text, trimmed).
+	''' of these pieces put end to end. An answer that is not such an array holds no translation.
 	''' </summary>
 	Public Class TranslatorG
 
@@ -116,17 +115,16 @@ Namespace Global.GoogleTranslator
 		Private Shared Function ReadAnswer(ByVal theBody As String) As String
 			If theBody Is Nothing Then Return Nothing
 			theBody = theBody.Trim
-			If Not theBody.StartsWith("[") Then Return If(theBody.Length > 0, theBody, Nothing)
+			If Not theBody.StartsWith("[") Then Return Nothing
 
 			' The JSON reader of the framework turns the arrays into <item type="array"> elements.
-			' A text that only starts like an array is a plain-text answer.
 			Dim theRoot As XElement
 			Try
 				Using theReader As XmlDictionaryReader = JsonReaderWriterFactory.CreateJsonReader(Encoding.UTF8.GetBytes(theBody), XmlDictionaryReaderQuotas.Max)
 					theRoot = XElement.Load(theReader)
 				End Using
 			Catch ex As Exception
-				Return theBody
+				Return Nothing
 			End Try
 			Dim thePieces As XElement = theRoot.Elements().FirstOrDefault()
 			If thePieces Is Nothing Then Return Nothing
@@ -141,9 +139,8 @@ Namespace Global.GoogleTranslator
 	End Class
 
 	''' <summary>
-	''' Small window showing a text and its translation by TranslatorG. Both can be edited: the
-	''' text can be sent again with the Translate button, and the translation (in translatedText)
-	''' is what the caller keeps on OK.
+	''' Small window showing a text and its translation by TranslatorG. The translation can be
+	''' edited; it (in translatedText) is what the caller keeps on OK.
 	''' </summary>
 	Public Class GoogleTranslatorFrm
 		Inherits Form
@@ -155,10 +152,8 @@ Namespace Global.GoogleTranslator
 		Friend WithEvents TextSource As New TextBox
 		Friend WithEvents LabelTranslated As New Label
 		Friend WithEvents TextTranslated As New TextBox
-		Friend WithEvents ButtonTranslate As New Button
 		Friend WithEvents OK_Button As New Button
 		Friend WithEvents Cancel_Button As New Button
-		Friend WithEvents LabelStatus As New Label
 
 		Private ReadOnly _sourceLanguage As String
 		Private ReadOnly _destinationLanguage As String
@@ -221,20 +216,12 @@ Namespace Global.GoogleTranslator
 			LabelTranslated.Name = "LabelTranslated"
 			LabelTranslated.SetBounds(10, 124, 360, 16)
 			LabelTranslated.Anchor = AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right
-			ButtonTranslate.Name = "ButtonTranslate"
-			ButtonTranslate.Text = "&Traduire"
-			ButtonTranslate.SetBounds(380, 119, 90, 24)
-			ButtonTranslate.Anchor = AnchorStyles.Top Or AnchorStyles.Right
 			TextTranslated.Name = "TextTranslated"
 			TextTranslated.Multiline = True
 			TextTranslated.ScrollBars = ScrollBars.Vertical
 			TextTranslated.SetBounds(10, 146, 460, 106)
 			TextTranslated.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
 
-			LabelStatus.Name = "LabelStatus"
-			LabelStatus.SetBounds(10, 266, 260, 24)
-			LabelStatus.Anchor = AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
-			LabelStatus.ForeColor = Color.DarkRed
 			OK_Button.Name = "OK_Button"
 			OK_Button.Text = "OK"
 			OK_Button.SetBounds(280, 262, 90, 30)
@@ -245,21 +232,18 @@ Namespace Global.GoogleTranslator
 			Cancel_Button.Anchor = AnchorStyles.Bottom Or AnchorStyles.Right
 			Cancel_Button.DialogResult = DialogResult.Cancel
 
-			Controls.AddRange(New Control() {LabelSource, TextSource, LabelTranslated, ButtonTranslate, TextTranslated, LabelStatus, OK_Button, Cancel_Button})
+			Controls.AddRange(New Control() {LabelSource, TextSource, LabelTranslated, TextTranslated, OK_Button, Cancel_Button})
 			ResumeLayout(False)
 		End Sub
 
 		''' <summary>
-		''' Puts the translation of the source text in the translation box; an empty box and a
-		''' message tell that the service gave none.
+		''' Puts the translation of the source text in the translation box; it stays empty when
+		''' the service gave none.
 		''' </summary>
 		Private Sub TranslateSource()
 			Try
 				UseWaitCursor = True
-				LabelStatus.Text = Nothing
-				Dim theTranslation As String = New TranslatorG().Translate(TextSource.Text, _sourceLanguage, _destinationLanguage, _serviceUrl)
-				TextTranslated.Text = theTranslation
-				If Len(theTranslation) = 0 Then LabelStatus.Text = "Aucune traduction reçue."
+				TextTranslated.Text = New TranslatorG().Translate(TextSource.Text, _sourceLanguage, _destinationLanguage, _serviceUrl)
 			Catch ex As Exception
 				Global.LibraryGlobal.ErrorListMgnt.AddError(InfoLabel & "- translating text operation failed.|" & ex.Message, False, False, True, True, Global.LibraryGlobal.LogEventManagement.TypeOfLog.LogError)
 			Finally
@@ -271,10 +255,6 @@ Namespace Global.GoogleTranslator
 			Refresh()
 			TranslateSource()
 			TextTranslated.Focus()
-		End Sub
-
-		Private Sub ButtonTranslate_Click(sender As Object, e As EventArgs) Handles ButtonTranslate.Click
-			TranslateSource()
 		End Sub
 
 		Private Sub OK_Button_Click(sender As Object, e As EventArgs) Handles OK_Button.Click

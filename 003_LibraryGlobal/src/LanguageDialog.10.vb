@@ -9,11 +9,6 @@ Partial Public Class LanguageDialog
     Inherits System.Windows.Forms.Form
 
 
-    ''' <summary>
-    ''' Set to True by every edit, import and row change path on this tab, so it marks unsaved Class
-    ''' label changes.
-    ''' </summary>
-
 
     '*****************************BUTTONS FUNCTION FOR CLASS LABELS*****************************************
 #Region "CLASS TAB MANAGEMENT"
@@ -256,6 +251,11 @@ Partial Public Class LanguageDialog
 
     Private Sub ButtonBingTranslateAllClass_Click(sender As Object, e As EventArgs) Handles ButtonBingTranslateAllClass.Click
 
+        Try
+            BingTranslateGrid(DataGridClass)
+        Catch ex As Exception
+            ErrorListMgnt.AddError("LanguageDialog- translating all Class labels from Bing operation failed: " & CountryDisplay.Text & "|" & ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
+        End Try
     End Sub
 
     Private Sub ButtonBingTranslateCountClass_Click(sender As Object, e As EventArgs) Handles ButtonBingTranslateCountClass.Click

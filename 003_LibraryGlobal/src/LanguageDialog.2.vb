@@ -42,6 +42,10 @@ Partial Public Class LanguageDialog
     Public Property dataGridWindowChanged As Boolean = False
 
     ' Flag to memorize and control that the Class data is changed or not
+    ''' <summary>
+    ''' Set to True by every edit, import and row change path on this tab, so it marks unsaved Class
+    ''' label changes.
+    ''' </summary>
     Public Property dataGridClassChanged As Boolean = False
 
     ' Flag to memorize and display the Grid View row id number found 

@@ -266,6 +266,44 @@ Partial Public Class LanguageDialog
         Return theResult
     End Function
 
+    Private Function BingTranslateGrid(ByRef theGrid As DataGridView) As Boolean
+        Dim theResult As Boolean = False
+        Try
+            If theGrid Is Nothing Then Exit Try
+            If theGrid.RowCount <= 0 Then Exit Try
+            ' Only an explicit Yes starts the whole-grid translation.
+            If DialogMgnt.DialogYesNo(LanguageMgnt.GetFormMessage(Name, 25, Nothing, False), Nothing, MsgBoxStyle.YesNoCancel) <> MsgBoxResult.Yes Then Exit Try
+
+            Dim textToTranslate As New Collection
+            If Not GridViewMgnt.DGVtoCollection(textToTranslate, theGrid, 0, True) Then
+                Call logIt("Error on building text list from Grid - Bing translate.", False, False)
+                Exit Try
+            End If
+
+            ' The lists (one a column) are translated in place by BingMgnt, then written back as
+            ' the Google translation does.
+            BingMgnt.GetBingPreferences()
+            If Not New BingMgnt.TranslatorBing(BingMgnt.BingID, BingMgnt.BingSECRET, logActivity).TranslateTextList(textToTranslate, BingMgnt.BingDefaultSource, BingMgnt.BingDefaultDestination) Then Exit Try
+
+            Dim rowCPT As Integer = 0
+            For Each theRows As List(Of String) In textToTranslate
+                rowCPT += 1
+                For i As Integer = 0 To theRows.Count - 1
+                    If theRows(i) IsNot Nothing AndAlso Len(theRows(i).Trim) > 0 Then
+                        If Not theGrid.Item(rowCPT, i).ReadOnly Then theGrid.Item(rowCPT, i).Value = theRows(i).Replace(" :", ":")
+                    End If
+                Next
+            Next
+
+            theResult = True
+
+        Catch ex As Exception
+            Call ErrorListMgnt.AddError("LanguageDialog- translating from Bing service operation failed.|" & ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
+        End Try
+
+        Return theResult
+    End Function
+
     Private Sub SimpleSearch(ByRef theGrid As DataGridView, Optional ByVal addSearchCell As Integer = -1, Optional ByVal addTitleInfo As String = Nothing)
         Try
             If theGrid Is Nothing Then Exit Sub

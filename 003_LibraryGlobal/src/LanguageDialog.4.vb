@@ -375,7 +375,7 @@ Partial Public Class LanguageDialog
 							End If
 
 						Case 3
-							If Not Me.theLanguageDB.CheckCountryAndForm(NewCountry, Me.WindowList.Text) Then
+							If Not Me.theLanguageDB.CheckCountryAndForm(NewCountry, Me.WindowList.Text, True) Then
 								logIt("Unable to push country adding with Form: " + Me.WindowList.Text, True)
 								Return
 							End If

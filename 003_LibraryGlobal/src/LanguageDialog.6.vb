@@ -103,6 +103,13 @@ Partial Public Class LanguageDialog
     Private Sub ButtonBingTranslateAllApplication_Click(sender As Object, e As EventArgs) _
 Handles ButtonBingTranslateAllApplication.Click
 
+        Try
+            BingTranslateGrid(DataGridApplication)
+        Catch ex As Exception
+            ErrorListMgnt.AddError("LanguageDialog- translating values from Bing operation failed: " & _
+                                   CountryDisplay.Text & "|" & ex.Message, _
+                                   traceActivity:=True)
+        End Try
     End Sub
 
     Private Sub ButtonBingTranslateCountApplication_Click(sender As Object, e As EventArgs) _

@@ -417,6 +417,11 @@ Partial Public Class LanguageDialog
 
     Private Sub ButtonBingTranslateAllMessage_Click(sender As Object, e As EventArgs) Handles ButtonBingTranslateAllMessage.Click
 
+        Try
+            BingTranslateGrid(DataGridMessage)
+        Catch ex As Exception
+            AddError("LanguageDialog- translating all Messages from Bing operation failed: " + CountryDisplay.Text + "|" + ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
+        End Try
     End Sub
 
     Private Sub ButtonBingTranslateCountMessage_Click(sender As Object, e As EventArgs) Handles ButtonBingTranslateCountMessage.Click

@@ -217,6 +217,11 @@ Partial Public Class LanguageDialog
 
     Private Sub ButtonBingTranslateAllControl_Click(sender As Object, e As EventArgs) Handles ButtonBingTranslateAllControl.Click
 
+        Try
+            BingTranslateGrid(DataGridControl)
+        Catch ex As Exception
+            AddError("LanguageDialog- translating all Control labels from Bing operation failed: " & CountryDisplay.Text & "|" & ex.Message, False, False, True, True, TypeOfLog.LogError)
+        End Try
     End Sub
 
     Private Sub ButtonBingTranslateCountControl_Click(sender As Object, e As EventArgs) Handles ButtonBingTranslateCountControl.Click

@@ -351,6 +351,9 @@ Partial Public Module LanguageMgnt
                     End If
                 End If
 
+                ' A new LabelLanguage has no class list yet: it is created here.
+                If theClone.classList Is Nothing Then theClone.classList = New SortedDictionary(Of String, LabelClass)
+
                 ' If classList is Nothing, reading Keys throws, and the Catch returns False.
                 For Each iFrom In classList.Keys
                     Dim itemList As LanguageMgnt.LabelClass = Nothing
@@ -537,6 +540,10 @@ Partial Public Module LanguageMgnt
 
 #End Region
 #Region "LabelsByCountry Property"
+        ''' <summary>
+        ''' Keyed by country name. Each entry holds the formList and classList that all getters and
+        ''' setters go through.
+        ''' </summary>
         Private Property _LabelsByCountry As Dictionary(Of String, LabelLanguage)
 
 #End Region

@@ -6,11 +6,6 @@ Partial Public Module LanguageMgnt
     Partial Public Class Language
         Inherits LogEventManagement.ClassLogIt : Implements IDisposable
 
-        ''' <summary>
-        ''' Keyed by country name. Each entry holds the formList and classList that all getters and
-        ''' setters go through.
-        ''' </summary>
-
 #Region "Create/Access to labels Title/Message/Control/Tip/Class by Form/Class"
 
         Public Function SetFormTitle(formName As String,

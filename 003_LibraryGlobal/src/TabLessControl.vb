@@ -21,25 +21,6 @@ Namespace Global.ControlTabLess
 			End Get
 		End Property
 
-		''' <summary>
-		''' Without a strip the user has no tab to choose, so the keys that move between pages are
-		''' ignored at run time: Ctrl+Tab, Ctrl+PageUp and Ctrl+PageDown (which also come here from
-		''' the controls of the pages), and the arrows, Home and End when the control itself has the
-		''' focus. Only the program changes the page.
-		''' </summary>
-		Protected Overrides Sub OnKeyDown(e As KeyEventArgs)
-			If Not DesignMode Then
-				Select Case e.KeyCode
-					Case Keys.Tab, Keys.PageUp, Keys.PageDown
-						If e.Control Then e.Handled = True
-					Case Keys.Left, Keys.Right, Keys.Up, Keys.Down, Keys.Home, Keys.End
-						If Focused Then e.Handled = True
-				End Select
-				If e.Handled Then Return
-			End If
-			MyBase.OnKeyDown(e)
-		End Sub
-
 	End Class
 
 End Namespace

@@ -138,8 +138,6 @@ Namespace Global.Library.Tool
 					_eventLog = New EventLog With {.Source = _source}
 				End If
 				Dim theText As String = If(Len(theCategory) > 0, theCategory & ": ", "") & theMessage
-				' An entry is limited to 32766 characters.
-				If Len(theText) > 32000 Then theText = theText.Substring(0, 32000)
 				_eventLog.WriteEntry(theText, theType)
 				theAnswer = True
 			Catch ex As Exception

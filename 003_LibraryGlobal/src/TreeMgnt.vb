@@ -84,8 +84,8 @@ End_Sub:
         Equal = StringCompare
         Exact = StringCompare
         StringCompareEgal = StringCompare
-        DateCompareEgal = DateCompare
         GreaterOrEqual = 100               'Compare date value more than or equal
+        DateCompareEgal = 101              'Compare date value less than or equal (expired)
     End Enum
 
 #Region "Drag'n Drop"
@@ -495,6 +495,9 @@ End_Function:
                         Case CompareType.GreaterOrEqual
                             If IsDate(tempNode.Text) And IsDate(theLabel) AndAlso CDate(tempNode.Text) >= CDate(theLabel) Then bIsOk = True
 
+                        Case CompareType.DateCompareEgal
+                            If IsDate(tempNode.Text) And IsDate(theLabel) AndAlso CDate(tempNode.Text) <= CDate(theLabel) Then bIsOk = True
+
                     End Select
 
                     '## Add it to collection
@@ -600,6 +603,12 @@ End_Function:
 
                     Case CompareType.GreaterOrEqual
                         If IsDate(tempNode.Text) And IsDate(theLabel) AndAlso CDate(tempNode.Text) >= CDate(theLabel) Then
+                            theResult = CType(tempNode, TreeNode)
+                            Exit For
+                        End If
+
+                    Case CompareType.DateCompareEgal
+                        If IsDate(tempNode.Text) And IsDate(theLabel) AndAlso CDate(tempNode.Text) <= CDate(theLabel) Then
                             theResult = CType(tempNode, TreeNode)
                             Exit For
                         End If

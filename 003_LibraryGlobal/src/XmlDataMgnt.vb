@@ -145,7 +145,6 @@ Public Module XmlDataMgnt
 				If Len(theCaption) <= 0 Then theCaption = Caption
 				If Len(cryptKey) > 0 Then _cryptKey = cryptKey
 				Dim newDoc As New XmlDocument
-				newDoc.XmlResolver = Nothing
 				newDoc.AppendChild(newDoc.CreateXmlDeclaration("1.0", "utf-8", Nothing))
 				' "--" may not stand in a comment.
 				If Len(theCaption) > 0 Then newDoc.AppendChild(newDoc.CreateComment(" " & theCaption.Replace("--", "- -") & " "))
@@ -186,7 +185,6 @@ Public Module XmlDataMgnt
 					Exit Try
 				End If
 				Dim newDoc As New XmlDocument
-				newDoc.XmlResolver = Nothing
 				Dim theText As String = IO.File.ReadAllText(theFile).Trim()
 				If theText.Length = 0 OrElse theText.StartsWith("<") Then
 					newDoc.Load(theFile)

@@ -44,7 +44,6 @@ http {
         ssl_certificate_key $cert/key.pem;
         root $here;
         index index.html;
-        location ~ \.sh\$ { return 404; }
     }
 }
 EOF

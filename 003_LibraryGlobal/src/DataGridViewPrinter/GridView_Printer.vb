@@ -133,7 +133,6 @@ Namespace DataGridViewPrinter
 		Public Function Print() As Boolean
 			Dim theAnswer As Boolean = False
 			Try
-				If Not PrinterReady() Then Exit Try
 				Using thePrintDialog As New PrintDialog
 					thePrintDialog.Document = thePrintDocument
 					thePrintDialog.UseEXDialog = True
@@ -156,7 +155,6 @@ Namespace DataGridViewPrinter
 		Public Function PrintPreview() As Boolean
 			Dim theAnswer As Boolean = False
 			Try
-				If Not PrinterReady() Then Exit Try
 				Using thePreview As New PrintPreviewDialog
 					thePreview.Document = thePrintDocument
 					thePreview.UseAntiAlias = True
@@ -170,22 +168,6 @@ Namespace DataGridViewPrinter
 				ReleaseDialog()
 			End Try
 			Return theAnswer
-		End Function
-
-		''' <summary>
-		''' Printing and its preview need an installed printer (Mono's preview refuses to start
-		''' without one); when there is none the user is told and nothing is shown.
-		''' </summary>
-		Private Function PrinterReady() As Boolean
-			If thePrintDocument Is Nothing Then Return False
-			Dim isReady As Boolean = False
-			Try
-				isReady = PrinterSettings.InstalledPrinters.Count > 0 AndAlso thePrintDocument.PrinterSettings.IsValid
-			Catch ex As Exception
-				logIt("Unable to read the printers: " & ex.Message)
-			End Try
-			If Not isReady Then ErrorListMgnt.AddError(InfoLabel & "- no printer is installed.", True, False, True, True, LogEventManagement.TypeOfLog.LogError)
-			Return isReady
 		End Function
 
 		''' <summary>
