@@ -240,20 +240,27 @@ Public Class MessagesEditorTests
 
     <Fact>
     Public Sub ME09_InterfaceLanguageSwitchRelabelsTheWindow()
+        ' Started fresh: the language file is made from the one the program ships.
+        Dim beside = Shipped.FreshLanguage("001_MessagesEditor", Path.Combine(Application.StartupPath, "Language", "Language.xml"))
         Dim f = StartForm()
         Dim list = Part(Of ToolStripComboBox)(f, "MenuDisplayLanguageList")
+        Dim open = Part(Of ToolStripMenuItem)(f, "MenuDatabaseOpen")
         Try
             list.SelectedItem = "France"
             Dim french = LanguageMgnt.GetFormMessage(f.Name, 1)
+            Assert.Equal("&Ouvrir...", open.Text)
             list.SelectedItem = "English"
             Assert.Equal("English", LanguageMgnt.currentLanguage.currentCountry)
             Assert.Equal("English", PreferencesMgnt.GetPreferences("Language", ""))
             Assert.NotEqual(french, LanguageMgnt.GetFormMessage(f.Name, 1))
+            Assert.Equal("&Open...", open.Text)
             list.SelectedItem = "France"
             Assert.Equal(french, LanguageMgnt.GetFormMessage(f.Name, 1))
+            Assert.Equal("&Ouvrir...", open.Text)
         Finally
             list.SelectedItem = "France"
             Finish(f)
+            File.Delete(beside)
         End Try
     End Sub
 

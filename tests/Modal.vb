@@ -77,3 +77,25 @@ Public NotInheritable Class Modal
     End Sub
 
 End Class
+
+''' <summary>What a program ships beside its exe.</summary>
+Friend Module Shipped
+
+    ''' <summary>The program's Language-backup.xml, as its build puts it beside its exe (the part's folder, e.g. "001_MessagesEditor").</summary>
+    Friend Function LanguageBackup(part As String) As String
+        Dim d = New IO.DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        While Not IO.Directory.Exists(IO.Path.Combine(d.FullName, part))
+            d = d.Parent
+        End While
+        Return IO.Path.Combine(d.FullName, part, "src", "bin", "Debug", "Language-backup.xml")
+    End Function
+
+    ''' <summary>A new user's start: no language file yet, the shipped one beside the program (under the tests, the runner's folder). Returns where it was put.</summary>
+    Friend Function FreshLanguage(part As String, languageFile As String) As String
+        Dim beside = IO.Path.Combine(Application.StartupPath, "Language-backup.xml")
+        IO.File.Copy(LanguageBackup(part), beside, True)
+        IO.File.Delete(languageFile)
+        Return beside
+    End Function
+
+End Module

@@ -291,21 +291,7 @@ Public Class MultiPassWordProgramTests
             Click(f, "DisplayMenuItemSimplyGUI")
             Assert.Equal(wasEasy, easy.Visible)
 
-            ' Interface language: the program's texts follow the language chosen in the list, and back.
-            ' (The labels of the window itself come from the language file, which holds one set of them
-            ' until the shipped Language-backup.xml is there.)
-            Dim list = Ctl(Of ToolStripComboBox)(f, "DisplayMenuItemListLanguage")
-            Dim first = list.Text
             Dim firstTitle = LanguageMgnt.GetFormMessage("MultiPassWordForm", 21, Nothing, False)
-            Dim other = list.Items.Cast(Of Object)().Select(Function(x) x.ToString()).First(Function(x) x <> first)
-            list.SelectedItem = other
-            Application.DoEvents()
-            Assert.Equal(other, LanguageMgnt.currentLanguage.currentCountry)
-            Assert.Equal(other, PreferencesMgnt.GetPreferences("Language", ""))
-            Assert.NotEqual(firstTitle, LanguageMgnt.GetFormMessage("MultiPassWordForm", 21, Nothing, False))
-            list.SelectedItem = first
-            Application.DoEvents()
-            Assert.Equal(firstTitle, LanguageMgnt.GetFormMessage("MultiPassWordForm", 21, Nothing, False))
 
             ' The labels editor opens on the program's language file; closing it unsaved reloads the file.
             Dim editor As String = Nothing
@@ -329,13 +315,41 @@ Public Class MultiPassWordProgramTests
     End Sub
 
     <Fact>
+    Public Sub MP25_InterfaceLanguageRelabelsTheWindow()
+        ' Started fresh: the language file is made from the one the program ships.
+        Dim beside = Shipped.FreshLanguage("002_MultiPassWord", Path.Combine(MainDir(), "Language", "Language.xml"))
+        Dim f = StartForm()
+        Try
+            Dim list = Ctl(Of ToolStripComboBox)(f, "DisplayMenuItemListLanguage")
+            Dim open = Ctl(Of ToolStripMenuItem)(f, "FileMenuItemOpen")
+            Assert.Equal("France", list.Text)
+            Assert.Equal("&Ouvrir...", open.Text)
+            ' the status bar names the program's own data folder
+            Assert.Equal(MainDir(), Ctl(Of ToolStripStatusLabel)(f, "LabelStatusDir").Text)
+            Dim firstTitle = LanguageMgnt.GetFormMessage("MultiPassWordForm", 21, Nothing, False)
+            list.SelectedItem = "English"
+            Application.DoEvents()
+            Assert.Equal("English", LanguageMgnt.currentLanguage.currentCountry)
+            Assert.Equal("English", PreferencesMgnt.GetPreferences("Language", ""))
+            Assert.NotEqual(firstTitle, LanguageMgnt.GetFormMessage("MultiPassWordForm", 21, Nothing, False))
+            Assert.Equal("&Open...", open.Text)
+            list.SelectedItem = "France"
+            Application.DoEvents()
+            Assert.Equal(firstTitle, LanguageMgnt.GetFormMessage("MultiPassWordForm", 21, Nothing, False))
+            Assert.Equal("&Ouvrir...", open.Text)
+            Assert.Equal("", Errors())
+        Finally
+            f.Dispose()
+            File.Delete(beside)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub MP25_RestoreTheDefaultLanguageFile()
         ' The shipped backup beside the program: under the tests that is the runner's folder.
-        Dim backup = FileSystemLib.CheckPath(Application.StartupPath) & "Language-backup.xml"
-        Dim placed = Not File.Exists(backup)
-        If placed Then File.Copy(Path.Combine(Path.GetDirectoryName(GetType(MultiPassWordForm).Assembly.Location), "Language-backup.xml"), backup)
-        ' The program's language file with a damaged message 77 (the question of this job).
         Dim language = Path.Combine(MainDir(), "Language", "Language.xml")
+        Dim backup = Shipped.FreshLanguage("002_MultiPassWord", language)
+        ' The program's language file with a damaged message 77 (the question of this job).
         Directory.CreateDirectory(Path.GetDirectoryName(language))
         File.WriteAllText(language, File.ReadAllText(backup).Replace("<Label77>", "<Label77>Damaged "))
         Dim f = StartForm()
@@ -347,7 +361,7 @@ Public Class MultiPassWordProgramTests
             Assert.Equal("", Errors())
         Finally
             f.Dispose()
-            If placed Then File.Delete(backup)
+            File.Delete(backup)
         End Try
     End Sub
 

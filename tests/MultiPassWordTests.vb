@@ -129,19 +129,19 @@ Public Class MultiPassWordTests
             Dim folder = NewFolder()
             Dim source = Path.Combine(folder, "Source.pwd")
             NewDatabase(f, source, "")
-            AddEntry(f, "Bank", Entry("Account", "other", "s1", web:="https://bank.example"))
-            AddEntry(f, "Bank", Entry("Loan", "l1", "s2"))
+            AddEntry(f, "Banque", Entry("Account", "other", "s1", web:="https://bank.example"))
+            AddEntry(f, "Banque", Entry("Loan", "l1", "s2"))
             Click(f, "FileMenuItemSave")
             Click(f, "FileMenuItemClose")
             NewDatabase(f, Path.Combine(folder, "Target.pwd"), "")
-            AddEntry(f, "Bank", Entry("Account", "jdoe", "t1", "target note"))
+            AddEntry(f, "Banque", Entry("Account", "jdoe", "t1", "target note"))
             Answering(Sub() Click(f, "FileMenuItemMerge"), Merge(theOption), FileName(source))
             Dim account = Find(f, "Account")
             Assert.Equal(1, account.Parent.Nodes.Cast(Of TreeNode)().Count(Function(n) n.Text = "Account"))
             Assert.Equal(login, account.Nodes.Cast(Of TreeNode)().First(Function(n) n.ImageKey = "Login").Text)
             Assert.Equal(keepsNote, account.Nodes.Cast(Of TreeNode)().Any(Function(n) n.ImageKey = "Note"))
             Assert.Contains(account.Nodes.Cast(Of TreeNode)(), Function(n) n.ImageKey = "Web" AndAlso n.Text = "https://bank.example")
-            Assert.Equal("Bank", Find(f, "Loan").Parent.Text)
+            Assert.Equal("Banque", Find(f, "Loan").Parent.Text)
             NoErrors()
         Finally
             f.Dispose()
@@ -154,7 +154,7 @@ Public Class MultiPassWordTests
         Dim f = StartForm()
         Try
             NewDatabase(f, Path.Combine(NewFolder(), "Dates.pwd"), "")
-            AddEntry(f, "Bank", Entry("Future", "a", "p", expiry:=Date.Today.AddDays(30)))
+            AddEntry(f, "Banque", Entry("Future", "a", "p", expiry:=Date.Today.AddDays(30)))
             AddEntry(f, "Internet", Entry("Old", "b", "p", expiry:=New Date(2024, 6, 1)))
             Tree(f).SelectedNode = ByIcon(f, "Main")
             Answering(Sub() Click(f, "ToolDataViewEndDate"), Day(Date.Today), Modal.Enter())
@@ -213,8 +213,8 @@ Public Class MultiPassWordTests
         Try
             NewDatabase(f, Path.Combine(NewFolder(), "Note.pwd"), "")
             Dim twoLines = "first" & vbCrLf & "second"
-            AddEntry(f, "Bank", Entry("Account", "jdoe", "pw", twoLines))
-            AddEntry(f, "Bank", Entry("Other", "jd", "pw2"))
+            AddEntry(f, "Banque", Entry("Account", "jdoe", "pw", twoLines))
+            AddEntry(f, "Banque", Entry("Other", "jd", "pw2"))
             Dim note = Ctl(Of TextBox)(f, "TextMPWnote")
             [Select](f, "Account")
             Assert.Equal(twoLines, note.Text)
@@ -266,8 +266,8 @@ Public Class MultiPassWordTests
         Dim f = StartForm()
         Try
             NewDatabase(f, Path.Combine(NewFolder(), "Entry.pwd"), "")
-            AddEntry(f, "Bank", Entry("Account", "jdoe", "pa55word"))
-            [Select](f, "Bank")
+            AddEntry(f, "Banque", Entry("Account", "jdoe", "pa55word"))
+            [Select](f, "Banque")
             Click(f, "ToolMPWinit")
             [Select](f, "Account")
             Dim list = Ctl(Of ListView)(f, "ListMPWdata")
@@ -310,9 +310,9 @@ Public Class MultiPassWordTests
         Dim f = StartForm()
         Try
             NewDatabase(f, Path.Combine(NewFolder(), "Cat.pwd"), "")
-            [Select](f, "Bank")
+            [Select](f, "Banque")
             Answering(Sub() Click(f, "ToolDataViewCategoryChange"), Modal.Enter("Money"))
-            Assert.Null(Find(f, "Bank"))
+            Assert.Null(Find(f, "Banque"))
             [Select](f, "Money")
             Answering(Sub() Click(f, "ToolDataViewCategoryDelete"), Modal.Click("Oui", "Yes", "OK", "Valider"))
             Assert.Equal("Trash", Find(f, "Money").Parent.ImageKey)
@@ -331,8 +331,8 @@ Public Class MultiPassWordTests
         Dim f = StartForm()
         Try
             NewDatabase(f, Path.Combine(NewFolder(), "Stat.pwd"), "")
-            AddEntry(f, "Bank", Entry("One", "a", "p"))
-            AddEntry(f, "Bank", Entry("Two", "b", "p"))
+            AddEntry(f, "Banque", Entry("One", "a", "p"))
+            AddEntry(f, "Banque", Entry("Two", "b", "p"))
             Tree(f).SelectedNode = ByIcon(f, "Stat")
             Application.DoEvents()
             Dim stats = Ctl(Of ListView)(f, "ListViewStatistic")
@@ -349,7 +349,7 @@ Public Class MultiPassWordTests
         Dim f = StartForm()
         Try
             NewDatabase(f, Path.Combine(NewFolder(), "Gen.pwd"), "")
-            AddEntry(f, "Bank", Entry("Account", "jdoe", "old"))
+            AddEntry(f, "Banque", Entry("Account", "jdoe", "old"))
             [Select](f, "Account")
             Dim list = Ctl(Of ListView)(f, "ListMPWdata")
             list.Items(2).Selected = True
@@ -370,11 +370,11 @@ Public Class MultiPassWordTests
         Dim f = StartForm()
         Try
             NewDatabase(f, Path.Combine(NewFolder(), "Dup.pwd"), "")
-            AddEntry(f, "Bank", Entry("Account", "jdoe", "pw"))
+            AddEntry(f, "Banque", Entry("Account", "jdoe", "pw"))
             [Select](f, "Account")
             Click(f, "ToolMPWduplicate")
             Dim copy = Find(f, "Account DOUBLE")
-            Assert.Equal("Bank", copy.Parent.Text)
+            Assert.Equal("Banque", copy.Parent.Text)
             Assert.Equal("jdoe", copy.Nodes(0).Text)
             NoErrors()
         Finally
@@ -393,7 +393,7 @@ Public Class MultiPassWordTests
             File.WriteAllText(program, "#!/bin/sh" & vbLf & "echo ""$1"" > " & received & vbLf)
             Process.Start("chmod", "+x " & program).WaitForExit()
             NewDatabase(f, Path.Combine(folder, "Link.pwd"), "")
-            AddEntry(f, "Bank", Entry("Site", "jdoe", "pw", web:="https://bank.example/login"))
+            AddEntry(f, "Banque", Entry("Site", "jdoe", "pw", web:="https://bank.example/login"))
             [Select](f, "Site")
             Ctl(Of ToolStripMenuItem)(f, "ButtonStatusBrowser").Checked = False
             Ctl(Of ToolStripMenuItem)(f, "ButtonStatusBrowser").Tag = program

@@ -1,32 +1,32 @@
 Partial Public Class MultiPassWordForm
 
-    'Creates the controls declared in MultiPassWordForm*.Designer.vb. The texts are English defaults
+    'Creates the controls declared in MultiPassWordForm*.Designer.vb. The texts are the French defaults
     'that the language file replaces. The images are blank: ImageListTree keys from Folder on are
     'categories and from Password on entry icons; ImageListIcon is 0 error, 1 OK, 2 to 8 strength.
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
-        Dim ListViewGroup1 As System.Windows.Forms.ListViewGroup = New System.Windows.Forms.ListViewGroup("Password", System.Windows.Forms.HorizontalAlignment.Left)
-        Dim ListViewGroup2 As System.Windows.Forms.ListViewGroup = New System.Windows.Forms.ListViewGroup("Links", System.Windows.Forms.HorizontalAlignment.Left)
-        Dim ListViewGroup3 As System.Windows.Forms.ListViewGroup = New System.Windows.Forms.ListViewGroup("Custom", System.Windows.Forms.HorizontalAlignment.Left)
-        Dim ListViewItem1 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem(New String() {"", "Title"})
-        Dim ListViewItem2 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem(New String() {"", "Login / Pseudonym"})
-        Dim ListViewItem3 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem(New String() {"", "Password / Key"})
-        Dim ListViewItem4 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem(New String() {"", "Expiry date"})
-        Dim ListViewItem5 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem(New String() {"", "Web link"})
-        Dim ListViewItem6 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem(New String() {"", "File link"})
-        Dim ListViewItem7 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem(New String() {"", "Phone"})
-        Dim ListViewItem8 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem(New String() {"Passwords", "0"})
-        Dim ListViewItem9 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem(New String() {"Categories", "0"})
-        Dim ListViewItem10 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem(New String() {"Passwords in the trash", "0"})
-        Dim ListViewItem11 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem(New String() {"Expiry dates", "0"})
-        Dim ListViewItem12 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem(New String() {"Web links", "0"})
-        Dim ListViewItem13 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem(New String() {"File links", "0"})
+        Dim ListViewGroup1 As System.Windows.Forms.ListViewGroup = New System.Windows.Forms.ListViewGroup("Mot de passe", System.Windows.Forms.HorizontalAlignment.Left)
+        Dim ListViewGroup2 As System.Windows.Forms.ListViewGroup = New System.Windows.Forms.ListViewGroup("Liens", System.Windows.Forms.HorizontalAlignment.Left)
+        Dim ListViewGroup3 As System.Windows.Forms.ListViewGroup = New System.Windows.Forms.ListViewGroup("Personnalisé", System.Windows.Forms.HorizontalAlignment.Left)
+        Dim ListViewItem1 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem(New String() {"", "Titre"})
+        Dim ListViewItem2 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem(New String() {"", "Login / Pseudo"})
+        Dim ListViewItem3 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem(New String() {"", "Mot de passe / Clé"})
+        Dim ListViewItem4 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem(New String() {"", "Date d'expiration"})
+        Dim ListViewItem5 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem(New String() {"", "Lien Web"})
+        Dim ListViewItem6 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem(New String() {"", "Lien fichier"})
+        Dim ListViewItem7 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem(New String() {"", "Téléphone"})
+        Dim ListViewItem8 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem(New String() {"Mots de passe", "0"})
+        Dim ListViewItem9 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem(New String() {"Catégories", "0"})
+        Dim ListViewItem10 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem(New String() {"Mots de passe dans la corbeille", "0"})
+        Dim ListViewItem11 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem(New String() {"Dates d'expiration", "0"})
+        Dim ListViewItem12 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem(New String() {"Liens Web", "0"})
+        Dim ListViewItem13 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem(New String() {"Liens fichier", "0"})
         Dim ListViewItem14 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem(New String() {"Notes", "0"})
-        Dim ListViewItem15 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem(New String() {"Passwords without login", "0"})
-        Dim ListViewItem16 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem(New String() {"Entries without password", "0"})
+        Dim ListViewItem15 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem(New String() {"Mots de passe sans login", "0"})
+        Dim ListViewItem16 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem(New String() {"Entrées sans mot de passe", "0"})
         Dim ListViewItem17 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem("Internet")
         Dim ListViewItem18 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem("E-mail")
-        Dim ListViewItem19 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem("Bank")
+        Dim ListViewItem19 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem("Banque")
         Me.components = New System.ComponentModel.Container()
         Me.ToolTipLanguage = New System.Windows.Forms.ToolTip(Me.components)
         Me.ImageListTree = New System.Windows.Forms.ImageList(Me.components)
@@ -475,22 +475,22 @@ Partial Public Class MultiPassWordForm
         'MenuCopy
         '
         Me.MenuCopy.Name = "MenuCopy"
-        Me.MenuCopy.Text = "Copy"
+        Me.MenuCopy.Text = "Copier"
         '
         'MenuPaste
         '
         Me.MenuPaste.Name = "MenuPaste"
-        Me.MenuPaste.Text = "Paste"
+        Me.MenuPaste.Text = "Coller"
         '
         'MenuFolderAdd
         '
         Me.MenuFolderAdd.Name = "MenuFolderAdd"
-        Me.MenuFolderAdd.Text = "New category"
+        Me.MenuFolderAdd.Text = "Nouvelle catégorie"
         '
         'MenuFolderEdit
         '
         Me.MenuFolderEdit.Name = "MenuFolderEdit"
-        Me.MenuFolderEdit.Text = "Rename category"
+        Me.MenuFolderEdit.Text = "Renommer la catégorie"
         '
         'MenuFolderSeparator1
         '
@@ -499,12 +499,12 @@ Partial Public Class MultiPassWordForm
         'MenuFolderColor
         '
         Me.MenuFolderColor.Name = "MenuFolderColor"
-        Me.MenuFolderColor.Text = "Colour..."
+        Me.MenuFolderColor.Text = "Couleur..."
         '
         'MenuFolderIcon
         '
         Me.MenuFolderIcon.Name = "MenuFolderIcon"
-        Me.MenuFolderIcon.Text = "Icon..."
+        Me.MenuFolderIcon.Text = "Icône..."
         '
         'MenuFolderSeparator2
         '
@@ -513,7 +513,7 @@ Partial Public Class MultiPassWordForm
         'MenuFolderDelete
         '
         Me.MenuFolderDelete.Name = "MenuFolderDelete"
-        Me.MenuFolderDelete.Text = "Delete category"
+        Me.MenuFolderDelete.Text = "Supprimer la catégorie"
         '
         'MenuFolderSeparator3
         '
@@ -522,17 +522,17 @@ Partial Public Class MultiPassWordForm
         'MenuFolderCategory
         '
         Me.MenuFolderCategory.Name = "MenuFolderCategory"
-        Me.MenuFolderCategory.Text = "Move password to..."
+        Me.MenuFolderCategory.Text = "Déplacer le mot de passe vers..."
         '
         'MenuTrayMPW
         '
         Me.MenuTrayMPW.Name = "MenuTrayMPW"
-        Me.MenuTrayMPW.Text = "Show MultiPassWord"
+        Me.MenuTrayMPW.Text = "Afficher MultiPassWord"
         '
         'MenuTrayOpen
         '
         Me.MenuTrayOpen.Name = "MenuTrayOpen"
-        Me.MenuTrayOpen.Text = "Open..."
+        Me.MenuTrayOpen.Text = "Ouvrir..."
         '
         'ToolStripSeparator2
         '
@@ -541,12 +541,12 @@ Partial Public Class MultiPassWordForm
         'MenuTrayHelp
         '
         Me.MenuTrayHelp.Name = "MenuTrayHelp"
-        Me.MenuTrayHelp.Text = "Help"
+        Me.MenuTrayHelp.Text = "Aide"
         '
         'MenuTrayAbout
         '
         Me.MenuTrayAbout.Name = "MenuTrayAbout"
-        Me.MenuTrayAbout.Text = "About..."
+        Me.MenuTrayAbout.Text = "A propos de..."
         '
         'ToolStripSeparator3
         '
@@ -555,7 +555,7 @@ Partial Public Class MultiPassWordForm
         'MenuTrayExit
         '
         Me.MenuTrayExit.Name = "MenuTrayExit"
-        Me.MenuTrayExit.Text = "Exit"
+        Me.MenuTrayExit.Text = "Quitter"
         '
         'MenuMain
         '
@@ -590,40 +590,40 @@ Partial Public Class MultiPassWordForm
         '
         Me.FileMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileMenuItemNew, Me.FileMenuItemOpen, Me.FileMenuItemClose, Me.FileMenuItemSep0, Me.FileMenuItemProperties, Me.FileMenuItemOptions, Me.FileMenuItemSep1, Me.FileMenuItemSave, Me.FileMenuItemSaveUnder, Me.FileMenuItemSep3, Me.FileMenuItemMerge, Me.FileMenuSepRecentFile, Me.FileMenuRecentFile1, Me.FileMenuRecentFile2, Me.FileMenuRecentFile3, Me.FileMenuRecentFile4, Me.FileMenuRecentFile5, Me.FileMenuItemSep2, Me.FileMenuItemTray, Me.FileMenuItemExit})
         Me.FileMenuItem.Name = "FileMenuItem"
-        Me.FileMenuItem.Text = "&File"
+        Me.FileMenuItem.Text = "&Fichier"
         '
         'CategoryMenuItem
         '
         Me.CategoryMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CategoryMenuItemNew, Me.CategoryMenuItemChange, Me.CategoryMenuItemSort, Me.CategoryMenuItemSep1, Me.CategoryMenuItemDelete, Me.CategoryMenuItemSep2, Me.CategoryMenuItemSearch, Me.CategoryMenuItemEndPassword, Me.CategoryMenuItemSep3, Me.CategoryMenuItemImport, Me.CategoryMenuItemExport})
         Me.CategoryMenuItem.Name = "CategoryMenuItem"
-        Me.CategoryMenuItem.Text = "&Category"
+        Me.CategoryMenuItem.Text = "&Catégorie"
         '
         'DisplayMenuItem
         '
         Me.DisplayMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.DisplayMenuItemMainIcon, Me.DisplayMenuItemCategoryIcon, Me.DisplayMenuItemSimplyGUI, Me.DisplayMenuItemSep1, Me.DisplayMenuItemLanguage, Me.DisplayMenuItemLanguageInit, Me.DisplayMenuItemSep2, Me.DisplayMenuItemListLanguage})
         Me.DisplayMenuItem.Name = "DisplayMenuItem"
-        Me.DisplayMenuItem.Text = "&Display"
+        Me.DisplayMenuItem.Text = "&Affichage"
         '
         'HelpMenuItem
         '
         Me.HelpMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.HelpMenuItemManual, Me.HelpMenuItemInternet, Me.HelpMenuOpinion, Me.HelpMenuItemSeparator1, Me.HelpMenuItemSystem, Me.HelpMenuItemSeparator2, Me.HelpMenuItemAbout})
         Me.HelpMenuItem.Name = "HelpMenuItem"
-        Me.HelpMenuItem.Text = "&Help"
+        Me.HelpMenuItem.Text = "A&ide"
         '
         'FileMenuItemNew
         '
         Me.FileMenuItemNew.Name = "FileMenuItemNew"
-        Me.FileMenuItemNew.Text = "&New..."
+        Me.FileMenuItemNew.Text = "&Nouveau..."
         '
         'FileMenuItemOpen
         '
         Me.FileMenuItemOpen.Name = "FileMenuItemOpen"
-        Me.FileMenuItemOpen.Text = "&Open..."
+        Me.FileMenuItemOpen.Text = "&Ouvrir..."
         '
         'FileMenuItemClose
         '
         Me.FileMenuItemClose.Name = "FileMenuItemClose"
-        Me.FileMenuItemClose.Text = "&Close"
+        Me.FileMenuItemClose.Text = "&Fermer"
         '
         'FileMenuItemSep0
         '
@@ -632,7 +632,7 @@ Partial Public Class MultiPassWordForm
         'FileMenuItemProperties
         '
         Me.FileMenuItemProperties.Name = "FileMenuItemProperties"
-        Me.FileMenuItemProperties.Text = "&Properties"
+        Me.FileMenuItemProperties.Text = "&Propriétés"
         '
         'FileMenuItemOptions
         '
@@ -647,12 +647,12 @@ Partial Public Class MultiPassWordForm
         '
         Me.FileMenuItemSave.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.S), System.Windows.Forms.Keys)
         Me.FileMenuItemSave.Name = "FileMenuItemSave"
-        Me.FileMenuItemSave.Text = "&Save"
+        Me.FileMenuItemSave.Text = "&Enregistrer"
         '
         'FileMenuItemSaveUnder
         '
         Me.FileMenuItemSaveUnder.Name = "FileMenuItemSaveUnder"
-        Me.FileMenuItemSaveUnder.Text = "Save &as..."
+        Me.FileMenuItemSaveUnder.Text = "Enregistrer &sous..."
         '
         'FileMenuItemSep3
         '
@@ -661,7 +661,7 @@ Partial Public Class MultiPassWordForm
         'FileMenuItemMerge
         '
         Me.FileMenuItemMerge.Name = "FileMenuItemMerge"
-        Me.FileMenuItemMerge.Text = "&Merge a database..."
+        Me.FileMenuItemMerge.Text = "F&usionner une base..."
         '
         'FileMenuSepRecentFile
         '
@@ -705,27 +705,27 @@ Partial Public Class MultiPassWordForm
         'FileMenuItemTray
         '
         Me.FileMenuItemTray.Name = "FileMenuItemTray"
-        Me.FileMenuItemTray.Text = "Minimize to &tray"
+        Me.FileMenuItemTray.Text = "Réduire dans la zone de &notification"
         '
         'FileMenuItemExit
         '
         Me.FileMenuItemExit.Name = "FileMenuItemExit"
-        Me.FileMenuItemExit.Text = "E&xit"
+        Me.FileMenuItemExit.Text = "&Quitter"
         '
         'CategoryMenuItemNew
         '
         Me.CategoryMenuItemNew.Name = "CategoryMenuItemNew"
-        Me.CategoryMenuItemNew.Text = "&New category..."
+        Me.CategoryMenuItemNew.Text = "&Nouvelle catégorie..."
         '
         'CategoryMenuItemChange
         '
         Me.CategoryMenuItemChange.Name = "CategoryMenuItemChange"
-        Me.CategoryMenuItemChange.Text = "&Rename category..."
+        Me.CategoryMenuItemChange.Text = "&Renommer la catégorie..."
         '
         'CategoryMenuItemSort
         '
         Me.CategoryMenuItemSort.Name = "CategoryMenuItemSort"
-        Me.CategoryMenuItemSort.Text = "S&ort"
+        Me.CategoryMenuItemSort.Text = "&Trier"
         '
         'CategoryMenuItemSep1
         '
@@ -734,7 +734,7 @@ Partial Public Class MultiPassWordForm
         'CategoryMenuItemDelete
         '
         Me.CategoryMenuItemDelete.Name = "CategoryMenuItemDelete"
-        Me.CategoryMenuItemDelete.Text = "&Delete category"
+        Me.CategoryMenuItemDelete.Text = "&Supprimer la catégorie"
         '
         'CategoryMenuItemSep2
         '
@@ -743,12 +743,12 @@ Partial Public Class MultiPassWordForm
         'CategoryMenuItemSearch
         '
         Me.CategoryMenuItemSearch.Name = "CategoryMenuItemSearch"
-        Me.CategoryMenuItemSearch.Text = "&Search..."
+        Me.CategoryMenuItemSearch.Text = "Rec&hercher..."
         '
         'CategoryMenuItemEndPassword
         '
         Me.CategoryMenuItemEndPassword.Name = "CategoryMenuItemEndPassword"
-        Me.CategoryMenuItemEndPassword.Text = "&Expired passwords"
+        Me.CategoryMenuItemEndPassword.Text = "Mots de passe &expirés"
         '
         'CategoryMenuItemSep3
         '
@@ -757,31 +757,31 @@ Partial Public Class MultiPassWordForm
         'CategoryMenuItemImport
         '
         Me.CategoryMenuItemImport.Name = "CategoryMenuItemImport"
-        Me.CategoryMenuItemImport.Text = "&Import CSV..."
+        Me.CategoryMenuItemImport.Text = "&Importer un CSV..."
         '
         'CategoryMenuItemExport
         '
         Me.CategoryMenuItemExport.Name = "CategoryMenuItemExport"
-        Me.CategoryMenuItemExport.Text = "E&xport..."
+        Me.CategoryMenuItemExport.Text = "E&xporter..."
         '
         'DisplayMenuItemMainIcon
         '
         Me.DisplayMenuItemMainIcon.Checked = True
         Me.DisplayMenuItemMainIcon.CheckState = System.Windows.Forms.CheckState.Checked
         Me.DisplayMenuItemMainIcon.Name = "DisplayMenuItemMainIcon"
-        Me.DisplayMenuItemMainIcon.Text = "&Main toolbar"
+        Me.DisplayMenuItemMainIcon.Text = "Barre &principale"
         '
         'DisplayMenuItemCategoryIcon
         '
         Me.DisplayMenuItemCategoryIcon.Checked = True
         Me.DisplayMenuItemCategoryIcon.CheckState = System.Windows.Forms.CheckState.Checked
         Me.DisplayMenuItemCategoryIcon.Name = "DisplayMenuItemCategoryIcon"
-        Me.DisplayMenuItemCategoryIcon.Text = "&Category toolbar"
+        Me.DisplayMenuItemCategoryIcon.Text = "Barre des &catégories"
         '
         'DisplayMenuItemSimplyGUI
         '
         Me.DisplayMenuItemSimplyGUI.Name = "DisplayMenuItemSimplyGUI"
-        Me.DisplayMenuItemSimplyGUI.Text = "&Simple interface"
+        Me.DisplayMenuItemSimplyGUI.Text = "Interface &simplifiée"
         '
         'DisplayMenuItemSep1
         '
@@ -790,12 +790,12 @@ Partial Public Class MultiPassWordForm
         'DisplayMenuItemLanguage
         '
         Me.DisplayMenuItemLanguage.Name = "DisplayMenuItemLanguage"
-        Me.DisplayMenuItemLanguage.Text = "&Language editor..."
+        Me.DisplayMenuItemLanguage.Text = "Editeur des &langues..."
         '
         'DisplayMenuItemLanguageInit
         '
         Me.DisplayMenuItemLanguageInit.Name = "DisplayMenuItemLanguageInit"
-        Me.DisplayMenuItemLanguageInit.Text = "&Reset languages..."
+        Me.DisplayMenuItemLanguageInit.Text = "&Réinitialiser les langues..."
         '
         'DisplayMenuItemSep2
         '
@@ -808,7 +808,7 @@ Partial Public Class MultiPassWordForm
         'HelpMenuItemManual
         '
         Me.HelpMenuItemManual.Name = "HelpMenuItemManual"
-        Me.HelpMenuItemManual.Text = "&Manual"
+        Me.HelpMenuItemManual.Text = "&Manuel"
         '
         'HelpMenuItemInternet
         '
@@ -819,7 +819,7 @@ Partial Public Class MultiPassWordForm
         'HelpMenuOpinion
         '
         Me.HelpMenuOpinion.Name = "HelpMenuOpinion"
-        Me.HelpMenuOpinion.Text = "Send your &opinion..."
+        Me.HelpMenuOpinion.Text = "Envoyer votre &avis..."
         '
         'HelpMenuItemSeparator1
         '
@@ -828,7 +828,7 @@ Partial Public Class MultiPassWordForm
         'HelpMenuItemSystem
         '
         Me.HelpMenuItemSystem.Name = "HelpMenuItemSystem"
-        Me.HelpMenuItemSystem.Text = "&System information"
+        Me.HelpMenuItemSystem.Text = "Information &système"
         '
         'HelpMenuItemSeparator2
         '
@@ -837,17 +837,17 @@ Partial Public Class MultiPassWordForm
         'HelpMenuItemAbout
         '
         Me.HelpMenuItemAbout.Name = "HelpMenuItemAbout"
-        Me.HelpMenuItemAbout.Text = "&About..."
+        Me.HelpMenuItemAbout.Text = "&A propos de..."
         '
         'HelpMenuItemInternetWeb
         '
         Me.HelpMenuItemInternetWeb.Name = "HelpMenuItemInternetWeb"
-        Me.HelpMenuItemInternetWeb.Text = "&Web site"
+        Me.HelpMenuItemInternetWeb.Text = "&Site Web"
         '
         'HelpMenuItemInternetVersion
         '
         Me.HelpMenuItemInternetVersion.Name = "HelpMenuItemInternetVersion"
-        Me.HelpMenuItemInternetVersion.Text = "Check for a new &version"
+        Me.HelpMenuItemInternetVersion.Text = "Vérifier une nouvelle &version"
         '
         'HelpMenuItemInternetSeparator1
         '
@@ -856,12 +856,12 @@ Partial Public Class MultiPassWordForm
         'HelpMenuItemInternetDonate
         '
         Me.HelpMenuItemInternetDonate.Name = "HelpMenuItemInternetDonate"
-        Me.HelpMenuItemInternetDonate.Text = "&Donate"
+        Me.HelpMenuItemInternetDonate.Text = "&Faire un don"
         '
         'HelpMenuItemInternetKey
         '
         Me.HelpMenuItemInternetKey.Name = "HelpMenuItemInternetKey"
-        Me.HelpMenuItemInternetKey.Text = "&Register..."
+        Me.HelpMenuItemInternetKey.Text = "&Enregistrer une licence..."
         '
         'HelpMenuItemInternetBlog
         '
@@ -885,7 +885,7 @@ Partial Public Class MultiPassWordForm
         'ToolMainExit
         '
         Me.ToolMainExit.Name = "ToolMainExit"
-        Me.ToolMainExit.Text = "Exit"
+        Me.ToolMainExit.Text = "Quitter"
         '
         'ToolMainSeparator1
         '
@@ -894,17 +894,17 @@ Partial Public Class MultiPassWordForm
         'ToolMainNew
         '
         Me.ToolMainNew.Name = "ToolMainNew"
-        Me.ToolMainNew.Text = "New"
+        Me.ToolMainNew.Text = "Nouveau"
         '
         'ToolMainOpen
         '
         Me.ToolMainOpen.Name = "ToolMainOpen"
-        Me.ToolMainOpen.Text = "Open"
+        Me.ToolMainOpen.Text = "Ouvrir"
         '
         'ToolMainClose
         '
         Me.ToolMainClose.Name = "ToolMainClose"
-        Me.ToolMainClose.Text = "Close"
+        Me.ToolMainClose.Text = "Fermer"
         '
         'ToolMainSeparator2
         '
@@ -913,7 +913,7 @@ Partial Public Class MultiPassWordForm
         'ToolMainSave
         '
         Me.ToolMainSave.Name = "ToolMainSave"
-        Me.ToolMainSave.Text = "Save"
+        Me.ToolMainSave.Text = "Enregistrer"
         '
         'ToolMainSeparator3
         '
@@ -922,18 +922,18 @@ Partial Public Class MultiPassWordForm
         'ToolMainInformation
         '
         Me.ToolMainInformation.Name = "ToolMainInformation"
-        Me.ToolMainInformation.Text = "Help"
+        Me.ToolMainInformation.Text = "Aide"
         '
         'ToolMainAbout
         '
         Me.ToolMainAbout.Name = "ToolMainAbout"
-        Me.ToolMainAbout.Text = "About"
-        Me.ToolMainAbout.ToolTipText = "About MultiPassWord"
+        Me.ToolMainAbout.Text = "A propos"
+        Me.ToolMainAbout.ToolTipText = "A propos de MultiPassWord"
         '
         'ToolMainRelease
         '
         Me.ToolMainRelease.Name = "ToolMainRelease"
-        Me.ToolMainRelease.Text = "New version?"
+        Me.ToolMainRelease.Text = "Nouvelle version ?"
         '
         'ToolMainSeparator4
         '
@@ -942,17 +942,17 @@ Partial Public Class MultiPassWordForm
         'ToolMainDonate
         '
         Me.ToolMainDonate.Name = "ToolMainDonate"
-        Me.ToolMainDonate.Text = "Donate"
+        Me.ToolMainDonate.Text = "Don"
         '
         'ToolMainAdvert
         '
         Me.ToolMainAdvert.Name = "ToolMainAdvert"
-        Me.ToolMainAdvert.Text = "Register"
+        Me.ToolMainAdvert.Text = "Licence"
         '
         'ToolMainTray
         '
         Me.ToolMainTray.Name = "ToolMainTray"
-        Me.ToolMainTray.Text = "Tray"
+        Me.ToolMainTray.Text = "Notification"
         '
         'LabelStatusInfo
         '
@@ -969,29 +969,29 @@ Partial Public Class MultiPassWordForm
         '
         Me.ButtonStatusError.Enabled = False
         Me.ButtonStatusError.Name = "ButtonStatusError"
-        Me.ButtonStatusError.Text = "Errors"
+        Me.ButtonStatusError.Text = "Erreurs"
         '
         'ButtonStatusAlert
         '
         Me.ButtonStatusAlert.Enabled = False
         Me.ButtonStatusAlert.Name = "ButtonStatusAlert"
-        Me.ButtonStatusAlert.Text = "Alert"
+        Me.ButtonStatusAlert.Text = "Alerte"
         '
         'ButtonStatusTrace
         '
         Me.ButtonStatusTrace.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ButtonStatusTraceActivate, Me.ButtonStatusTraceDisplay, Me.ButtonStatusOptionSeparator1, Me.ButtonStatusMyDocuments, Me.ButtonStatusOpenLastFile, Me.ButtonStatusClearClipboard, Me.ButtonStatusIconTray, Me.ButtonStatusOptionSeparator2, Me.ButtonStatusBrowser, Me.ButtonStatusLoadWeb, Me.ButtonStatusCheckRelease, Me.ButtonStatusSeparator})
         Me.ButtonStatusTrace.Name = "ButtonStatusTrace"
-        Me.ButtonStatusTrace.Text = "Settings"
+        Me.ButtonStatusTrace.Text = "Paramètres"
         '
         'ButtonStatusTraceActivate
         '
         Me.ButtonStatusTraceActivate.Name = "ButtonStatusTraceActivate"
-        Me.ButtonStatusTraceActivate.Text = "Trace activity"
+        Me.ButtonStatusTraceActivate.Text = "Activer les traces d'activités"
         '
         'ButtonStatusTraceDisplay
         '
         Me.ButtonStatusTraceDisplay.Name = "ButtonStatusTraceDisplay"
-        Me.ButtonStatusTraceDisplay.Text = "Display the trace..."
+        Me.ButtonStatusTraceDisplay.Text = "Afficher les traces..."
         '
         'ButtonStatusOptionSeparator1
         '
@@ -1002,26 +1002,26 @@ Partial Public Class MultiPassWordForm
         Me.ButtonStatusMyDocuments.Checked = True
         Me.ButtonStatusMyDocuments.CheckState = System.Windows.Forms.CheckState.Checked
         Me.ButtonStatusMyDocuments.Name = "ButtonStatusMyDocuments"
-        Me.ButtonStatusMyDocuments.Text = "Main folder in My Documents"
+        Me.ButtonStatusMyDocuments.Text = "Dossier principal dans Mes Documents"
         '
         'ButtonStatusOpenLastFile
         '
         Me.ButtonStatusOpenLastFile.Checked = True
         Me.ButtonStatusOpenLastFile.CheckState = System.Windows.Forms.CheckState.Checked
         Me.ButtonStatusOpenLastFile.Name = "ButtonStatusOpenLastFile"
-        Me.ButtonStatusOpenLastFile.Text = "Open the last database at start-up"
+        Me.ButtonStatusOpenLastFile.Text = "Ouvrir la dernière base au démarrage"
         '
         'ButtonStatusClearClipboard
         '
         Me.ButtonStatusClearClipboard.Checked = True
         Me.ButtonStatusClearClipboard.CheckState = System.Windows.Forms.CheckState.Checked
         Me.ButtonStatusClearClipboard.Name = "ButtonStatusClearClipboard"
-        Me.ButtonStatusClearClipboard.Text = "Clear the clipboard on exit"
+        Me.ButtonStatusClearClipboard.Text = "Vider le presse-papiers en quittant"
         '
         'ButtonStatusIconTray
         '
         Me.ButtonStatusIconTray.Name = "ButtonStatusIconTray"
-        Me.ButtonStatusIconTray.Text = "Icon in the notification area"
+        Me.ButtonStatusIconTray.Text = "Icône dans la zone de notification"
         '
         'ButtonStatusOptionSeparator2
         '
@@ -1032,26 +1032,26 @@ Partial Public Class MultiPassWordForm
         Me.ButtonStatusBrowser.Checked = True
         Me.ButtonStatusBrowser.CheckState = System.Windows.Forms.CheckState.Checked
         Me.ButtonStatusBrowser.Name = "ButtonStatusBrowser"
-        Me.ButtonStatusBrowser.Text = "Default web browser"
+        Me.ButtonStatusBrowser.Text = "Navigateur Web par défaut"
         '
         'ButtonStatusLoadWeb
         '
         Me.ButtonStatusLoadWeb.Name = "ButtonStatusLoadWeb"
-        Me.ButtonStatusLoadWeb.Text = "No web page at start-up"
+        Me.ButtonStatusLoadWeb.Text = "Pas de page Web au démarrage"
         '
         'ButtonStatusCheckRelease
         '
         Me.ButtonStatusCheckRelease.Checked = True
         Me.ButtonStatusCheckRelease.CheckState = System.Windows.Forms.CheckState.Checked
         Me.ButtonStatusCheckRelease.Name = "ButtonStatusCheckRelease"
-        Me.ButtonStatusCheckRelease.Text = "Check for new versions"
+        Me.ButtonStatusCheckRelease.Text = "Vérifier les nouvelles versions"
         '
         'ButtonStatusSeparator
         '
         Me.ButtonStatusSeparator.Checked = True
         Me.ButtonStatusSeparator.CheckState = System.Windows.Forms.CheckState.Checked
         Me.ButtonStatusSeparator.Name = "ButtonStatusSeparator"
-        Me.ButtonStatusSeparator.Text = "Image on the splitters"
+        Me.ButtonStatusSeparator.Text = "Image sur les séparateurs"
         '
         'TreeViewData
         '
@@ -1083,25 +1083,25 @@ Partial Public Class MultiPassWordForm
         '
         Me.HeaderEasyPasswordTitle.Width = 200
         Me.HeaderEasyPasswordTitle.Name = "HeaderEasyPasswordTitle"
-        Me.HeaderEasyPasswordTitle.Text = "Password"
+        Me.HeaderEasyPasswordTitle.Text = "Mot de passe"
         '
         'ToolDataViewCategoryNew
         '
         Me.ToolDataViewCategoryNew.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolDataViewCategoryNewDefault})
         Me.ToolDataViewCategoryNew.Name = "ToolDataViewCategoryNew"
-        Me.ToolDataViewCategoryNew.Text = "New"
+        Me.ToolDataViewCategoryNew.Text = "Nouvelle"
         '
         'ToolDataViewCategoryChange
         '
         Me.ToolDataViewCategoryChange.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolDataViewCategoryChangeColor, Me.ToolDataViewCategoryChangeIcon})
         Me.ToolDataViewCategoryChange.Name = "ToolDataViewCategoryChange"
-        Me.ToolDataViewCategoryChange.Text = "Rename"
+        Me.ToolDataViewCategoryChange.Text = "Renommer"
         '
         'ToolDataViewCategoryDelete
         '
         Me.ToolDataViewCategoryDelete.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolDataViewAllCategoryDelete, Me.ToolDataViewCategorySeparator, Me.ToolDataViewCategoryExpandAll})
         Me.ToolDataViewCategoryDelete.Name = "ToolDataViewCategoryDelete"
-        Me.ToolDataViewCategoryDelete.Text = "Delete"
+        Me.ToolDataViewCategoryDelete.Text = "Supprimer"
         '
         'ToolDataViewSeparator1
         '
@@ -1110,7 +1110,7 @@ Partial Public Class MultiPassWordForm
         'ToolDataViewSearch
         '
         Me.ToolDataViewSearch.Name = "ToolDataViewSearch"
-        Me.ToolDataViewSearch.Text = "Search"
+        Me.ToolDataViewSearch.Text = "Rechercher"
         '
         'ToolDataViewEndDate
         '
@@ -1125,13 +1125,13 @@ Partial Public Class MultiPassWordForm
         'ToolDataViewCategoryImport
         '
         Me.ToolDataViewCategoryImport.Name = "ToolDataViewCategoryImport"
-        Me.ToolDataViewCategoryImport.Text = "Import"
+        Me.ToolDataViewCategoryImport.Text = "Importer"
         '
         'ToolDataViewCategoryExport
         '
         Me.ToolDataViewCategoryExport.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolDataViewCategoryExportCSV, Me.ToolDataViewCategoryExportSQLite})
         Me.ToolDataViewCategoryExport.Name = "ToolDataViewCategoryExport"
-        Me.ToolDataViewCategoryExport.Text = "Export"
+        Me.ToolDataViewCategoryExport.Text = "Exporter"
         '
         'ToolDataViewSeparator3
         '
@@ -1140,22 +1140,22 @@ Partial Public Class MultiPassWordForm
         'ToolDataViewCategoryNewDefault
         '
         Me.ToolDataViewCategoryNewDefault.Name = "ToolDataViewCategoryNewDefault"
-        Me.ToolDataViewCategoryNewDefault.Text = "Add the default categories"
+        Me.ToolDataViewCategoryNewDefault.Text = "Ajouter les catégories par défaut"
         '
         'ToolDataViewCategoryChangeColor
         '
         Me.ToolDataViewCategoryChangeColor.Name = "ToolDataViewCategoryChangeColor"
-        Me.ToolDataViewCategoryChangeColor.Text = "Colour..."
+        Me.ToolDataViewCategoryChangeColor.Text = "Couleur..."
         '
         'ToolDataViewCategoryChangeIcon
         '
         Me.ToolDataViewCategoryChangeIcon.Name = "ToolDataViewCategoryChangeIcon"
-        Me.ToolDataViewCategoryChangeIcon.Text = "Icon..."
+        Me.ToolDataViewCategoryChangeIcon.Text = "Icône..."
         '
         'ToolDataViewAllCategoryDelete
         '
         Me.ToolDataViewAllCategoryDelete.Name = "ToolDataViewAllCategoryDelete"
-        Me.ToolDataViewAllCategoryDelete.Text = "Delete all categories"
+        Me.ToolDataViewAllCategoryDelete.Text = "Supprimer toutes les catégories"
         '
         'ToolDataViewCategorySeparator
         '
@@ -1164,22 +1164,22 @@ Partial Public Class MultiPassWordForm
         'ToolDataViewCategoryExpandAll
         '
         Me.ToolDataViewCategoryExpandAll.Name = "ToolDataViewCategoryExpandAll"
-        Me.ToolDataViewCategoryExpandAll.Text = "Expand all"
+        Me.ToolDataViewCategoryExpandAll.Text = "Tout déplier"
         '
         'ToolDataViewEndDateList
         '
         Me.ToolDataViewEndDateList.Name = "ToolDataViewEndDateList"
-        Me.ToolDataViewEndDateList.Text = "Expired passwords"
+        Me.ToolDataViewEndDateList.Text = "Mots de passe expirés"
         '
         'ToolDataViewCategoryExportCSV
         '
         Me.ToolDataViewCategoryExportCSV.Name = "ToolDataViewCategoryExportCSV"
-        Me.ToolDataViewCategoryExportCSV.Text = "CSV / grid..."
+        Me.ToolDataViewCategoryExportCSV.Text = "CSV / tableau..."
         '
         'ToolDataViewCategoryExportSQLite
         '
         Me.ToolDataViewCategoryExportSQLite.Name = "ToolDataViewCategoryExportSQLite"
-        Me.ToolDataViewCategoryExportSQLite.Text = "SQLite database..."
+        Me.ToolDataViewCategoryExportSQLite.Text = "Base SQLite..."
         '
         'TabLessControlMain
         '
@@ -1198,7 +1198,7 @@ Partial Public Class MultiPassWordForm
         Me.TabPageAbout.Controls.Add(Me.SplitAbout)
         Me.TabPageAbout.Controls.Add(Me.PanelAboutHeader)
         Me.TabPageAbout.Name = "TabPageAbout"
-        Me.TabPageAbout.Text = "About"
+        Me.TabPageAbout.Text = "A propos"
         '
         'TabPageInfo
         '
@@ -1215,7 +1215,7 @@ Partial Public Class MultiPassWordForm
         Me.TabPageProperty.Controls.Add(Me.PanelPropertyInformation)
         Me.TabPageProperty.Controls.Add(Me.PanelPropertyCommand)
         Me.TabPageProperty.Name = "TabPageProperty"
-        Me.TabPageProperty.Text = "Properties"
+        Me.TabPageProperty.Text = "Propriétés"
         '
         'TabPageStat
         '
@@ -1223,7 +1223,7 @@ Partial Public Class MultiPassWordForm
         Me.TabPageStat.Controls.Add(Me.LabelStatistic)
         Me.TabPageStat.Controls.Add(Me.ListViewStatistic)
         Me.TabPageStat.Name = "TabPageStat"
-        Me.TabPageStat.Text = "Statistics"
+        Me.TabPageStat.Text = "Statistiques"
         '
         'TabPageOption
         '
@@ -1238,7 +1238,7 @@ Partial Public Class MultiPassWordForm
         Me.TabPageTrash.Controls.Add(Me.LabelTrashInformation)
         Me.TabPageTrash.Controls.Add(Me.PanelTrashCommand)
         Me.TabPageTrash.Name = "TabPageTrash"
-        Me.TabPageTrash.Text = "Trash"
+        Me.TabPageTrash.Text = "Corbeille"
         '
         'TabPageMPW
         '
@@ -1246,7 +1246,7 @@ Partial Public Class MultiPassWordForm
         Me.TabPageMPW.Controls.Add(Me.ToolMPWdata)
         Me.TabPageMPW.Controls.Add(Me.PanelMPWinfo)
         Me.TabPageMPW.Name = "TabPageMPW"
-        Me.TabPageMPW.Text = "Passwords"
+        Me.TabPageMPW.Text = "Mots de passe"
         '
         'SplitAbout
         '
@@ -1313,7 +1313,7 @@ Partial Public Class MultiPassWordForm
         Me.ApplicationDescription.AutoSize = True
         Me.ApplicationDescription.Location = New System.Drawing.Point(64, 64)
         Me.ApplicationDescription.Name = "ApplicationDescription"
-        Me.ApplicationDescription.Text = "Password manager"
+        Me.ApplicationDescription.Text = "Gestionnaire de mots de passe"
         '
         'LabelPasswordFile
         '
@@ -1335,7 +1335,7 @@ Partial Public Class MultiPassWordForm
         Me.LabelNewRelease.Location = New System.Drawing.Point(300, 28)
         Me.LabelNewRelease.Visible = False
         Me.LabelNewRelease.Name = "LabelNewRelease"
-        Me.LabelNewRelease.Text = "A new version is available"
+        Me.LabelNewRelease.Text = "Une nouvelle version est disponible"
         '
         'WebCopyright
         '
@@ -1387,7 +1387,7 @@ Partial Public Class MultiPassWordForm
         Me.ButtonInfoHelp.Location = New System.Drawing.Point(124, 6)
         Me.ButtonInfoHelp.Size = New System.Drawing.Size(110, 24)
         Me.ButtonInfoHelp.Name = "ButtonInfoHelp"
-        Me.ButtonInfoHelp.Text = "Help"
+        Me.ButtonInfoHelp.Text = "Aide"
         '
         'ButtonInfoVersion
         '
@@ -1401,7 +1401,7 @@ Partial Public Class MultiPassWordForm
         Me.ButtonInfoDonation.Location = New System.Drawing.Point(356, 6)
         Me.ButtonInfoDonation.Size = New System.Drawing.Size(110, 24)
         Me.ButtonInfoDonation.Name = "ButtonInfoDonation"
-        Me.ButtonInfoDonation.Text = "Donate"
+        Me.ButtonInfoDonation.Text = "Faire un don"
         '
         'TextPropertyNote
         '
@@ -1451,7 +1451,7 @@ Partial Public Class MultiPassWordForm
         'ToolNotePropertyFile
         '
         Me.ToolNotePropertyFile.Name = "ToolNotePropertyFile"
-        Me.ToolNotePropertyFile.Text = "From file..."
+        Me.ToolNotePropertyFile.Text = "Depuis un fichier..."
         '
         'ToolNotePropertyDate
         '
@@ -1461,7 +1461,7 @@ Partial Public Class MultiPassWordForm
         'ToolNotePropertyHour
         '
         Me.ToolNotePropertyHour.Name = "ToolNotePropertyHour"
-        Me.ToolNotePropertyHour.Text = "Time"
+        Me.ToolNotePropertyHour.Text = "Heure"
         '
         'PictureProperty
         '
@@ -1474,7 +1474,7 @@ Partial Public Class MultiPassWordForm
         Me.LabelPropertyTitle.AutoSize = True
         Me.LabelPropertyTitle.Location = New System.Drawing.Point(64, 12)
         Me.LabelPropertyTitle.Name = "LabelPropertyTitle"
-        Me.LabelPropertyTitle.Text = "Name:"
+        Me.LabelPropertyTitle.Text = "Nom :"
         '
         'TextPropertyName
         '
@@ -1487,7 +1487,7 @@ Partial Public Class MultiPassWordForm
         Me.LabelPropertyUser.AutoSize = True
         Me.LabelPropertyUser.Location = New System.Drawing.Point(64, 38)
         Me.LabelPropertyUser.Name = "LabelPropertyUser"
-        Me.LabelPropertyUser.Text = "User:"
+        Me.LabelPropertyUser.Text = "Utilisateur :"
         '
         'TextPropertyUser
         '
@@ -1500,7 +1500,7 @@ Partial Public Class MultiPassWordForm
         Me.LabelPropertyPassword.AutoSize = True
         Me.LabelPropertyPassword.Location = New System.Drawing.Point(64, 64)
         Me.LabelPropertyPassword.Name = "LabelPropertyPassword"
-        Me.LabelPropertyPassword.Text = "Password:"
+        Me.LabelPropertyPassword.Text = "Mot de passe :"
         '
         'TextPropertyPassword
         '
@@ -1520,7 +1520,7 @@ Partial Public Class MultiPassWordForm
         Me.LabelPropertyConfirm.AutoSize = True
         Me.LabelPropertyConfirm.Location = New System.Drawing.Point(64, 90)
         Me.LabelPropertyConfirm.Name = "LabelPropertyConfirm"
-        Me.LabelPropertyConfirm.Text = "Confirm:"
+        Me.LabelPropertyConfirm.Text = "Confirmation :"
         '
         'TextPropertyConfirm
         '
@@ -1540,7 +1540,7 @@ Partial Public Class MultiPassWordForm
         Me.LabelDateCreate.AutoSize = True
         Me.LabelDateCreate.Location = New System.Drawing.Point(64, 118)
         Me.LabelDateCreate.Name = "LabelDateCreate"
-        Me.LabelDateCreate.Text = "Created:"
+        Me.LabelDateCreate.Text = "Créé le :"
         '
         'LabelDateInfoCreate
         '
@@ -1554,7 +1554,7 @@ Partial Public Class MultiPassWordForm
         Me.LabelDateChange.AutoSize = True
         Me.LabelDateChange.Location = New System.Drawing.Point(64, 142)
         Me.LabelDateChange.Name = "LabelDateChange"
-        Me.LabelDateChange.Text = "Changed:"
+        Me.LabelDateChange.Text = "Modifié le :"
         '
         'LabelDateInfoChange
         '
@@ -1569,7 +1569,7 @@ Partial Public Class MultiPassWordForm
         Me.ButtonOkProperty.Size = New System.Drawing.Size(90, 24)
         Me.ButtonOkProperty.Enabled = False
         Me.ButtonOkProperty.Name = "ButtonOkProperty"
-        Me.ButtonOkProperty.Text = "OK"
+        Me.ButtonOkProperty.Text = "Valider"
         '
         'PictureStatistic
         '
@@ -1582,7 +1582,7 @@ Partial Public Class MultiPassWordForm
         Me.LabelStatistic.AutoSize = True
         Me.LabelStatistic.Location = New System.Drawing.Point(64, 24)
         Me.LabelStatistic.Name = "LabelStatistic"
-        Me.LabelStatistic.Text = "Statistics of the database"
+        Me.LabelStatistic.Text = "Statistiques de la base"
         '
         'ListViewStatistic
         '
@@ -1607,13 +1607,13 @@ Partial Public Class MultiPassWordForm
         '
         Me.ColumnHeaderStat1.Width = 250
         Me.ColumnHeaderStat1.Name = "ColumnHeaderStat1"
-        Me.ColumnHeaderStat1.Text = "Item"
+        Me.ColumnHeaderStat1.Text = "Elément"
         '
         'ColumnHeaderStat2
         '
         Me.ColumnHeaderStat2.Width = 100
         Me.ColumnHeaderStat2.Name = "ColumnHeaderStat2"
-        Me.ColumnHeaderStat2.Text = "Number"
+        Me.ColumnHeaderStat2.Text = "Nombre"
         '
         'TabControlOption
         '
@@ -1639,7 +1639,7 @@ Partial Public Class MultiPassWordForm
         Me.ButtonOkOption.Size = New System.Drawing.Size(90, 24)
         Me.ButtonOkOption.Enabled = False
         Me.ButtonOkOption.Name = "ButtonOkOption"
-        Me.ButtonOkOption.Text = "OK"
+        Me.ButtonOkOption.Text = "Valider"
         '
         'PictureOption
         '
@@ -1658,7 +1658,7 @@ Partial Public Class MultiPassWordForm
         Me.TabControlOptionPassword.Controls.Add(Me.ToolDefaultCategory)
         Me.TabControlOptionPassword.Controls.Add(Me.ListDefaultCategory)
         Me.TabControlOptionPassword.Name = "TabControlOptionPassword"
-        Me.TabControlOptionPassword.Text = "Passwords"
+        Me.TabControlOptionPassword.Text = "Mots de passe"
         '
         'TabControlOptionDatabase
         '
@@ -1669,7 +1669,7 @@ Partial Public Class MultiPassWordForm
         Me.TabControlOptionDatabase.Controls.Add(Me.CheckBoxDatabaseAutoCloseSound)
         Me.TabControlOptionDatabase.Controls.Add(Me.CheckBoxDatabaseMinimizeCopy)
         Me.TabControlOptionDatabase.Name = "TabControlOptionDatabase"
-        Me.TabControlOptionDatabase.Text = "Database"
+        Me.TabControlOptionDatabase.Text = "Base"
         '
         'TabControlOptionDisplay
         '
@@ -1682,7 +1682,7 @@ Partial Public Class MultiPassWordForm
         Me.TabControlOptionDisplay.Controls.Add(Me.BackcolorDatabaseView)
         Me.TabControlOptionDisplay.Controls.Add(Me.ButtonOptionBackcolor)
         Me.TabControlOptionDisplay.Name = "TabControlOptionDisplay"
-        Me.TabControlOptionDisplay.Text = "Display"
+        Me.TabControlOptionDisplay.Text = "Affichage"
         '
         'TabControlOptionBackup
         '
@@ -1696,7 +1696,7 @@ Partial Public Class MultiPassWordForm
         Me.TabControlOptionBackup.Controls.Add(Me.DatabaseBackupFolderButton)
         Me.TabControlOptionBackup.Controls.Add(Me.PictureBackupDirConfirm)
         Me.TabControlOptionBackup.Name = "TabControlOptionBackup"
-        Me.TabControlOptionBackup.Text = "Backup"
+        Me.TabControlOptionBackup.Text = "Sauvegarde"
         '
         'TabControlOptionPhone
         '
@@ -1708,49 +1708,49 @@ Partial Public Class MultiPassWordForm
         Me.TabControlOptionPhone.Controls.Add(Me.CheckSetPhoneWeb)
         Me.TabControlOptionPhone.Controls.Add(Me.TextPhoneWeb)
         Me.TabControlOptionPhone.Name = "TabControlOptionPhone"
-        Me.TabControlOptionPhone.Text = "Phone"
+        Me.TabControlOptionPhone.Text = "Téléphone"
         '
         'CheckBoxOptionPasswordHide
         '
         Me.CheckBoxOptionPasswordHide.AutoSize = True
         Me.CheckBoxOptionPasswordHide.Location = New System.Drawing.Point(12, 12)
         Me.CheckBoxOptionPasswordHide.Name = "CheckBoxOptionPasswordHide"
-        Me.CheckBoxOptionPasswordHide.Text = "Hide the passwords"
+        Me.CheckBoxOptionPasswordHide.Text = "Masquer les mots de passe"
         '
         'CheckBoxOptionPasswordTipHide
         '
         Me.CheckBoxOptionPasswordTipHide.AutoSize = True
         Me.CheckBoxOptionPasswordTipHide.Location = New System.Drawing.Point(12, 35)
         Me.CheckBoxOptionPasswordTipHide.Name = "CheckBoxOptionPasswordTipHide"
-        Me.CheckBoxOptionPasswordTipHide.Text = "Hide the password tooltips"
+        Me.CheckBoxOptionPasswordTipHide.Text = "Masquer les bulles d'aide des mots de passe"
         '
         'CheckBoxOptionPasswordInit
         '
         Me.CheckBoxOptionPasswordInit.AutoSize = True
         Me.CheckBoxOptionPasswordInit.Location = New System.Drawing.Point(12, 58)
         Me.CheckBoxOptionPasswordInit.Name = "CheckBoxOptionPasswordInit"
-        Me.CheckBoxOptionPasswordInit.Text = "Clear the fields after adding a password"
+        Me.CheckBoxOptionPasswordInit.Text = "Vider les champs après l'ajout d'un mot de passe"
         '
         'CheckBoxOptionPasswordInitCategory
         '
         Me.CheckBoxOptionPasswordInitCategory.AutoSize = True
         Me.CheckBoxOptionPasswordInitCategory.Location = New System.Drawing.Point(12, 81)
         Me.CheckBoxOptionPasswordInitCategory.Name = "CheckBoxOptionPasswordInitCategory"
-        Me.CheckBoxOptionPasswordInitCategory.Text = "Clear the fields when a category is selected"
+        Me.CheckBoxOptionPasswordInitCategory.Text = "Vider les champs à la sélection d'une catégorie"
         '
         'CheckBoxOptionEmptyCategory
         '
         Me.CheckBoxOptionEmptyCategory.AutoSize = True
         Me.CheckBoxOptionEmptyCategory.Location = New System.Drawing.Point(12, 104)
         Me.CheckBoxOptionEmptyCategory.Name = "CheckBoxOptionEmptyCategory"
-        Me.CheckBoxOptionEmptyCategory.Text = "Allow deleting a category that is not empty"
+        Me.CheckBoxOptionEmptyCategory.Text = "Permettre la suppression d'une catégorie non vide"
         '
         'CheckBoxOptionConfirmDelete
         '
         Me.CheckBoxOptionConfirmDelete.AutoSize = True
         Me.CheckBoxOptionConfirmDelete.Location = New System.Drawing.Point(12, 127)
         Me.CheckBoxOptionConfirmDelete.Name = "CheckBoxOptionConfirmDelete"
-        Me.CheckBoxOptionConfirmDelete.Text = "Confirm deletions"
+        Me.CheckBoxOptionConfirmDelete.Text = "Confirmer les suppressions"
         '
         'ToolDefaultCategory
         '
@@ -1774,22 +1774,22 @@ Partial Public Class MultiPassWordForm
         'ToolDefaultCategoryLabel
         '
         Me.ToolDefaultCategoryLabel.Name = "ToolDefaultCategoryLabel"
-        Me.ToolDefaultCategoryLabel.Text = "Default categories"
+        Me.ToolDefaultCategoryLabel.Text = "Catégories par défaut"
         '
         'ToolDefaultCategoryAdd
         '
         Me.ToolDefaultCategoryAdd.Name = "ToolDefaultCategoryAdd"
-        Me.ToolDefaultCategoryAdd.Text = "Add"
+        Me.ToolDefaultCategoryAdd.Text = "Ajouter"
         '
         'ToolDefaultCategoryChange
         '
         Me.ToolDefaultCategoryChange.Name = "ToolDefaultCategoryChange"
-        Me.ToolDefaultCategoryChange.Text = "Change"
+        Me.ToolDefaultCategoryChange.Text = "Modifier"
         '
         'ToolDefaultCategoryDelete
         '
         Me.ToolDefaultCategoryDelete.Name = "ToolDefaultCategoryDelete"
-        Me.ToolDefaultCategoryDelete.Text = "Delete"
+        Me.ToolDefaultCategoryDelete.Text = "Supprimer"
         '
         'ToolDefaultCategorySeparator
         '
@@ -1798,27 +1798,27 @@ Partial Public Class MultiPassWordForm
         'ToolDefaultCategoryClear
         '
         Me.ToolDefaultCategoryClear.Name = "ToolDefaultCategoryClear"
-        Me.ToolDefaultCategoryClear.Text = "Clear"
+        Me.ToolDefaultCategoryClear.Text = "Vider"
         '
         'ColumnHeaderLabel
         '
         Me.ColumnHeaderLabel.Width = 380
         Me.ColumnHeaderLabel.Name = "ColumnHeaderLabel"
-        Me.ColumnHeaderLabel.Text = "Category"
+        Me.ColumnHeaderLabel.Text = "Catégorie"
         '
         'CheckBoxDatabaseAutosave
         '
         Me.CheckBoxDatabaseAutosave.AutoSize = True
         Me.CheckBoxDatabaseAutosave.Location = New System.Drawing.Point(12, 12)
         Me.CheckBoxDatabaseAutosave.Name = "CheckBoxDatabaseAutosave"
-        Me.CheckBoxDatabaseAutosave.Text = "Save automatically"
+        Me.CheckBoxDatabaseAutosave.Text = "Enregistrement automatique"
         '
         'CheckBoxDatabaseAutoClose
         '
         Me.CheckBoxDatabaseAutoClose.AutoSize = True
         Me.CheckBoxDatabaseAutoClose.Location = New System.Drawing.Point(12, 40)
         Me.CheckBoxDatabaseAutoClose.Name = "CheckBoxDatabaseAutoClose"
-        Me.CheckBoxDatabaseAutoClose.Text = "Close the database after (minutes):"
+        Me.CheckBoxDatabaseAutoClose.Text = "Fermer la base après (minutes) :"
         '
         'OptionDurationAutoClose
         '
@@ -1839,56 +1839,56 @@ Partial Public Class MultiPassWordForm
         Me.CheckBoxDatabaseAutoCloseSound.AutoSize = True
         Me.CheckBoxDatabaseAutoCloseSound.Location = New System.Drawing.Point(32, 86)
         Me.CheckBoxDatabaseAutoCloseSound.Name = "CheckBoxDatabaseAutoCloseSound"
-        Me.CheckBoxDatabaseAutoCloseSound.Text = "Play a sound when closing"
+        Me.CheckBoxDatabaseAutoCloseSound.Text = "Jouer un son à la fermeture"
         '
         'CheckBoxDatabaseMinimizeCopy
         '
         Me.CheckBoxDatabaseMinimizeCopy.AutoSize = True
         Me.CheckBoxDatabaseMinimizeCopy.Location = New System.Drawing.Point(12, 114)
         Me.CheckBoxDatabaseMinimizeCopy.Name = "CheckBoxDatabaseMinimizeCopy"
-        Me.CheckBoxDatabaseMinimizeCopy.Text = "Minimize the window after a copy"
+        Me.CheckBoxDatabaseMinimizeCopy.Text = "Réduire la fenêtre après une copie"
         '
         'CheckBoxDatabasePlusMinor
         '
         Me.CheckBoxDatabasePlusMinor.AutoSize = True
         Me.CheckBoxDatabasePlusMinor.Location = New System.Drawing.Point(12, 12)
         Me.CheckBoxDatabasePlusMinor.Name = "CheckBoxDatabasePlusMinor"
-        Me.CheckBoxDatabasePlusMinor.Text = "Show the +/- signs in the tree"
+        Me.CheckBoxDatabasePlusMinor.Text = "Afficher les signes +/- dans l'arbre"
         '
         'LabelDatabaseFont
         '
         Me.LabelDatabaseFont.AutoSize = True
         Me.LabelDatabaseFont.Location = New System.Drawing.Point(12, 44)
         Me.LabelDatabaseFont.Name = "LabelDatabaseFont"
-        Me.LabelDatabaseFont.Text = "Font size:"
+        Me.LabelDatabaseFont.Text = "Taille des caractères :"
         '
         'RadioDatabaseFontSmall
         '
         Me.RadioDatabaseFontSmall.AutoSize = True
         Me.RadioDatabaseFontSmall.Location = New System.Drawing.Point(100, 42)
         Me.RadioDatabaseFontSmall.Name = "RadioDatabaseFontSmall"
-        Me.RadioDatabaseFontSmall.Text = "Small"
+        Me.RadioDatabaseFontSmall.Text = "Petite"
         '
         'RadioDatabaseFontMedium
         '
         Me.RadioDatabaseFontMedium.AutoSize = True
         Me.RadioDatabaseFontMedium.Location = New System.Drawing.Point(200, 42)
         Me.RadioDatabaseFontMedium.Name = "RadioDatabaseFontMedium"
-        Me.RadioDatabaseFontMedium.Text = "Medium"
+        Me.RadioDatabaseFontMedium.Text = "Moyenne"
         '
         'RadioDatabaseFontLarge
         '
         Me.RadioDatabaseFontLarge.AutoSize = True
         Me.RadioDatabaseFontLarge.Location = New System.Drawing.Point(300, 42)
         Me.RadioDatabaseFontLarge.Name = "RadioDatabaseFontLarge"
-        Me.RadioDatabaseFontLarge.Text = "Large"
+        Me.RadioDatabaseFontLarge.Text = "Grande"
         '
         'CheckBoxDatabaseBackcolor
         '
         Me.CheckBoxDatabaseBackcolor.AutoSize = True
         Me.CheckBoxDatabaseBackcolor.Location = New System.Drawing.Point(12, 76)
         Me.CheckBoxDatabaseBackcolor.Name = "CheckBoxDatabaseBackcolor"
-        Me.CheckBoxDatabaseBackcolor.Text = "Background colour of the tree"
+        Me.CheckBoxDatabaseBackcolor.Text = "Couleur de fond de l'arbre"
         '
         'BackcolorDatabaseView
         '
@@ -1911,14 +1911,14 @@ Partial Public Class MultiPassWordForm
         Me.CheckBoxDatabaseConfigurationBackup.AutoSize = True
         Me.CheckBoxDatabaseConfigurationBackup.Location = New System.Drawing.Point(12, 12)
         Me.CheckBoxDatabaseConfigurationBackup.Name = "CheckBoxDatabaseConfigurationBackup"
-        Me.CheckBoxDatabaseConfigurationBackup.Text = "Back up the settings files"
+        Me.CheckBoxDatabaseConfigurationBackup.Text = "Sauvegarder les fichiers de paramètres"
         '
         'CheckBoxDatabaseAutoBackup
         '
         Me.CheckBoxDatabaseAutoBackup.AutoSize = True
         Me.CheckBoxDatabaseAutoBackup.Location = New System.Drawing.Point(12, 40)
         Me.CheckBoxDatabaseAutoBackup.Name = "CheckBoxDatabaseAutoBackup"
-        Me.CheckBoxDatabaseAutoBackup.Text = "Rotating backups of the database:"
+        Me.CheckBoxDatabaseAutoBackup.Text = "Sauvegardes tournantes de la base :"
         '
         'OptionNumberAutoBackup
         '
@@ -1939,14 +1939,14 @@ Partial Public Class MultiPassWordForm
         Me.CheckBoxDatabaseAutoBackupMonth.AutoSize = True
         Me.CheckBoxDatabaseAutoBackupMonth.Location = New System.Drawing.Point(12, 86)
         Me.CheckBoxDatabaseAutoBackupMonth.Name = "CheckBoxDatabaseAutoBackupMonth"
-        Me.CheckBoxDatabaseAutoBackupMonth.Text = "Monthly backup of the database"
+        Me.CheckBoxDatabaseAutoBackupMonth.Text = "Sauvegarde mensuelle de la base"
         '
         'DatabaseBackupFolderLabel
         '
         Me.DatabaseBackupFolderLabel.AutoSize = True
         Me.DatabaseBackupFolderLabel.Location = New System.Drawing.Point(12, 118)
         Me.DatabaseBackupFolderLabel.Name = "DatabaseBackupFolderLabel"
-        Me.DatabaseBackupFolderLabel.Text = "Backup folder:"
+        Me.DatabaseBackupFolderLabel.Text = "Dossier de sauvegarde :"
         '
         'DatabaseBackupFolderText
         '
@@ -1972,7 +1972,7 @@ Partial Public Class MultiPassWordForm
         Me.CheckSetSkype.AutoSize = True
         Me.CheckSetSkype.Location = New System.Drawing.Point(12, 12)
         Me.CheckSetSkype.Name = "CheckSetSkype"
-        Me.CheckSetSkype.Text = "Call with Skype"
+        Me.CheckSetSkype.Text = "Appeler avec Skype"
         '
         'CheckSetSkypeApp
         '
@@ -1980,14 +1980,14 @@ Partial Public Class MultiPassWordForm
         Me.CheckSetSkypeApp.Location = New System.Drawing.Point(32, 35)
         Me.CheckSetSkypeApp.Enabled = False
         Me.CheckSetSkypeApp.Name = "CheckSetSkypeApp"
-        Me.CheckSetSkypeApp.Text = "Direct call from the Skype application"
+        Me.CheckSetSkypeApp.Text = "Appel direct depuis l'application Skype"
         '
         'CheckSetPhoneProgram
         '
         Me.CheckSetPhoneProgram.AutoSize = True
         Me.CheckSetPhoneProgram.Location = New System.Drawing.Point(12, 64)
         Me.CheckSetPhoneProgram.Name = "CheckSetPhoneProgram"
-        Me.CheckSetPhoneProgram.Text = "Call with this program:"
+        Me.CheckSetPhoneProgram.Text = "Appeler avec ce programme :"
         '
         'TextPhoneProgram
         '
@@ -2003,14 +2003,14 @@ Partial Public Class MultiPassWordForm
         Me.ButtonSelectPhoneProgram.Enabled = False
         Me.ButtonSelectPhoneProgram.Name = "ButtonSelectPhoneProgram"
         Me.ButtonSelectPhoneProgram.Text = "..."
-        Me.ToolTipLanguage.SetToolTip(Me.ButtonSelectPhoneProgram, "Select the phone program")
+        Me.ToolTipLanguage.SetToolTip(Me.ButtonSelectPhoneProgram, "Sélection du programme de téléphone")
         '
         'CheckSetPhoneWeb
         '
         Me.CheckSetPhoneWeb.AutoSize = True
         Me.CheckSetPhoneWeb.Location = New System.Drawing.Point(12, 116)
         Me.CheckSetPhoneWeb.Name = "CheckSetPhoneWeb"
-        Me.CheckSetPhoneWeb.Text = "Call with this web address:"
+        Me.CheckSetPhoneWeb.Text = "Appeler avec cette adresse Web :"
         '
         'TextPhoneWeb
         '
@@ -2030,7 +2030,7 @@ Partial Public Class MultiPassWordForm
         Me.LabelTrashInformation.AutoSize = True
         Me.LabelTrashInformation.Location = New System.Drawing.Point(64, 24)
         Me.LabelTrashInformation.Name = "LabelTrashInformation"
-        Me.LabelTrashInformation.Text = "Deleted passwords and categories are kept in the trash until it is emptied."
+        Me.LabelTrashInformation.Text = "Les mots de passe et catégories supprimés restent dans la corbeille jusqu'à ce qu'elle soit vidée."
         '
         'PanelTrashCommand
         '
@@ -2045,7 +2045,7 @@ Partial Public Class MultiPassWordForm
         Me.ButtonEmptyTrash.Size = New System.Drawing.Size(130, 24)
         Me.ButtonEmptyTrash.Enabled = False
         Me.ButtonEmptyTrash.Name = "ButtonEmptyTrash"
-        Me.ButtonEmptyTrash.Text = "Empty the trash"
+        Me.ButtonEmptyTrash.Text = "Vider la corbeille"
         '
         'SplitPWD
         '
@@ -2089,7 +2089,7 @@ Partial Public Class MultiPassWordForm
         Me.LabelDateCreateMPW.AutoSize = True
         Me.LabelDateCreateMPW.Location = New System.Drawing.Point(8, 30)
         Me.LabelDateCreateMPW.Name = "LabelDateCreateMPW"
-        Me.LabelDateCreateMPW.Text = "Created:"
+        Me.LabelDateCreateMPW.Text = "Créé le :"
         '
         'LabelDateInfoCreateMPW
         '
@@ -2103,7 +2103,7 @@ Partial Public Class MultiPassWordForm
         Me.LabelDateChangeMPW.AutoSize = True
         Me.LabelDateChangeMPW.Location = New System.Drawing.Point(200, 30)
         Me.LabelDateChangeMPW.Name = "LabelDateChangeMPW"
-        Me.LabelDateChangeMPW.Text = "Changed:"
+        Me.LabelDateChangeMPW.Text = "Modifié le :"
         '
         'LabelDateInfoChangeMPW
         '
@@ -2115,34 +2115,34 @@ Partial Public Class MultiPassWordForm
         'ToolMPWnew
         '
         Me.ToolMPWnew.Name = "ToolMPWnew"
-        Me.ToolMPWnew.Text = "New"
+        Me.ToolMPWnew.Text = "Nouveau"
         '
         'ToolMPWchange
         '
         Me.ToolMPWchange.Name = "ToolMPWchange"
-        Me.ToolMPWchange.Text = "Save"
+        Me.ToolMPWchange.Text = "Enregistrer"
         '
         'ToolMPWduplicate
         '
         Me.ToolMPWduplicate.Name = "ToolMPWduplicate"
-        Me.ToolMPWduplicate.Text = "Duplicate"
+        Me.ToolMPWduplicate.Text = "Dupliquer"
         '
         'ToolMPWmove
         '
         Me.ToolMPWmove.Name = "ToolMPWmove"
-        Me.ToolMPWmove.Text = "Move"
-        Me.ToolMPWmove.ToolTipText = "Move the password to another category"
+        Me.ToolMPWmove.Text = "Déplacer"
+        Me.ToolMPWmove.ToolTipText = "Déplacer le mot de passe vers une autre catégorie"
         '
         'ToolMPWdelete
         '
         Me.ToolMPWdelete.Name = "ToolMPWdelete"
-        Me.ToolMPWdelete.Text = "Delete"
-        Me.ToolMPWdelete.ToolTipText = "Delete the password"
+        Me.ToolMPWdelete.Text = "Supprimer"
+        Me.ToolMPWdelete.ToolTipText = "Supprimer le mot de passe"
         '
         'ToolMPWicon
         '
         Me.ToolMPWicon.Name = "ToolMPWicon"
-        Me.ToolMPWicon.Text = "Icon"
+        Me.ToolMPWicon.Text = "Icône"
         '
         'ToolMPWseparator1
         '
@@ -2151,7 +2151,7 @@ Partial Public Class MultiPassWordForm
         'ToolMPWinit
         '
         Me.ToolMPWinit.Name = "ToolMPWinit"
-        Me.ToolMPWinit.Text = "Clear"
+        Me.ToolMPWinit.Text = "Vider"
         '
         'ToolMPWSeparator2
         '
@@ -2160,12 +2160,12 @@ Partial Public Class MultiPassWordForm
         'ToolMPWexport
         '
         Me.ToolMPWexport.Name = "ToolMPWexport"
-        Me.ToolMPWexport.Text = "Export"
+        Me.ToolMPWexport.Text = "Exporter"
         '
         'ToolMPWimport
         '
         Me.ToolMPWimport.Name = "ToolMPWimport"
-        Me.ToolMPWimport.Text = "Import"
+        Me.ToolMPWimport.Text = "Importer"
         '
         'ToolMPWseparator3
         '
@@ -2174,22 +2174,22 @@ Partial Public Class MultiPassWordForm
         'ToolMPWdataLabelData
         '
         Me.ToolMPWdataLabelData.Name = "ToolMPWdataLabelData"
-        Me.ToolMPWdataLabelData.Text = "Data:"
+        Me.ToolMPWdataLabelData.Text = "Donnée :"
         '
         'ToolMPWdataGenerate
         '
         Me.ToolMPWdataGenerate.Name = "ToolMPWdataGenerate"
-        Me.ToolMPWdataGenerate.Text = "Generate"
+        Me.ToolMPWdataGenerate.Text = "Générer"
         '
         'ToolMPWdataCopy
         '
         Me.ToolMPWdataCopy.Name = "ToolMPWdataCopy"
-        Me.ToolMPWdataCopy.Text = "Copy"
+        Me.ToolMPWdataCopy.Text = "Copier"
         '
         'ToolMPWdataChange
         '
         Me.ToolMPWdataChange.Name = "ToolMPWdataChange"
-        Me.ToolMPWdataChange.Text = "Edit"
+        Me.ToolMPWdataChange.Text = "Modifier"
         '
         'ToolMPWseparator4
         '
@@ -2198,12 +2198,12 @@ Partial Public Class MultiPassWordForm
         'ToolMPWdataLabelLink
         '
         Me.ToolMPWdataLabelLink.Name = "ToolMPWdataLabelLink"
-        Me.ToolMPWdataLabelLink.Text = "Link:"
+        Me.ToolMPWdataLabelLink.Text = "Lien :"
         '
         'ToolMPWdataOpen
         '
         Me.ToolMPWdataOpen.Name = "ToolMPWdataOpen"
-        Me.ToolMPWdataOpen.Text = "Open"
+        Me.ToolMPWdataOpen.Text = "Ouvrir"
         '
         'ToolMPWseparator5
         '
@@ -2212,24 +2212,24 @@ Partial Public Class MultiPassWordForm
         'ToolMPWdataLabelCustom
         '
         Me.ToolMPWdataLabelCustom.Name = "ToolMPWdataLabelCustom"
-        Me.ToolMPWdataLabelCustom.Text = "Custom:"
+        Me.ToolMPWdataLabelCustom.Text = "Personnalisé :"
         '
         'ToolMPWdataCustomAdd
         '
         Me.ToolMPWdataCustomAdd.Name = "ToolMPWdataCustomAdd"
-        Me.ToolMPWdataCustomAdd.Text = "Add"
-        Me.ToolMPWdataCustomAdd.ToolTipText = "Add a custom field"
+        Me.ToolMPWdataCustomAdd.Text = "Ajouter"
+        Me.ToolMPWdataCustomAdd.ToolTipText = "Ajouter un champ personnalisé"
         '
         'ToolMPWdataCustomChange
         '
         Me.ToolMPWdataCustomChange.Name = "ToolMPWdataCustomChange"
-        Me.ToolMPWdataCustomChange.Text = "Change"
-        Me.ToolMPWdataCustomChange.ToolTipText = "Change the custom field"
+        Me.ToolMPWdataCustomChange.Text = "Modifier"
+        Me.ToolMPWdataCustomChange.ToolTipText = "Modifier le champ personnalisé"
         '
         'ToolMPWdataCustomDelete
         '
         Me.ToolMPWdataCustomDelete.Name = "ToolMPWdataCustomDelete"
-        Me.ToolMPWdataCustomDelete.Text = "Delete"
+        Me.ToolMPWdataCustomDelete.Text = "Supprimer"
         '
         'ListMPWdata
         '
@@ -2280,7 +2280,7 @@ Partial Public Class MultiPassWordForm
         '
         Me.Label.Width = 150
         Me.Label.Name = "Label"
-        Me.Label.Text = "Label"
+        Me.Label.Text = "Libellé"
         '
         'TabMPW
         '
@@ -2326,7 +2326,7 @@ Partial Public Class MultiPassWordForm
         'ToolTabMPWbuttonHelp
         '
         Me.ToolTabMPWbuttonHelp.Name = "ToolTabMPWbuttonHelp"
-        Me.ToolTabMPWbuttonHelp.Text = "Help"
+        Me.ToolTabMPWbuttonHelp.Text = "Aide"
         '
         'TabMPWnotes
         '
@@ -2346,7 +2346,7 @@ Partial Public Class MultiPassWordForm
         '
         Me.TabMPWhelp.Controls.Add(Me.ListMPWhelp)
         Me.TabMPWhelp.Name = "TabMPWhelp"
-        Me.TabMPWhelp.Text = "Help"
+        Me.TabMPWhelp.Text = "Aide"
         '
         'TabMPWweb
         '
@@ -2369,7 +2369,7 @@ Partial Public Class MultiPassWordForm
         'ToolMPWnoteFile
         '
         Me.ToolMPWnoteFile.Name = "ToolMPWnoteFile"
-        Me.ToolMPWnoteFile.Text = "From file..."
+        Me.ToolMPWnoteFile.Text = "Depuis un fichier..."
         '
         'ToolMPWnoteDate
         '
@@ -2379,7 +2379,7 @@ Partial Public Class MultiPassWordForm
         'ToolMPWnoteHour
         '
         Me.ToolMPWnoteHour.Name = "ToolMPWnoteHour"
-        Me.ToolMPWnoteHour.Text = "Time"
+        Me.ToolMPWnoteHour.Text = "Heure"
         '
         'PicturePassword
         '
@@ -2395,24 +2395,24 @@ Partial Public Class MultiPassWordForm
         '
         Me.ToolMPWimageFile.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolMPWimageFileSize})
         Me.ToolMPWimageFile.Name = "ToolMPWimageFile"
-        Me.ToolMPWimageFile.Text = "Load..."
+        Me.ToolMPWimageFile.Text = "Charger..."
         '
         'ToolMPWimageSave
         '
         Me.ToolMPWimageSave.Enabled = False
         Me.ToolMPWimageSave.Name = "ToolMPWimageSave"
-        Me.ToolMPWimageSave.Text = "Save..."
+        Me.ToolMPWimageSave.Text = "Enregistrer..."
         '
         'ToolMPWimageDelete
         '
         Me.ToolMPWimageDelete.Enabled = False
         Me.ToolMPWimageDelete.Name = "ToolMPWimageDelete"
-        Me.ToolMPWimageDelete.Text = "Delete"
+        Me.ToolMPWimageDelete.Text = "Supprimer"
         '
         'ToolMPWimageFileSize
         '
         Me.ToolMPWimageFileSize.Name = "ToolMPWimageFileSize"
-        Me.ToolMPWimageFileSize.Text = "Fit the image"
+        Me.ToolMPWimageFileSize.Text = "Ajuster l'image"
         '
         'ListMPWhelp
         '
@@ -2426,13 +2426,13 @@ Partial Public Class MultiPassWordForm
         '
         Me.HeaderIconHelp.Width = 60
         Me.HeaderIconHelp.Name = "HeaderIconHelp"
-        Me.HeaderIconHelp.Text = "Icon"
+        Me.HeaderIconHelp.Text = "Icône"
         '
         'HeaderLabelHelp
         '
         Me.HeaderLabelHelp.Width = 300
         Me.HeaderLabelHelp.Name = "HeaderLabelHelp"
-        Me.HeaderLabelHelp.Text = "Meaning"
+        Me.HeaderLabelHelp.Text = "Signification"
         '
         'WebBrowserMPW
         '
