@@ -243,16 +243,7 @@ Partial Public Class LanguageDialog
                 Next
             Next
 
-            Dim rowCPT As Integer = 0
-            For Each theRows As List(Of String) In textToTranslate
-                rowCPT += 1
-                For i As Integer = 0 To theRows.Count - 1
-                    If theRows(i) IsNot Nothing AndAlso Len(theRows(i).Trim) > 0 Then
-                        ' make sure control is not read only only
-                        If Not theGrid.Item(rowCPT, i).ReadOnly Then theGrid.Item(rowCPT, i).Value = theRows(i).Replace(" :", ":")
-                    End If
-                Next
-            Next
+            TranslatedToGrid(theGrid, textToTranslate)
 
             theResult = True
 
@@ -265,6 +256,23 @@ Partial Public Class LanguageDialog
 
         Return theResult
     End Function
+
+    ''' <summary>
+    ''' Writes the translated lists (one a column, from DGVtoCollection) back into the grid's
+    ''' cells that are not read-only.
+    ''' </summary>
+    Private Sub TranslatedToGrid(ByRef theGrid As DataGridView, ByVal textToTranslate As Collection)
+        Dim rowCPT As Integer = 0
+        For Each theRows As List(Of String) In textToTranslate
+            rowCPT += 1
+            For i As Integer = 0 To theRows.Count - 1
+                If theRows(i) IsNot Nothing AndAlso Len(theRows(i).Trim) > 0 Then
+                    ' make sure control is not read only only
+                    If Not theGrid.Item(rowCPT, i).ReadOnly Then theGrid.Item(rowCPT, i).Value = theRows(i).Replace(" :", ":")
+                End If
+            Next
+        Next
+    End Sub
 
     Private Function BingTranslateGrid(ByRef theGrid As DataGridView) As Boolean
         Dim theResult As Boolean = False
@@ -284,16 +292,7 @@ Partial Public Class LanguageDialog
             ' the Google translation does.
             BingMgnt.GetBingPreferences()
             If Not New BingMgnt.TranslatorBing(BingMgnt.BingID, BingMgnt.BingSECRET, logActivity).TranslateTextList(textToTranslate, BingMgnt.BingDefaultSource, BingMgnt.BingDefaultDestination) Then Exit Try
-
-            Dim rowCPT As Integer = 0
-            For Each theRows As List(Of String) In textToTranslate
-                rowCPT += 1
-                For i As Integer = 0 To theRows.Count - 1
-                    If theRows(i) IsNot Nothing AndAlso Len(theRows(i).Trim) > 0 Then
-                        If Not theGrid.Item(rowCPT, i).ReadOnly Then theGrid.Item(rowCPT, i).Value = theRows(i).Replace(" :", ":")
-                    End If
-                Next
-            Next
+            TranslatedToGrid(theGrid, textToTranslate)
 
             theResult = True
 
