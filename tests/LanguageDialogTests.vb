@@ -604,32 +604,44 @@ Public Class LanguageDialogTests
     Public Sub LD10_BingTranslatesTheWholeGridUpToItsRequest()
         Dim folder = NewFolder()
         Dim db = SmallDb(folder)
-        Dim before As String = Nothing, after As String = Nothing
+        Dim before As String = Nothing, after As String = Nothing, asked As String = Nothing
         Dim r = Editor(db, Sub(d)
                                Dim grid = Item(Of DataGridView)(d, "DataGridApplication")
                                before = Cell(grid, "1001")
                                ' Bing's hosts are constants of the code: here its access token is asked for and not had.
-                               Run(d, "ButtonBingTranslateAllApplication")
+                               Using m As New Modal(Function(f)
+                                                        asked = Modal.Said(f)
+                                                        Return Modal.Click("Yes", "Oui")(f)
+                                                    End Function, Modal.Click(), Modal.Click())
+                                   Item(Of ToolStripItem)(d, "ButtonBingTranslateAllApplication").PerformClick()
+                               End Using
                                after = Cell(grid, "1001")
                            End Sub)
+        Assert.Contains("Bing", asked)
         Assert.Contains("getting access token operation failed", Errors())
         Assert.Equal(before, after)
     End Sub
 
-    ''' <summary>The jobs of the printer stand-in's queue (stubs/printer), done or not.</summary>
-    Private Shared Function PrinterJobs() As Integer
-        Dim p = Process.Start(New ProcessStartInfo("lpstat", "-W all -o PDF") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+    ''' <summary>The PDFs that the printer stand-in's queue wrote (stubs/printer: cups-pdf's "Out" folder).</summary>
+    Private Shared Function PrintedFiles() As String()
+        Dim folder = File.ReadLines("/etc/cups/cups-pdf.conf").Last(Function(l) l.StartsWith("Out ")).Substring(4)
+        Return If(Directory.Exists(folder), Directory.GetFiles(folder, "*.pdf"), {})
+    End Function
+
+    ''' <summary>A PDF's text, as poppler's pdftotext reads it.</summary>
+    Private Shared Function PdfText(thePdf As String) As String
+        Dim p = Process.Start(New ProcessStartInfo("pdftotext", """" & thePdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
         Dim text = p.StandardOutput.ReadToEnd()
         p.WaitForExit()
-        Return text.Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Length
+        Return text
     End Function
 
     <Fact>
     Public Sub LD11_PrintPreviewAndPrint()
         Dim folder = NewFolder()
         Dim db = SmallDb(folder)
-        Dim rows As Integer, drawn As Integer, pages As Integer, inked As Integer
-        Dim jobs = PrinterJobs()
+        Dim rows As Integer, drawn As Integer, pages As Integer, inked As Integer, expected As String = Nothing
+        Dim before = PrintedFiles()
         ' The preview's pages, as Mono's PrintPreviewControl keeps them once drawn.
         Dim preview = Function(f As Form)
                           If TypeOf f IsNot PrintPreviewDialog Then Return False
@@ -650,6 +662,7 @@ Public Class LanguageDialogTests
                       End Function
         Dim r = Editor(db, Sub(d)
                                rows = Item(Of DataGridView)(d, "DataGridApplication").Rows.Cast(Of DataGridViewRow)().Count(Function(x) Not x.IsNewRow)
+                               expected = Cell(Item(Of DataGridView)(d, "DataGridApplication"), "1001")
                                Using m As New Modal(Modal.Click(), preview)
                                    Item(Of ToolStripItem)(d, "ButtonPreviewApplication").PerformClick()
                                End Using
@@ -661,7 +674,14 @@ Public Class LanguageDialogTests
         Assert.True(pages >= 1, Errors())
         Assert.Equal(rows, drawn)
         Assert.True(inked > 100, "ink: " & inked)
-        Assert.Equal(jobs + 1, PrinterJobs())
+        ' the print: a new PDF in the queue's folder, whose text holds the grid's cells
+        Dim printed = ""
+        Dim t = Stopwatch.StartNew()
+        While Not printed.Contains(expected) AndAlso t.ElapsedMilliseconds < 30000
+            Threading.Thread.Sleep(200)
+            printed = String.Join(" ", PrintedFiles().Except(before).Select(AddressOf PdfText))
+        End While
+        Assert.Contains(expected, printed)
     End Sub
 
     <Fact>

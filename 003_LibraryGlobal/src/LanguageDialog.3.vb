@@ -280,7 +280,7 @@ Partial Public Class LanguageDialog
             If theGrid Is Nothing Then Exit Try
             If theGrid.RowCount <= 0 Then Exit Try
             ' Only an explicit Yes starts the whole-grid translation.
-            If DialogMgnt.DialogYesNo(LanguageMgnt.GetFormMessage(Name, 25, Nothing, False), Nothing, MsgBoxStyle.YesNoCancel) <> MsgBoxResult.Yes Then Exit Try
+            If DialogMgnt.DialogYesNo(LanguageMgnt.GetFormMessage(Name, 16, Nothing, False), Nothing, MsgBoxStyle.YesNoCancel) <> MsgBoxResult.Yes Then Exit Try
 
             Dim textToTranslate As New Collection
             If Not GridViewMgnt.DGVtoCollection(textToTranslate, theGrid, 0, True) Then

@@ -1,7 +1,7 @@
 #!/usr/bin/env bash
 # Stand-in for a printer (a device): runs Debian's cupsd with a cups-pdf queue "PDF" as the default
 # printer, so that the print preview has a printer to lay its pages out for, and a print is written
-# as a PDF under the printing user's ~/PDF. A scheduler that already runs is used as it is.
+# as a PDF in $run/PDF (cups-pdf's "Out", where a test reads it). A scheduler that already runs is used as it is.
 # Needs: cups, printer-driver-cups-pdf. Stop with stop.sh.
 set -euo pipefail
 run="${PRINTER_RUN_DIR:-/tmp/stubs-printer}"
@@ -17,4 +17,5 @@ if ! lpstat -r 2>/dev/null | grep -q "scheduler is running"; then
 fi
 lpadmin -p PDF -v cups-pdf:/ -E -m lsb/usr/cups-pdf/CUPS-PDF_opt.ppd 2>/dev/null
 lpadmin -d PDF
-echo "printer stand-in: cupsd, default printer PDF (cups-pdf, files in ~/PDF)"
+sed -i "s|^#\{0,1\}Out .*|Out $run/PDF|" /etc/cups/cups-pdf.conf
+echo "printer stand-in: cupsd, default printer PDF (cups-pdf, files in $run/PDF)"

@@ -231,7 +231,7 @@ Namespace DataGridViewPrinter
 		End Function
 
 		Private Shared Function CellFormat(ByVal theAlignment As DataGridViewContentAlignment) As StringFormat
-			Dim theFormat As New StringFormat(StringFormatFlags.NoWrap) With {.Trimming = StringTrimming.EllipsisCharacter, .LineAlignment = StringAlignment.Center}
+			Dim theFormat As New StringFormat(StringFormatFlags.NoWrap Or StringFormatFlags.NoClip) With {.Trimming = StringTrimming.EllipsisCharacter, .LineAlignment = StringAlignment.Center}
 			Select Case theAlignment
 				Case DataGridViewContentAlignment.TopCenter, DataGridViewContentAlignment.MiddleCenter, DataGridViewContentAlignment.BottomCenter
 					theFormat.Alignment = StringAlignment.Center
@@ -282,7 +282,7 @@ Namespace DataGridViewPrinter
 				Using gridPen As New Pen(Color.Gray, 1), dataBrush As New SolidBrush(dataColor)
 					' title, on the first page only
 					If pageNumber = 1 AndAlso Len(printTitle) > 0 Then
-						Using titleBrush As New SolidBrush(titleColor), titleFormat As New StringFormat With {.Alignment = StringAlignment.Center}
+						Using titleBrush As New SolidBrush(titleColor), titleFormat As New StringFormat(StringFormatFlags.NoClip) With {.Alignment = StringAlignment.Center}
 							Dim titleSize As SizeF = g.MeasureString(printTitle, titleFont, CInt(thePage.Width), titleFormat)
 							g.DrawString(printTitle, titleFont, titleBrush, New RectangleF(thePage.Left, y, thePage.Width, titleSize.Height), titleFormat)
 							y += titleSize.Height + titleFont.GetHeight(g) / 2
@@ -335,7 +335,7 @@ Namespace DataGridViewPrinter
 					End While
 
 					' page number
-					Using footerFormat As New StringFormat With {.Alignment = StringAlignment.Center}
+					Using footerFormat As New StringFormat(StringFormatFlags.NoClip) With {.Alignment = StringAlignment.Center}
 						g.DrawString(CStr(pageNumber), dataFont, dataBrush, New RectangleF(thePage.Left, thePage.Bottom - footerHeight, thePage.Width, footerHeight), footerFormat)
 					End Using
 				End Using
