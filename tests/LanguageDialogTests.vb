@@ -661,8 +661,9 @@ Public Class LanguageDialogTests
                           Return True
                       End Function
         Dim r = Editor(db, Sub(d)
-                               rows = Item(Of DataGridView)(d, "DataGridApplication").Rows.Cast(Of DataGridViewRow)().Count(Function(x) Not x.IsNewRow)
-                               expected = Cell(Item(Of DataGridView)(d, "DataGridApplication"), "1001")
+                               Dim grid = Item(Of DataGridView)(d, "DataGridApplication")
+                               rows = grid.Rows.Cast(Of DataGridViewRow)().Count(Function(x) Not x.IsNewRow)
+                               expected = Cell(grid, "1001")
                                Using m As New Modal(Modal.Click(), preview)
                                    Item(Of ToolStripItem)(d, "ButtonPreviewApplication").PerformClick()
                                End Using
