@@ -3,10 +3,11 @@
 # with the stand-ins of stubs/ (web site, SMTP, translation, printer) running on 127.0.0.1 meanwhile.
 set -euo pipefail
 cd "$(dirname "$0")"
+root="$PWD"
 dotnet build Build.sln -nologo -v q -clp:ErrorsOnly
 stubs="website smtp translate printer"
 for s in $stubs; do bash "stubs/$s/start.sh" >/dev/null; done
-trap 'for s in $stubs; do bash "stubs/$s/stop.sh" >/dev/null 2>&1 || true; done' EXIT
+trap 'for s in $stubs; do bash "$root/stubs/$s/stop.sh" >/dev/null 2>&1 || true; done' EXIT
 cd tests/bin/Debug
 run_tests() {
   # The runner's folder is the programs' start folder under the tests (their data lands there): a fresh copy each run.
