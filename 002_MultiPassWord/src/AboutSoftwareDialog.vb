@@ -235,7 +235,7 @@ Public NotInheritable Class AboutSoftwareDialog
 
                     Case "System.Runtime.InteropServices.ComCompatibleVersionAttribute"
                         With CType(ThisAttrib, Runtime.InteropServices.ComCompatibleVersionAttribute)
-                            strValue = .MajorVersion & "." & .MinorVersion & "." & .RevisionNumber & "." & .BuildNumber
+                            strValue = .MajorVersion & "." & .MinorVersion & "." & .BuildNumber & "." & .RevisionNumber
                         End With
                     Case "System.Runtime.InteropServices.ComVisibleAttribute"
                         strValue = CType(ThisAttrib, Runtime.InteropServices.ComVisibleAttribute).Value.ToString
