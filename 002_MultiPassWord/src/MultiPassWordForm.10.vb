@@ -249,8 +249,12 @@ Partial Public Class MultiPassWordForm
 				theNewCategory = DialogMgnt.DialogText(LanguageMgnt.GetFormMessage(theFormName, 14), Nothing,
 					TreeViewData.SelectedNode.Text)
 				If Len(theNewCategory) > 0 Then
-					If Not TreeMgnt.SearchNodeChild(theNewCategory, TreeViewData.SelectedNode, False, True, TreeMgnt.CompareType.SameString, True) Is Nothing Then
-						Call DialogMgnt.DialogText(LanguageMgnt.GetFormMessage(theFormName, 13))
+					Dim theSameNode As TreeNode = Nothing
+					If Not TreeViewData.SelectedNode.Parent Is Nothing Then
+						theSameNode = TreeMgnt.SearchNodeChild(theNewCategory, TreeViewData.SelectedNode.Parent, False, True, TreeMgnt.CompareType.SameString, True)
+					End If
+					If Not theSameNode Is Nothing AndAlso Not theSameNode Is TreeViewData.SelectedNode Then
+						DialogMgnt.DialogMessage(LanguageMgnt.GetFormMessage(theFormName, 13))
 					Else
 						TreeViewData.SelectedNode.Text = theNewCategory
 						' The parent is re-sorted so the renamed node takes its place in order.
