@@ -382,6 +382,10 @@ Partial Public Class MultiPassWordForm
 
         Finally
 
+            If theTree IsNot Nothing Then
+                theTree.ImageList = Nothing
+                theTree.Dispose()
+            End If
             theTree = Nothing
             aTreeXMLMgnt = Nothing
 
