@@ -348,6 +348,8 @@ Partial Public Class MultiPassWordForm
             LibraryGlobal.DialogMgnt.DialogMessageLong(LibraryGlobal.AppMgnt.GetSystemInformation & vbCrLf & LibraryGlobal.AppMgnt.GetSystemMainBoardCard & vbCrLf & LibraryGlobal.AppMgnt.GetSystemProcessor, ApplicationTitle.Text & " " & ApplicationVersion.Text)
         Catch ex As Exception
             LibraryGlobal.ErrorListMgnt.AddError("MultiPassWord- display system information operation failed.|" & ex.Message)
+        Finally
+            LibraryGlobal.BusyMgnt.NotBusy()
         End Try
     End Sub
     Private Sub HelpMenuItemManual_Click(sender As Object, e As EventArgs) Handles HelpMenuItemManual.Click
