@@ -260,11 +260,12 @@ Partial Public Class MultiPassWordForm
             If DialogTextTextResult(tmp, tmpRetype, Nothing, Nothing, Nothing, Nothing, Nothing, GetFormMessage(theFormName, 56, Nothing, False), GetFormMessage(theFormName, 57, Nothing, False), False, True) _
                 AndAlso Len(tmp) > 0 Then
                 Try
-                    ' A failure here is only logged, and the export goes on with an unprotected
-                    ' file.
+                    ' A failure here is logged and the export stops, so no unprotected file is
+                    ' written.
                     conn.SetPassword(tmp)
                 Catch ex As Exception
                     AddError("MultiPassWord- setting database password operation failed: " & SQLiteDB & "|" & ex.Message, False, False, True, True, TypeOfLog.Error)
+                    Exit Sub
                 End Try
                 ' The entered password is not kept in this variable once it has been handed to the
                 ' connection.
@@ -311,6 +312,7 @@ Partial Public Class MultiPassWordForm
                     ' Each row is committed on its own, so rows already inserted stay in the file
                     ' when a later row fails.
                     CMD.CommandText = "BEGIN TRANSACTION;INSERT INTO MultiPassWord VALUES (@passwordid,@categoryroot,@category,@created,@changed,@expired,@title,@login,@passwordvalue,@weblink,@filelink,@notes,@photo);COMMIT;"
+                    CMD.Parameters.Clear()
 
                     CMD.Parameters.AddWithValue("@passwordid", rowPWD("id"))
                     CMD.Parameters.AddWithValue("@categoryroot", rowPWD("Categories").ToString)
@@ -332,6 +334,11 @@ Partial Public Class MultiPassWordForm
 
                 Catch ex As Exception
                     AddError("MultiPassWord- inserting password data to SQLite operation failed: " & CStr(count1) & "|" & ex.Message, False, False, True, True, TypeOfLog.Error)
+                    If Not conn.AutoCommit Then
+                        CMD.Parameters.Clear()
+                        CMD.CommandText = "ROLLBACK;"
+                        CMD.ExecuteNonQuery()
+                    End If
                     ' When a password row fails to insert, its custom data is skipped too, so no
                     ' CustomData row points to a missing password.
                     Continue For
@@ -360,6 +367,7 @@ Partial Public Class MultiPassWordForm
                             End If
 
                             CMD.CommandText = "BEGIN TRANSACTION;INSERT INTO CustomData VALUES (@label,@value,@passwordid);COMMIT;"
+                            CMD.Parameters.Clear()
 
                             CMD.Parameters.AddWithValue("@label", Label)
                             CMD.Parameters.AddWithValue("@value", Content)
@@ -368,6 +376,11 @@ Partial Public Class MultiPassWordForm
 
                         Catch ex As Exception
                             AddError("MultiPassWord- inserting Custom data to SQLite operation failed: " & CStr(count2) & "|" & ex.Message, False, False, True, True, TypeOfLog.Error)
+                            If Not conn.AutoCommit Then
+                                CMD.Parameters.Clear()
+                                CMD.CommandText = "ROLLBACK;"
+                                CMD.ExecuteNonQuery()
+                            End If
                         End Try
                     End If
                 Next
