@@ -209,11 +209,11 @@ Partial Public Class MultiPassWordForm
     Private Sub ListMPWdata_MouseDoubleClick(sender As Object, e As MouseEventArgs) Handles ListMPWdata.MouseDoubleClick
         Try
             stopTimer = True
-            ' AndAlso keeps the tooltip untouched when the edit is refused. cIcoMain items never
+            ' The tooltip stays untouched when the edit is refused. cIcoMain items never
             ' get their text copied into the tooltip.
-            If EditListViewItem(ListMPWdata, 0, 1) AndAlso ListMPWdata.SelectedItems.Item(0).ImageKey <> cIcoMain Then
+            If EditListViewItem(ListMPWdata, 0, 1) Then
                 ' Actualize Tooltip with the selected item fro verification
-                ListMPWdata.SelectedItems.Item(0).ToolTipText = ListMPWdata.SelectedItems.Item(0).Text
+                If ListMPWdata.SelectedItems.Item(0).ImageKey <> cIcoMain Then ListMPWdata.SelectedItems.Item(0).ToolTipText = ListMPWdata.SelectedItems.Item(0).Text
                 PasswordEdited = True
             End If
         Catch ex As Exception
