@@ -419,7 +419,7 @@ Partial Public Class MultiPassWordForm
             If SplitterContainer.SplitterWidth <> 9 Then SplitterContainer.SplitterWidth = 9
             If PreferencesMgnt.GetPreferences("Splitter", True, "Global") Then
                 'draw an image in this splitter, cannot click on splitter on a other control when draw an other method...
-                Dim theImage As Image = My.Resources.SplitVertical
+                Using theImage As Image = My.Resources.SplitVertical
                 Dim thePoint As Point = SplitterContainer.SplitterRectangle.Location
                 ' Centres the image vertically. With a 400-pixel splitter and a 40-pixel image the
                 ' offset is (400 - 40) / 2 = 180. CInt rounds halves to even, so 180.5 gives 180.
@@ -429,6 +429,7 @@ Partial Public Class MultiPassWordForm
                     .Size = theImage.Size
                 }
                 e.Graphics.DrawImage(theImage, r, 0, 0, theImage.Width, theImage.Height, GraphicsUnit.Pixel)
+                End Using
             End If
         Catch ex As Exception
             ErrorListMgnt.AddError("MultiPassWord- painting vertical splitter content operation failed.|" &
@@ -456,7 +457,7 @@ Partial Public Class MultiPassWordForm
             If SplitterContainer.SplitterWidth <> 9 Then SplitterContainer.SplitterWidth = 9
             If PreferencesMgnt.GetPreferences("Splitter", True, "Global") Then
                 'draw an image in this splitter, cannot click on splitter on a other control when draw an other method...
-                Dim theImage As Image = My.Resources.SplitHorizontal
+                Using theImage As Image = My.Resources.SplitHorizontal
                 Dim thePoint As Point = SplitterContainer.SplitterRectangle.Location
                 thePoint.X = CInt(thePoint.X + (SplitterContainer.SplitterRectangle.Width - theImage.Width) / 2)
                 Dim r As New Rectangle With {
@@ -464,6 +465,7 @@ Partial Public Class MultiPassWordForm
                     .Size = theImage.Size
                 }
                 e.Graphics.DrawImage(theImage, r, 0, 0, theImage.Width, theImage.Height, GraphicsUnit.Pixel)
+                End Using
             End If
         Catch ex As Exception
             ErrorListMgnt.AddError("MultiPassWord- painting horizontal splitter content operation failed.|" &
