@@ -30,7 +30,7 @@ Partial Public Class MultiPassWordForm
     ' Copy password/platform command pressed...
     Private Sub MenuCopy_Click(sender As Object, e As EventArgs) Handles MenuCopy.Click
         Try
-            If Me.ListMPWdata.SelectedItems.Count > 0 And Len(Me.ListMPWdata.SelectedItems(0).Text) > 0 Then ' is data to copy ?
+            If Me.ListMPWdata.SelectedItems.Count > 0 AndAlso Len(Me.ListMPWdata.SelectedItems(0).Text) > 0 Then ' is data to copy ?
                 ' For every item the text is copied first. Items with the main icon then have it
                 ' replaced by the password alone.
                 Clipboard.SetText(Me.ListMPWdata.SelectedItems(0).Text) ' copy data to clipboard...
