@@ -50,9 +50,13 @@ Partial Public Class MultiPassWordForm
             'define the main directory
             Dim defaultMainDir As String = FileSystemLib.CheckPath(FileSystemLib.CheckPath(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), False, Nothing) & My.Application.Info.Title, False, Nothing)
             If Not System.IO.Directory.Exists(defaultMainDir) Then
-                If System.IO.Directory.CreateDirectory(defaultMainDir) Is Nothing Then
+                Try
+                    If System.IO.Directory.CreateDirectory(defaultMainDir) Is Nothing Then
+                        defaultMainDir = FileSystemLib.CheckPath(Application.StartupPath, False, Nothing)
+                    End If
+                Catch exDir As Exception
                     defaultMainDir = FileSystemLib.CheckPath(Application.StartupPath, False, Nothing)
-                End If
+                End Try
             End If
             ' The local variable above hides the property. From here on, the local can differ from
             ' Me.defaultMainDir.
