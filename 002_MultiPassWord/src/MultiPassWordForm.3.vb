@@ -415,6 +415,8 @@ continueLabel:
         ' Stays empty when the save dialog is cancelled, which makes the method return False.
         Dim theDataBase As String
         Dim theReturn As Boolean = False
+        ' Holds a copy of a file already at the chosen path until the new database is saved.
+        Dim theBackup As String = ""
 
         Try
             ' The filter reads "<title> (*.pwd)|*.pwd", and "pwd" is also the default extension.
@@ -422,10 +424,6 @@ continueLabel:
             theDataBase = DialogMgnt.DialogFileSave(Me.GetDefaultTitle & " (*." & cPwd & ")|*." & cPwd, cPwd, ApplicationTitle.Text, Nothing, Me.defaultMainDir, True)
 
             If Len(theDataBase) > 0 Then
-                ' File.Delete raises no error when the file does not exist, so a brand-new name
-                ' needs no existence check.
-                File.Delete(theDataBase)
-
                 'Ask cryptkey, used to crypt the data
                 _theCryptKey = DialogMgnt.DialogText(LanguageMgnt.GetMessage(73), System.IO.Path.GetFileName(theDataBase), Nothing, True, , True)
 
@@ -450,6 +448,14 @@ continueLabel:
                 BusyMgnt.Busy(LanguageMgnt.GetFormMessage(theFormName, 39) & (IIf(Len(_theCryptKey) > 0, " Crypt-Key", "")).ToString)
                 ' The default tree is built with the same key that the save below uses.
                 Call DefaultDataTree(_theCryptKey)
+                ' A file already at the chosen path is copied aside before it is deleted, so it
+                ' can be put back when the save does not succeed.
+                If File.Exists(theDataBase) Then
+                    Dim theTemp As String = Path.GetTempFileName()
+                    File.Copy(theDataBase, theTemp, True)
+                    theBackup = theTemp
+                    File.Delete(theDataBase)
+                End If
                 ' The tree is shown and the file is registered only when the save succeeds. A
                 ' failed save leaves the recent files, LastDatabase and the window title
                 ' unchanged.
@@ -467,6 +473,14 @@ continueLabel:
             ' Runs on every exit from the Try, including a cancelled dialog, a key mismatch and a
             ' failed save.
             Call logIt("End of database building")
+            If Len(theBackup) > 0 Then
+                Try
+                    If Not theReturn Then File.Copy(theBackup, theDataBase, True)
+                    File.Delete(theBackup)
+                Catch exBackup As Exception
+                    ErrorListMgnt.AddError("MultiPassWord- restoring previous database file failed." & "|" & exBackup.Message)
+                End Try
+            End If
         End Try
 
 continueLabel:
