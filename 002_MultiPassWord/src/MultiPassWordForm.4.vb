@@ -441,9 +441,9 @@ Partial Public Class MultiPassWordForm
                 ' a key was used.
                 logIt("End database saving with crypting content: " & IIf(Len(uncryptKey) > 0, True, False).ToString)
 
-                ' bRet means a save was attempted on a named, non-empty tree. It does not reflect
-                ' the result of SaveUnderFile.
-                bRet = True
+                ' bRet means a save was attempted on a named, non-empty tree and SaveUnderFile
+                ' reported success.
+                bRet = Not ButtonStatusAlert.Enabled
 
             End If
 
