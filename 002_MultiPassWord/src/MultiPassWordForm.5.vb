@@ -77,10 +77,11 @@ Partial Public Class MultiPassWordForm
                                     bAuthorized = True
 
                                     If nodTrash IsNot Nothing Then
-                                        ' The trash node and every node whose path starts with it
+                                        ' The trash node and every node below it
                                         ' cannot get new or renamed categories. Deletion stays
                                         ' allowed there.
-                                        bAuthorized = Not TreeViewData.SelectedNode.FullPath.StartsWith(nodTrash.FullPath)
+                                        bAuthorized = Not (TreeViewData.SelectedNode.FullPath = nodTrash.FullPath _
+                                            OrElse TreeViewData.SelectedNode.FullPath.StartsWith(nodTrash.FullPath & TreeViewData.PathSeparator))
                                     End If
 
                                     ToolDataViewCategoryNew.Enabled = bAuthorized
@@ -385,9 +386,9 @@ Partial Public Class MultiPassWordForm
 
             ' autosave always checked in simplyGUI mode
             CheckBoxDatabaseAutosave.Visible = Not simplifyIt
-            ' These forced checks run whichever mode is chosen, so switching back to the full GUI
-            ' leaves autosave and monthly backup checked.
-            If CheckBoxDatabaseAutosave.Checked = False Then
+            ' These forced checks run only in simple mode, so the full GUI keeps the user's
+            ' autosave and monthly backup settings.
+            If simplifyIt AndAlso CheckBoxDatabaseAutosave.Checked = False Then
                 bRestoreSimpleOption = True
                 CheckBoxDatabaseAutosave.Checked = True
             End If
@@ -404,7 +405,7 @@ Partial Public Class MultiPassWordForm
             ' Backup always checked in simplyGUI mode
             CheckBoxDatabaseAutoBackupMonth.Visible = Not simplifyIt
 
-            If CheckBoxDatabaseAutoBackupMonth.Checked = False Then
+            If simplifyIt AndAlso CheckBoxDatabaseAutoBackupMonth.Checked = False Then
                 bRestoreSimpleOption = True
                 CheckBoxDatabaseAutoBackupMonth.Checked = True
             End If
@@ -751,7 +752,7 @@ Partial Public Class MultiPassWordForm
                         Dim customCategory As TreeNode = Nothing
 
                         For Each it As ListViewItem In ListMPWdata.Items
-                            If it.Group.Name = gGroupCustomName Then
+                            If it.Group IsNot Nothing AndAlso it.Group.Name = gGroupCustomName Then
 
                                 ' Categories are named ucustom to avoid any confusion
                                 If customCategory Is Nothing Then
