@@ -221,6 +221,8 @@ Partial Public Class MultiPassWordForm
 
                     If (Not LibraryGlobal.CryptMgnt.EncryptDataSet(DataSetEncrypted, Xpass, MyDialog)) Then
                         ErrorListMgnt.AddError("Unable to record data to encrypted file." & "|" & MyDialog)
+                    Else
+                        a = True
                     End If
 
                 Else
@@ -321,14 +323,14 @@ Partial Public Class MultiPassWordForm
             ' deserializer branch.
             If (Len(Trim(PasswordXpass)) > 0) Then
 
-                If (Not LibraryGlobal.CryptMgnt.DecryptDataSet(DataSetRead, PasswordXpass, MyDialog)) Then
+                If (Not LibraryGlobal.CryptMgnt.DecryptDataSet(DataSetRead, Trim(PasswordXpass), MyDialog)) Then
                     ErrorListMgnt.AddError("Unable to read data from encrypted file." & "|" & MyDialog)
                     Exit Try
                 End If
 
             Else
 
-                readStream = New FileStream(MyDialog, FileMode.Open)
+                readStream = New FileStream(MyDialog, FileMode.Open, FileAccess.Read)
                 If (readStream Is Nothing) Then
 
                     logIt("Unable to open password file.", False)
@@ -513,9 +515,9 @@ Partial Public Class MultiPassWordForm
             ToolMPWdata.Enabled = True
 
             Dim trashNode As System.Windows.Forms.TreeNode = SelectRightNode(cIcoTrash)
-            ' The trash node and everything under it, matched by path prefix, make the toolbar
-            ' read-only.
-            If (Not trashNode Is Nothing AndAlso theNode.FullPath.StartsWith(trashNode.FullPath)) Then
+            ' The trash node and everything under it make the toolbar read-only.
+            If (Not trashNode Is Nothing AndAlso (theNode.FullPath = trashNode.FullPath _
+                OrElse theNode.FullPath.StartsWith(trashNode.FullPath & TreeViewData.PathSeparator))) Then
                 ToolMPWdata.Enabled = False
             End If
 
