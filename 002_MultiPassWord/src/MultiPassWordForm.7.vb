@@ -210,6 +210,7 @@ Partial Public Class MultiPassWordForm
         Dim ImportManagement As ImportMgnt.ImportCSVMgnt = Nothing
         Dim gDefaultTitleName As Collection = Nothing
         Dim aMandatoryList As Collection
+        Dim treeUpdating As Boolean = False
 
         Try
             If mainNode Is Nothing Then Exit Try
@@ -241,6 +242,7 @@ Partial Public Class MultiPassWordForm
 
                 BusyMgnt.Busy("Import...", False, False)
                 TreeViewData.BeginUpdate()
+                treeUpdating = True
 
                 For Each aRow As DataRow In ImportManagement.theDataResult.Rows
                     Dim aPasswordTitle As String
@@ -351,6 +353,7 @@ Partial Public Class MultiPassWordForm
                 Next
 
                 TreeViewData.EndUpdate()
+                treeUpdating = False
 
                 logIt("Ending to import password list: " & CStr(ImportManagement.theDataResult.Rows.Count), False)
 
@@ -370,6 +373,7 @@ Partial Public Class MultiPassWordForm
         Catch ex As Exception
             ErrorListMgnt.AddError("MultiPassWord- importing CSV password file operation failed." & "|" & ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.Error)
         Finally
+            If treeUpdating Then TreeViewData.EndUpdate()
             ImportManagement = Nothing
             gDefaultTitleName = Nothing
             ' Clears the values staged for the last row, also after a failure.
@@ -510,6 +514,7 @@ Partial Public Class MultiPassWordForm
                 End Select
             Next
 
+            ExportPWD = aNewRow
             Exit Try
 
         Catch ex As Exception
