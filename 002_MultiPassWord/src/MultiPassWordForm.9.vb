@@ -198,6 +198,7 @@ Partial Public Class MultiPassWordForm
                         currentLanguage.backupBeforeSaving = True
                         currentLanguage.backupRotation = OptionNumberAutoBackup.Value
                     End If
+                    currentLanguage.backupMonth = False
                     If CheckBoxDatabaseAutoBackupMonth.Checked Then
                         currentLanguage.backupMonth = True
                     End If
@@ -489,6 +490,7 @@ Partial Public Class MultiPassWordForm
                         currentLanguage.backupBeforeSaving = True
                         currentLanguage.backupRotation = OptionNumberAutoBackup.Value
                     End If
+                    currentLanguage.backupMonth = False
                     If CheckBoxDatabaseAutoBackupMonth.Checked Then
                         currentLanguage.backupMonth = True
                     End If
