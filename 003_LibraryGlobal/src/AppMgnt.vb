@@ -54,9 +54,9 @@ Public Module AppMgnt
 				If Len(theProgram) <= 0 Then
 					'default 
 					If PreferencesMgnt.GetPreferences("SkypeCallMode", True, "Global") Then
-						theProgram = "callto:"
+						theProgram = "callto:" + theNumberCommand
 					Else
-						theProgram = "tel:"
+						theProgram = "tel:" + theNumberCommand
 					End If
 
 					' In web mode the number fills the "<telephone>" placeholder of the URL and is
@@ -67,6 +67,8 @@ Public Module AppMgnt
 						' The placeholder is "<name>". When contactName is Nothing, String.Replace
 						' removes the placeholder.
 						theProgram = theProgram.Replace("<" + "Name".ToLower + ">", contactName)
+					Else
+						theNumberCommand = Nothing
 					End If
 				End If
 
@@ -464,6 +466,7 @@ Public Module AppMgnt
 			Dim sSysInfoPath = ""
 
 			sSysInfoPath = RegistryHklmValue("SOFTWARE\Microsoft\Shared Tools Location", "MSINFO")
+			If sSysInfoPath <> "" Then sSysInfoPath = System.IO.Path.Combine(sSysInfoPath, "MSINFO32.EXE")
 			' In VB, Nothing = "" is True, so a missing key (Nothing from RegistryHklmValue) also
 			' falls through to the second lookup.
 			If sSysInfoPath = "" Then sSysInfoPath = RegistryHklmValue("SOFTWARE\Microsoft\Shared Tools\MSINFO", "PATH")
