@@ -76,7 +76,7 @@ Module BingMgnt
             If theLists Is Nothing Then Exit Function
             If SetCollectionLanguage(theLists, False) Then
                 Dim theValue As String = GetLanguageCode(DialogList(theMsg, theLists, Nothing, GetLanguageLabel(BingDefaultSource, Nothing), ComboBoxStyle.DropDownList, Nothing), Nothing)
-                If Len(theValue) > 0 Then SetBingPreferencesLanguage(theValue)
+                If Len(theValue) > 0 Then SetBingPreferencesLanguage(theValue, BingDefaultDestination)
                 SelectSourceLanguage = BingDefaultSource
             End If
         Catch ex As Exception
@@ -91,8 +91,8 @@ Module BingMgnt
         Try
             Dim theLists As New Collection
             If SetCollectionLanguage(theLists, False) Then
-                Dim theValue As String = GetLanguageCode(DialogList(theMsg, theLists, Nothing, BingDefaultDestination, ComboBoxStyle.DropDownList, Nothing), Nothing)
-                If Len(theValue) > 0 Then SetBingPreferencesLanguage(theDestination:=theValue)
+                Dim theValue As String = GetLanguageCode(DialogList(theMsg, theLists, Nothing, GetLanguageLabel(BingDefaultDestination, Nothing), ComboBoxStyle.DropDownList, Nothing), Nothing)
+                If Len(theValue) > 0 Then SetBingPreferencesLanguage(BingDefaultSource, theValue)
             End If
             theLists.Clear()
             theLists = Nothing
@@ -203,6 +203,7 @@ Module BingMgnt
                 End Using
             Catch webException As WebException
                 Dim strResponse As String = Nothing
+                If webException.Response IsNot Nothing Then
                 Using webResponse As HttpWebResponse = DirectCast(webException.Response, HttpWebResponse)
                     Using str As Stream = webResponse.GetResponseStream()
                         Using sr As StreamReader = New StreamReader(str, System.Text.Encoding.ASCII)
@@ -213,6 +214,7 @@ Module BingMgnt
                     End Using
                     If webResponse IsNot Nothing Then webResponse.Close()
                 End Using
+                End If
                 AddError(InfoLabel & "- waiting MS Bing response operation failed: " & strResponse & "|" & webException.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
             Catch ex As Exception
                 AddError(InfoLabel & "- preparing MS Bing Post operation failed.|" & ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
@@ -425,6 +427,7 @@ Module BingMgnt
                 e.Result = lenBuffer
             Catch ex As Exception
                 AddError(InfoLabel & "- starting background translation operation failed: " & theStage & "|" & ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
+                Throw
             End Try
         End Sub
         Private Sub theBackWorkerProgressed(sender As Object, e As ProgressChangedEventArgs) Handles theBackWorker.ProgressChanged
@@ -439,7 +442,7 @@ Module BingMgnt
         End Sub
         Private Sub theBackWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles theBackWorker.RunWorkerCompleted
             Try
-                If e.Result IsNot Nothing Then logIt("Process finished." & vbCrLf & "Number of translated characters: " & e.Result.ToString, False, False, EventLogEntryType.Information)
+                If Not e.Cancelled AndAlso e.Error Is Nothing AndAlso e.Result IsNot Nothing Then logIt("Process finished." & vbCrLf & "Number of translated characters: " & e.Result.ToString, False, False, EventLogEntryType.Information)
                 If e.Error IsNot Nothing Then
                     AddError(InfoLabel & "- translating text from Bing service operation failed.|" & e.Error.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
                     If theProgressDialog IsNot Nothing Then theProgressDialog.DialogResult = DialogResult.Abort
