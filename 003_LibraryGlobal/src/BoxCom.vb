@@ -53,13 +53,13 @@ Module BoxCom
         End Function
 
         ''' <summary>
-        ''' Posts the body built by SetID to RootAccessUri and returns Nothing on any failure.
+        ''' Posts the body built by SetID to the token path under RootAccessUri and returns Nothing on any failure.
         ''' </summary>
         Public Function GetAccessToken() As BingMgnt.AdmAccessToken
             Dim results As BingMgnt.AdmAccessToken = Nothing
 
             Try
-                results = HttpPost(RootAccessUri, request)
+                results = HttpPost(RootAccessUri & "api/oauth2/token", request)
             Catch ex As Exception
                 AddError(InfoLabel & "- getting Box.com Token operation failed.|" & ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
             End Try
@@ -101,6 +101,7 @@ Module BoxCom
 
                 ' The error reply body is read so the server's message goes into the log next to
                 ' the exception text.
+                If ex.Response IsNot Nothing Then
                 Using errorResponse As HttpWebResponse = CType(ex.Response, HttpWebResponse)
                     Using responseStream As System.IO.Stream = errorResponse.GetResponseStream()
                         Using sr As System.IO.StreamReader = New System.IO.StreamReader(responseStream, System.Text.Encoding.ASCII)
@@ -117,6 +118,7 @@ Module BoxCom
                         errorResponse.Close()
                     End If
                 End Using
+                End If
                 AddError(InfoLabel & "- preparing Box.com Post operation failed: " & strResponse & "|" & ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
             Catch ex As Exception
                 AddError(InfoLabel & "- preparing Box.com Post operation failed.|" & ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
