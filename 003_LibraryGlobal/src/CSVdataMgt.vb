@@ -53,7 +53,7 @@ Public Module CSVdataMgt
                     Exit Function
                 End If
 
-                oThefile = New FileStream(FileName, FileMode.Open)
+                oThefile = New FileStream(FileName, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
                 oStreamFile = New StreamReader(oThefile, Encoding.UTF7)
                 Read = New DataTable
 
