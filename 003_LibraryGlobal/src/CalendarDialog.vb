@@ -591,7 +591,9 @@ Public Class CalendarDialog
             End If
 
             ' clean up if any controls exist
-            If PanelCalendarWeek.Controls.Count > 0 Then PanelCalendarWeek.Controls.Clear()
+            For iCtl As Integer = PanelCalendarWeek.Controls.Count - 1 To 0 Step -1
+                PanelCalendarWeek.Controls(iCtl).Dispose()
+            Next
             ' Hidden while rows are rebuilt. The Finally block shows it again even when building
             ' fails.
             PanelCalendarWeek.Visible = False
@@ -687,6 +689,7 @@ Public Class CalendarDialog
                                 GridCalendarPoint(gridLi, ii + 1) = New Point(cDay.Left, cDay.Width)
                             End If
                         Next
+                        BuildGridLocation(cContent)
 
                         topPos = topPos + cHour.Height
                         gridLi = gridLi + 1
