@@ -316,7 +316,7 @@ Public Module ClassCategoryMgnt
                 ' The main category is always offered checked, even when it is in neither list. It
                 ' is added after the selected names, so a selected entry with the same name keeps
                 ' the checkSelected state.
-                If theCol.Contains(Category) = False And Len(Category) > 0 Then
+                If Len(Category) > 0 AndAlso theCol.Contains(Category) = False Then
                     theCol.Add(Category & "]#[" & CStr(True), Category)
                 End If
                 If Me.CategoryUnSelected IsNot Nothing Then
@@ -668,7 +668,7 @@ Public Module ClassCategoryMgnt
                     Dim aCategoryNode As Xml.XmlNode = Nothing
                     ' First is to delete any preivous category entries.
                     If mainNode Is Nothing And dontDeletePrevious = False Then
-                        If DeleteXmlNode(theXml) = False Then
+                        If DeleteXmlNode(theXml, theRoot) = False Then
                             ErrorListMgnt.AddError(Me.InfoLabel & "- unable to push values to Xml database.|Existing path or deleting operation failed.", False, False, True, True, TypeOfLog.LogError)
                             ' Exit Try still runs Finally, so the auto flags are restored on this
                             ' early exit too.
