@@ -46,7 +46,6 @@ Public Module CryptMgnt
                 End If
                 If (passwordLength >= 6) Then
                     newScore += 1
-                Else
                     If (passwordLength >= 12) Then
                         newScore += 2
                     End If
@@ -60,10 +59,10 @@ Public Module CryptMgnt
                 If (Regex.IsMatch(thePassword, "[A-Z]")) Then
                     newScore += 1
                 End If
-                If (Regex.IsMatch(thePassword, ".[!,@,#,$,%,^,&,*,?,_,~,-,£,(,)]")) Then
+                If (Regex.IsMatch(thePassword, "[!,@,#,$,%,^,&,*,?,_,~,-,£,(,)]")) Then
                     newScore += 1
                 End If
-                score = CType(newScore, PasswordScore)
+                score = CType(Math.Min(newScore, PasswordScore.Best), PasswordScore)
             Catch ex As Exception
                 AddError("CryptMgnt- checking password strenght operation failed." + "|" + ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
             Finally
@@ -194,6 +193,7 @@ Public Module CryptMgnt
 
             Catch ex As Exception
                 AddError(InfoLabel + "- new crypt object operation failed." + "|" + ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
+                Throw
             End Try
         End Sub
 
@@ -203,7 +203,7 @@ Public Module CryptMgnt
                 If (Len(strKey) > 0) Then
                     _UserKey = ReplaceExtraChar(strKey, "_")
 
-                    Dim byteSource(strKey.Length - 1) As Byte
+                    Dim byteSource(Encoding.UTF8.GetByteCount(strKey) - 1) As Byte
                     Dim enc As New UTF8Encoding()
                     If (enc IsNot Nothing) Then
                         enc.GetBytes(strKey, 0, strKey.Length, byteSource, 0)
@@ -341,7 +341,7 @@ ExitNow:
 
 
         Public Function CryptStringAndSplit(ByVal textToEncrypt As String) As String
-            CryptStringAndSplit = textToEncrypt
+            CryptStringAndSplit = Nothing
             Try
                 If (Len(CryptString(textToEncrypt)) > 0) Then
                     Dim theValue As String = Hex
@@ -438,11 +438,16 @@ ExitNow:
                     If (msDecrypt IsNot Nothing) Then
                         Dim csDecrypt As New CryptoStream(msDecrypt, transform, CryptoStreamMode.Read)
                         If (csDecrypt IsNot Nothing) Then
-                            csDecrypt.Read(outputTextArray, 0, outputTextArray.Length)
+                            Dim bytesRead As Integer = 0
+                            Dim chunkRead As Integer
+                            Do
+                                chunkRead = csDecrypt.Read(outputTextArray, bytesRead, outputTextArray.Length - bytesRead)
+                                bytesRead += chunkRead
+                            Loop While chunkRead > 0
                             msDecrypt.Close()
                             csDecrypt.Close()
 
-                            Return ReplaceHtmlChar(System.Text.ASCIIEncoding.ASCII.GetString(outputTextArray))
+                            Return ReplaceHtmlChar(System.Text.ASCIIEncoding.ASCII.GetString(outputTextArray, 0, bytesRead))
                         End If
                     End If
                 End If
@@ -579,7 +584,7 @@ ExitNow:
                     ArrayCons = Split(ConsonantTable, "|")
                     NbCons = UBound(ArrayCons)
 
-                    For Counter = 1 To NbCons
+                    For Counter = 0 To NbCons
                         If lngRandom = Asc(ArrayCons(Counter)) Then
                             MaxCounter = MaxCounter + 1
                             blnUsed(MaxCounter) = lngRandom
@@ -624,7 +629,7 @@ ExitNow:
                 If (Counter > MaxCounter) Then
                     ArrayVowels = Split(VowelTable, "|")
                     NbVowels = UBound(ArrayVowels)
-                    For Counter = 1 To NbVowels
+                    For Counter = 0 To NbVowels
                         If lngRandom = Asc(ArrayVowels(Counter)) Then
                             MaxCounter = MaxCounter + 1
                             blnUsed(MaxCounter) = lngRandom
@@ -704,7 +709,7 @@ ExitNow:
 
             Dim i As Integer, bolVoy As Boolean
 
-            Randomize() 'Initialisation
+            VBMath.Randomize() 'Initialisation
             If Not startVowel Then
                 strDemarr = Chr(CInt(RandomConsonant()))
                 bolVoy = True
@@ -1129,7 +1134,7 @@ ExitNow:
 
             ' Create a decrytor to perform the stream transform.
             Using aesAlgorithm As Aes = GenericInitAES(password, myLabel)
-                Using fsIn As New FileStream(fileName, FileMode.Open)
+                Using fsIn As New FileStream(fileName, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
                     Using cs As New CryptoStream(fsIn, aesAlgorithm.CreateDecryptor(), CryptoStreamMode.Read)
                         If isCompressed Then
 
