@@ -134,7 +134,12 @@ Public Module DataExport
                     End If
                     ' DBNull.ToString gives an empty string, so a null cell becomes an empty
                     ' field, or "" when quoting is on.
-                    line.Add(quoteText & r(i).ToString & quoteText)
+                    Dim v As String = r(i).ToString
+                    If addQuote OrElse (Len(CsvSeparator) > 0 AndAlso v.Contains(CsvSeparator)) OrElse v.Contains("""") OrElse v.Contains(vbCr) OrElse v.Contains(vbLf) Then
+                        line.Add("""" & v.Replace("""", """""") & """")
+                    Else
+                        line.Add(v)
+                    End If
                 Next
                 xw.WriteLine(String.Join(CsvSeparator, line))
             Next
