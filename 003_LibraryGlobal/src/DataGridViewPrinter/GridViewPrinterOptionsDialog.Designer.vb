@@ -4,7 +4,7 @@ Partial Class GridViewPrinterOptionsDialog
     Inherits System.Windows.Forms.Form
 
 #Region "IDisposable Support"
-    Protected Overloads Overridable Sub Dispose(ByVal disposing As Boolean)
+    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
         Try
             If disposing Then
                 components.Dispose()
@@ -14,6 +14,8 @@ Partial Class GridViewPrinterOptionsDialog
                 m_TitleFont = Nothing
             End If
         Catch ex As Exception
+        Finally
+            MyBase.Dispose(disposing)
         End Try
     End Sub
 
