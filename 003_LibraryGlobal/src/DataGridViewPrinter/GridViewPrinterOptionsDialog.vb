@@ -86,6 +86,7 @@ Public Class GridViewPrinterOptionsDialog
             ' CBool of the length gives True for any non-empty title. For example, "" has length
             ' 0, which gives False and disables the clear button.
             Me.ButtonClearTitle.Enabled = CBool(Me.txtTitle.TextLength)
+            theAnswer = True
         Catch ex As Exception
             ErrorListMgnt.AddError("DataGridPrintDlg- new form failed|" & ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
         End Try
@@ -131,7 +132,7 @@ Public Class GridViewPrinterOptionsDialog
     Private Sub btnFont_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnFont.Click
         '= variables d'initialisation
         Try
-            Dim theFontDialog As New FontDialog()
+            Using theFontDialog As New FontDialog()
 
             ' Initialize the font dialog
             theFontDialog.ShowColor = True
@@ -148,6 +149,7 @@ Public Class GridViewPrinterOptionsDialog
                 Me.chklst.Font = m_Font
                 Me.chklst.ForeColor = m_FontColor
             End If
+            End Using
         Catch ex As Exception
             ErrorListMgnt.AddError("DataGridPrintDlg- button font failed|" & ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
         End Try
@@ -348,7 +350,7 @@ Public Class GridViewPrinterOptionsDialog
     Private Sub btnTitleFont_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnTitleFont.Click
         '= variables d'initialisation
         Try
-            Dim theFontDialog As New FontDialog()
+            Using theFontDialog As New FontDialog()
 
             ' Initialize the font dialog
             theFontDialog.ShowColor = True
@@ -365,6 +367,7 @@ Public Class GridViewPrinterOptionsDialog
                 Me.txtTitle.Font = m_TitleFont
                 Me.txtTitle.ForeColor = m_TitleFontColor
             End If
+            End Using
         Catch ex As Exception
             ErrorListMgnt.AddError("DataGridPrintDlg- button title font operation failed.|" & ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
         End Try
