@@ -29,9 +29,9 @@ Public Class DialogCategoryList
 
                 If Len(TextToAdd) > 0 Then
                     For Each TheText As ListViewItem In ListViewCategory.Items
-                        ' The selected item is part of this loop, so a rename differing only in
-                        ' case matches itself and is dropped. Exit Sub also skips CheckSelection.
-                        If TextToAdd.ToString().ToUpper = Trim(TheText.Text.ToString().ToUpper()) Then
+                        ' The selected item itself is skipped, so a rename differing only in
+                        ' case is kept. Exit Sub also skips CheckSelection.
+                        If TheText IsNot ListViewCategory.SelectedItems(0) AndAlso TextToAdd.ToString().ToUpper = Trim(TheText.Text.ToString().ToUpper()) Then
                             Exit Sub
                         End If
                     Next
@@ -278,9 +278,9 @@ Public Class DialogCategoryList
                 LstView = CTypeDynamic(Of ListView)(sender)
                 If LstView IsNot Nothing Then
                     For Each TheText As ListViewItem In LstView.Items
-                        ' During AfterLabelEdit the item still holds its old text. Editing only
-                        ' the case of a label therefore matches the item itself and is cancelled.
-                        If Trim(e.Label.ToString().ToUpper()) = Trim(TheText.Text.ToString().ToUpper()) Then
+                        ' During AfterLabelEdit the item still holds its old text, so the edited
+                        ' item itself is skipped and editing only the case of a label is kept.
+                        If TheText.Index <> e.Item AndAlso Trim(e.Label.ToString().ToUpper()) = Trim(TheText.Text.ToString().ToUpper()) Then
                             e.CancelEdit = True
                             Exit For
                         End If
