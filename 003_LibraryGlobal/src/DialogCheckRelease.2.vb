@@ -1,6 +1,5 @@
 Imports System.Net
 
-<Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class DialogCheckRelease
     Inherits System.Windows.Forms.Form
 
@@ -92,6 +91,7 @@ Partial Public Class DialogCheckRelease
             If Microsoft.VisualBasic.Left(theContent, 2) <> "<!" Then
                 Return theContent
             End If
+            theContent = Nothing
 
         Catch ex As Exception
             logIt("CheckReleaseDlg- checking release with classic mode operation failed: " & ex.Message)
@@ -113,8 +113,7 @@ Partial Public Class DialogCheckRelease
                         ' loader reports loaded or error.
                         Application.DoEvents()
                     Loop
-                    ' Any of these counts as failure and leaves theContent as the first attempt
-                    ' set it: Nothing after an exception, else the page text.
+                    ' Any of these counts as failure and leaves theContent Nothing.
                     If Len(theWebRetrieval.theContent) <= 0 Or theWebRetrieval.theContent = "ERROR" Or theWebRetrieval.isError Then
                         logIt("CheckReleaseDlg- unable to check application version web: " & theWebRetrieval.GetContent())
                     Else
