@@ -256,6 +256,7 @@ Public Class DialogCheckRelease
                 ' return the received data
                 Return resultString
             End If
+            resultString = Nothing
         Catch ex As Exception
             ' This is recorded only when activity tracing is on. The second method is tried next
             ' either way.
