@@ -115,9 +115,9 @@ Public Class DialogEmail
             If Len(TextSMTP.Text) <= 0 Or Not IsNumeric(TextPort.Text) Then Exit Sub
             If Not IsNumeric(TextPort.Text) Then Exit Sub
             If Not IsNumeric(TextTimeOut.Text) Then Exit Sub
-            ' Login and password are required even when CheckAuthentication is unchecked and both
-            ' boxes are disabled. Sending stays off until both hold text.
-            If Len(TextLogin.Text) <= 0 Or Len(TextPassword.Text) <= 0 Then Exit Sub
+            ' Login and password are required only when CheckAuthentication is checked. Sending
+            ' then stays off until both hold text.
+            If CheckAuthentication.Checked AndAlso (Len(TextLogin.Text) <= 0 Or Len(TextPassword.Text) <= 0) Then Exit Sub
             If Len(TextFrom.Text) <= 0 Then Exit Sub
             If Not EmailMgnt.IsEmail(TextFrom.Text) Then Exit Sub
             If Len(TextTo.Text) <= 0 Then Exit Sub
@@ -318,6 +318,7 @@ Public Class DialogEmail
             TextLogin.Enabled = CheckAuthentication.Checked
             TextPassword.Enabled = CheckAuthentication.Checked
             CheckPassword.Enabled = CheckAuthentication.Checked
+            CheckOk()
         Catch ex As Exception
             ErrorListMgnt.AddError(InfoLabel & "- setting authentication choice operation failed.|" & ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
         End Try
