@@ -191,9 +191,9 @@ Public Class DialogExternalLink
     Private Sub TextBoxLink_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TextBoxLink.TextChanged
         'Handle OK Button enable status
         Try
-            ' This only ever enables OK. Disabling is left to checkSelectData, which runs on every
-            ' change of kind.
-            If Len(Me.TextBoxLink.Text) > 0 And Me.TextBoxLink.Text <> "http://" And Me.TextBoxLink.Text <> "https://" Then Me.OK_Button.Enabled = True
+            ' OK follows the link text, so it is disabled again when the text is emptied or only a
+            ' scheme is left.
+            Me.OK_Button.Enabled = (Len(Me.TextBoxLink.Text) > 0 And Me.TextBoxLink.Text <> "http://" And Me.TextBoxLink.Text <> "https://")
         Catch ex As Exception
             AddError("LinkDlg- Changing Text Link window operation failed.|" & ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
         End Try
