@@ -92,10 +92,11 @@ Public Class DialogListCheck
 
                 'make sure no change is done
                 If Len(info) > 0 Then
-                    ' The comparison ignores case and includes the entry being edited. A change of
-                    ' case only ("abc" to "ABC") is dropped, as is any name already in the list.
+                    ' The comparison ignores case, except for the entry being edited. A change of
+                    ' case only ("abc" to "ABC") is kept; an unchanged text or any other name
+                    ' already in the list is dropped.
                     For i As Integer = 0 To ListBoxChecked.Items.Count - 1
-                        If info.ToString.ToUpper = ListBoxChecked.Items(i).ToString.ToUpper Then
+                        If info.ToString.ToUpper = ListBoxChecked.Items(i).ToString.ToUpper AndAlso (i <> ListBoxChecked.SelectedIndex OrElse info = ListBoxChecked.Items(i).ToString) Then
                             'no duplicate value
                             Exit Sub
                         End If
@@ -171,11 +172,15 @@ Public Class DialogListCheck
             If ListBoxChecked.SelectedIndex > 0 Then
                 Dim firstVal As String = ListBoxChecked.Items(ListBoxChecked.SelectedIndex).ToString
                 Dim secondVal As String = ListBoxChecked.Items(ListBoxChecked.SelectedIndex - 1).ToString
+                Dim firstState As CheckState = ListBoxChecked.GetItemCheckState(ListBoxChecked.SelectedIndex)
+                Dim secondState As CheckState = ListBoxChecked.GetItemCheckState(ListBoxChecked.SelectedIndex - 1)
 
                 ' Both entries are stored back as strings, whatever object they held before.
                 ListBoxChecked.Items(ListBoxChecked.SelectedIndex) = secondVal
 
                 ListBoxChecked.Items(ListBoxChecked.SelectedIndex - 1) = firstVal
+                ListBoxChecked.SetItemCheckState(ListBoxChecked.SelectedIndex, secondState)
+                ListBoxChecked.SetItemCheckState(ListBoxChecked.SelectedIndex - 1, firstState)
 
                 ListBoxChecked.SelectedIndex = ListBoxChecked.SelectedIndex - 1
 
@@ -199,10 +204,14 @@ Public Class DialogListCheck
             If ListBoxChecked.SelectedIndex < ListBoxChecked.Items.Count - 1 Then
                 Dim firstVal As String = ListBoxChecked.Items(ListBoxChecked.SelectedIndex).ToString
                 Dim secondVal As String = ListBoxChecked.Items(ListBoxChecked.SelectedIndex + 1).ToString
+                Dim firstState As CheckState = ListBoxChecked.GetItemCheckState(ListBoxChecked.SelectedIndex)
+                Dim secondState As CheckState = ListBoxChecked.GetItemCheckState(ListBoxChecked.SelectedIndex + 1)
 
                 ListBoxChecked.Items(ListBoxChecked.SelectedIndex) = secondVal
 
                 ListBoxChecked.Items(ListBoxChecked.SelectedIndex + 1) = firstVal
+                ListBoxChecked.SetItemCheckState(ListBoxChecked.SelectedIndex, secondState)
+                ListBoxChecked.SetItemCheckState(ListBoxChecked.SelectedIndex + 1, firstState)
 
                 ListBoxChecked.SelectedIndex = ListBoxChecked.SelectedIndex + 1
 
