@@ -71,7 +71,7 @@ Public Class DialogListDouble
     Private Sub ValidateSelection()
         Try
             ' Validate Data if at least one item is selected
-            If theListView1.SelectedItems.Count > 0 Or theListView2.SelectedItems.Count > 0 And Not chooseFirstList = -1 Then
+            If (chooseFirstList = 1 And theListView1.SelectedItems.Count > 0) Or (chooseFirstList = 2 And theListView2.SelectedItems.Count > 0) Then
                 ' Setting DialogResult on a modal form closes it, and ShowDialog returns this
                 ' value.
                 DialogResult = DialogResult.OK
