@@ -145,6 +145,7 @@ Public Class DialogLogin
     End Sub
 
     Private Sub DialogLogin_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        UsernameTextBox_TextChanged(UsernameTextBox, EventArgs.Empty)
     End Sub
 
     ''' <summary>
