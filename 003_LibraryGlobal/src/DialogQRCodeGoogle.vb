@@ -163,21 +163,28 @@ Public Class DialogQRCodeGoogle
                 MyBase.OnPaint(e)
 
                 'URI du QRCode Google
-                _GOOGLE_URL.Replace("{WIDTH}", PictureBox1.Width.ToString()).
-                                    Replace("{HEIGHT}", PictureBox1.Height.ToString())
+                Me.Data = TextBox1.Text
+                Dim theURL As String = _GOOGLE_URL.Replace("{WIDTH}", PictureBox1.Width.ToString()).
+                                    Replace("{HEIGHT}", PictureBox1.Height.ToString()).
+                                    Replace("{DATA}", Uri.EscapeDataString(Me.Data))
 
                 Dim client As New WebClient
                 Dim bytes() As Byte = Nothing
-                client.Dispose()
+                Try
+                    bytes = client.DownloadData(theURL)
+                Finally
+                    client.Dispose()
+                End Try
 
                 m = New MemoryStream(bytes)
                 Dim bitmap_temp As Bitmap = Image.FromStream(m)
                 e.Graphics.DrawImage(bitmap_temp, 0, 0)
             End If
         Catch ex As Exception
+            ErrorListMgnt.AddError("QRCodeGoogleDlg- drawing QRCode operation failed.|" & ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
         Finally
-            ' The stream is released even when drawing fails. The empty Catch means a failure
-            ' leaves the box blank and is not logged.
+            ' The stream is released even when drawing fails. A failure leaves the box blank
+            ' and is recorded in the error list.
             If m IsNot Nothing Then
                 m.Dispose()
             End If
