@@ -38,7 +38,7 @@ Module DropBox
         Public Sub New(ByVal theClientId As String, ByVal theClientSecret As String)
             Try : InfoLabel = XmlDropBox & "Authentication"
                 ' A False result only logs a warning; the object is still constructed.
-                If SetAuthorize(clientId, clientSecret) = False Then
+                If SetAuthorize(theClientId, theClientSecret) = False Then
                     ErrorListMgnt.AddError(InfoLabel & "- warning: unable to use Box.com servive without clientId or clientSecret.", False, False, True, True, TypeOfLog.LogError)
                 End If
             Catch ex As Exception
