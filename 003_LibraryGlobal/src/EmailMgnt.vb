@@ -156,7 +156,7 @@ Public Module EmailMgnt
 
             Dim theTableAdresses() As String = Split(theEmail, ";")
             If theTableAdresses.Length > 0 Then
-                theTestEmail = theTableAdresses(0)
+                theTestEmail = Trim(theTableAdresses(0))
             End If
 
             If InStrRegex(theTestEmail,
@@ -347,8 +347,8 @@ Public Module EmailMgnt
                 ' SMTP time out
                 SmtpAccess.EnableSsl = useSSL
                 ' Timeout is in milliseconds. With the default theTimeOut of 20 this gives 20 *
-                ' 100000 = 2,000,000.
-                SmtpAccess.Timeout = theTimeOut * 100000
+                ' 1000 = 20,000.
+                SmtpAccess.Timeout = theTimeOut * 1000
                 ' SMTP attach call back
                 If isAsyncSend Then
                     ' Send (synchronous) raises no SendCompleted, so the handler is attached only
@@ -934,15 +934,15 @@ Public Module EmailMgnt
                         ' default Email program
                         Dim theContent As StringBuilder = New StringBuilder
                         theContent.Append(cEmailTo & theDialog.TextTo.Text)
-                        theContent.Append("?subject=" & theDialog.TextSubject.Text)
+                        theContent.Append("?subject=" & Uri.EscapeDataString(theDialog.TextSubject.Text))
                         theContent.Append("&body=")
-                        theContent.Append("1 [" & theDialog.TextUseful.Text & "]" & Environment.NewLine)
-                        theContent.Append("2 [" & theDialog.TextNotUseful.Text & "]" & Environment.NewLine)
-                        theContent.Append("3 [" & theDialog.TextMissing.Text & "]" & Environment.NewLine)
-                        theContent.Append(vbNewLine & "[" & theDialog.TextMessage.Text & "]" & Environment.NewLine)
-                        theContent.Append(vbNewLine & "[" & theDialog.TextSignature.Text & "]" & Environment.NewLine)
+                        theContent.Append(Uri.EscapeDataString("1 [" & theDialog.TextUseful.Text & "]" & Environment.NewLine))
+                        theContent.Append(Uri.EscapeDataString("2 [" & theDialog.TextNotUseful.Text & "]" & Environment.NewLine))
+                        theContent.Append(Uri.EscapeDataString("3 [" & theDialog.TextMissing.Text & "]" & Environment.NewLine))
+                        theContent.Append(Uri.EscapeDataString(vbNewLine & "[" & theDialog.TextMessage.Text & "]" & Environment.NewLine))
+                        theContent.Append(Uri.EscapeDataString(vbNewLine & "[" & theDialog.TextSignature.Text & "]" & Environment.NewLine))
                         If theDialog.CheckSystemInfo.Checked Then
-                            theContent.Append(vbNewLine & "[" & GetSystemInformation() & "]" & Environment.NewLine)
+                            theContent.Append(Uri.EscapeDataString(vbNewLine & "[" & GetSystemInformation() & "]" & Environment.NewLine))
                         End If
                         System.Diagnostics.Process.Start(theContent.ToString)
                     Else
@@ -1124,6 +1124,10 @@ Public Module EmailMgnt
                     ' The message is not disposed on the asynchronous path because SendAsync still
                     ' reads it after this returns. On the synchronous path it is released right
                     ' after Send.
+                    AddHandler theClient.SendCompleted, Sub(s As Object, ev As AsyncCompletedEventArgs)
+                                                            EmailMessage.Dispose()
+                                                            theClient.Dispose()
+                                                        End Sub
                     theClient.SendAsync(EmailMessage, If(theMessage.displayEmailResult, theMessage.theReceiver, ""))
                 Else
                     theClient.Send(EmailMessage)
@@ -1290,7 +1294,7 @@ Public Module EmailMgnt
             Dim theCompletionMessage As String = Nothing
             ' With the English defaults registered in SetDefaultLabels and 7 messages handled, a
             ' normal end reads "Successful internal emailing operation. Number of sent emails: 7".
-            If e.Result IsNot Nothing Then
+            If Not e.Cancelled AndAlso e.Error Is Nothing AndAlso e.Result IsNot Nothing Then
                 theCompletionMessage = " " & GetClassLabel(XmlEmailing, 1) & e.Result.ToString()
             End If
 
@@ -1514,7 +1518,7 @@ Public Module EmailMgnt
             thePassword = Nothing
             useSSL = True
             thePort = 587
-            ' The default time-out is multiplied by 100000 in GetSMTPaccess before use; see there.
+            ' The default time-out is multiplied by 1000 in GetSMTPaccess before use; see there.
             theTimeOut = 300
             isAsyncSend = True
         End Sub
@@ -1536,10 +1540,10 @@ Public Module EmailMgnt
                 GetSMTPaccess.Host = theServer
                 GetSMTPaccess.Port = thePort
                 ' Timeout is in milliseconds. With the constructor default theTimeOut of 300, the
-                ' value set below is 300 * 100000 = 30,000,000.
+                ' value set below is 300 * 1000 = 300,000.
                 GetSMTPaccess.EnableSsl = useSSL
                 ' SMTP time out
-                GetSMTPaccess.Timeout = theTimeOut * 100000
+                GetSMTPaccess.Timeout = theTimeOut * 1000
                 ' Every client built here reports its completions to AsyncEmailCompleted, which
                 ' writes into theProgressDialog. Clients are meant for the emailing dialog flow.
                 GetSMTPaccess.DeliveryMethod = SmtpDeliveryMethod.Network
