@@ -222,10 +222,10 @@ Public Module ErrorListMgnt
 				End If
 				step_ = 4
 				theError = Replace(Replace(theError, cBR, " "), cTAB, " ")
-				' "\r\n" and "\n" are literal backslash text in Visual Basic, not line breaks.
+				' Real line breaks (CR LF, CR or LF) are matched with the Visual Basic constants.
 				' Together with the [BR] and [TAB] markers they become spaces, so each entry stays
 				' on one line in the log and the grid.
-				theError = Replace(Replace(theError, "\r\n", " "), "\n", " ")
+				theError = Replace(Replace(Replace(theError, vbCrLf, " "), vbCr, " "), vbLf, " ")
 				allGood = theErrorList.AddThisError(theError, displayIt, dontWriteLog, errorType, addEventSystem)
 			End If
 
