@@ -153,13 +153,25 @@ Public Class ExportOptionDialog
             ' Reset first so that any failed condition leaves OK disabled.
             ButtonOK.Enabled = False
             ' OK is enabled only when a destination path is set and at least one category is
-            ' checked. This is evaluated only when the destination text changes.
+            ' checked. This is evaluated when the destination text or a category check changes.
             If Len(TextDestinationFile.Text) > 0 And ListCategories.CheckedItems.Count > 0 Then ButtonOK.Enabled = True
         Catch ex As Exception
             AddError("ExportOptionDlg- checking file value operation failed." + "|" & ex.Message)
         End Try
 
 
+    End Sub
+
+    Private Sub ListCategories_ItemCheck(sender As Object, e As ItemCheckEventArgs) Handles ListCategories.ItemCheck
+        Try
+            ' ItemCheck fires before the new state is applied, so the pending change is counted here.
+            Dim checkedCount As Integer = ListCategories.CheckedItems.Count
+            If e.CurrentValue = CheckState.Unchecked And e.NewValue <> CheckState.Unchecked Then checkedCount += 1
+            If e.CurrentValue <> CheckState.Unchecked And e.NewValue = CheckState.Unchecked Then checkedCount -= 1
+            ButtonOK.Enabled = (Len(TextDestinationFile.Text) > 0 And checkedCount > 0)
+        Catch ex As Exception
+            AddError("ExportOptionDlg- checking category value operation failed." + "|" & ex.Message)
+        End Try
     End Sub
 
     Private Sub ButtonAllCheck_Click(sender As Object, e As EventArgs) Handles ButtonAllCheck.Click
