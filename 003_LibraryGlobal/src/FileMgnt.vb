@@ -129,7 +129,7 @@ Public Module FileMgnt
             End If
 
             oFileStream = New System.IO.FileStream(ImageFilePath,
-                                                   System.IO.FileMode.OpenOrCreate,
+                                                   System.IO.FileMode.Create,
                                                    System.IO.FileAccess.Write)
             oBinaryWriter = New System.IO.BinaryWriter(oFileStream)
             oBinaryWriter.Write(ImageData)
@@ -281,13 +281,14 @@ Public Module FileMgnt
         Try
             If Len(theFile) > 0 Then
                 If File.Exists(theFile) Then
-                    Dim Fs As FileStream = New FileStream(theFile, FileMode.Open, FileAccess.Read)
+                    Using Fs As FileStream = New FileStream(theFile, FileMode.Open, FileAccess.Read)
                     ' CInt throws for files of 2 GB or more; the error is logged and Nothing
                     ' returned. An empty file yields a zero-length array.
                     Dim buffer As Byte() = New Byte(CInt(Fs.Length) - 1) {}
                     Fs.Read(buffer, 0, Fs.Length)
                     Fs.Close()
                     GetFileContent = buffer
+                    End Using
                 End If
             End If
         Catch ex As Exception
@@ -449,7 +450,7 @@ Public Module FileMgnt
 
             CompStream.Write(source, 0, source.Length)
             CompStream.Close()
-            CompressByte = memStream.GetBuffer
+            CompressByte = memStream.ToArray
 
         Catch ex As Exception
             '--------------------------------------------------
@@ -473,10 +474,14 @@ Public Module FileMgnt
 
         Try
             'Open the stream and read uncompressed data
-            Dim inputStream As FileStream = New FileStream(sourceFile, FileMode.Open)
-            Dim buffer As Byte() = New Byte(inputStream.Length) {}
-            inputStream.Read(buffer, 0, inputStream.Length)
-            inputStream.Close()
+            Dim inputStream As FileStream = New FileStream(sourceFile, FileMode.Open, FileAccess.Read)
+            Dim buffer As Byte()
+            Try
+                buffer = New Byte(inputStream.Length - 1) {}
+                inputStream.Read(buffer, 0, inputStream.Length)
+            Finally
+                inputStream.Close()
+            End Try
 
             'Create the compressed file
             inputStream = New FileStream(compressedFile, FileMode.Create)
@@ -503,8 +508,8 @@ Public Module FileMgnt
         UncompressFile = False
 
         Try
-            Dim inputStream As FileStream = New FileStream(sourceFile, FileMode.Open)
-            Dim zipStream As GZipStream = New GZipStream(inputStream, CompressionMode.Decompress)
+            Dim inputStream As FileStream = New FileStream(sourceFile, FileMode.Open, FileAccess.Read)
+            Using zipStream As GZipStream = New GZipStream(inputStream, CompressionMode.Decompress)
 
             'Get the real lenght
             Dim lenghtBytes As Byte() = New Byte(3) {}
@@ -538,10 +543,11 @@ Public Module FileMgnt
 
             'Create the uncompressed file
             inputStream = New FileStream(uncompressedFile, FileMode.Create)
-            inputStream.Write(buffer, 0, fileLenght - 1)
+            inputStream.Write(buffer, 0, fileLenght)
             inputStream.Flush()
             inputStream.Close()
             zipStream.Close()
+            End Using
 
             UncompressFile = True
         Catch ex As Exception
