@@ -51,6 +51,7 @@ Public Module FileSystemLib
                 If theResult.Length >= 3 Then
                     theResult(2) = File.GetLastAccessTime(theFileName).ToString
                 End If
+                myReturn = True
 
             End If
         Catch ex As Exception
@@ -84,6 +85,7 @@ Public Module FileSystemLib
                 If theResult.Length >= 3 Then
                     theResult(2) = File.GetLastAccessTime(theFileName)
                 End If
+                myReturn = True
             End If
         Catch ex As Exception
             'Return failure
@@ -128,11 +130,11 @@ Public Module FileSystemLib
             'dispose the file stream
             If fStream IsNot Nothing Then
                 fStream.Close()
+                'set file stream recorded
+                myReturn = True
             End If
             'clear the object
             fStream = Nothing
-            'set file stream recorded
-            myReturn = True
 
         Catch ex As Exception
             'Return failure
@@ -186,7 +188,7 @@ Public Module FileSystemLib
         'preset as failure
         Dim myReturn As String = Nothing
         Try
-            ' Repeats until a name has been built from a folder that exists.
+            ' Stops once a name has been built from a folder that exists, or when none exists.
             While Len(myReturn) <= 0
                 'retrieve the Environment Variables
                 Dim theEnvVar As IDictionary = Environment.GetEnvironmentVariables
@@ -197,12 +199,15 @@ Public Module FileSystemLib
                         myReturn = CheckPath(theEnvVar.Item("TMP").ToString, False) &
                                    If(Len(theFileName) > 0, theFileName, CryptMgnt.GetPseudonyme(3, False)) & DateTime.Now.Millisecond & theExt
                     End If
-                ElseIf theEnvVar.Contains("TEMP") Then
+                End If
+                If Len(myReturn) <= 0 AndAlso theEnvVar.Contains("TEMP") Then
                     If IO.Directory.Exists(theEnvVar.Item("TEMP").ToString) Then
                         myReturn = CheckPath(theEnvVar.Item("TEMP").ToString, False) &
                                    If(Len(theFileName) > 0, theFileName, CryptMgnt.GetPseudonyme(3, False)) & DateTime.Now.Millisecond & theExt
                     End If
                 End If
+                'no usable temporary folder
+                If Len(myReturn) <= 0 Then Exit While
             End While
         Catch ex As Exception
             AddError("FS- getting temporary file operation failed. " & theFileName & "|" & ex.Message, False, False, True, True, TypeOfLog.LogError)
