@@ -99,6 +99,7 @@ Module FtpMgnt
 
             Dim ftpResponse As FtpWebResponse = ftpReq.GetResponse
             LogEventManagement.WriteTheLog("FTP file deleting result: " & ftpResponse.StatusDescription, InfoLabel, False, False, EventLogEntryType.Information, False)
+            ftpResponse.Close()
 
             bReturn = True
         Catch ex As UriFormatException
@@ -148,10 +149,15 @@ Module FtpMgnt
             Dim lstReturn As New List(Of String)
             For intCounter As Integer = 0 To arTempReturn.Length - 1
                 If arTempReturn(intCounter).StartsWith("d") = False Then
-                    ' The name is the text after the last space. For example, a line ending in "
-                    ' 512 data.csv" yields "data.csv", and a name containing spaces yields only
-                    ' its last word.
-                    lstReturn.Add(arTempReturn(intCounter).Substring(arTempReturn(intCounter).LastIndexOf(" ") + 1))
+                    ' The name is the text after the first eight fields. For example, a line ending in "
+                    ' 512 Jan 01 12:00 data.csv" yields "data.csv", and a name containing spaces is kept
+                    ' whole. A line with fewer fields yields the text after its last space.
+                    Dim mName As System.Text.RegularExpressions.Match = System.Text.RegularExpressions.Regex.Match(arTempReturn(intCounter), "^(?:\S+\s+){8}(.+)$")
+                    If mName.Success Then
+                        lstReturn.Add(mName.Groups(1).Value)
+                    Else
+                        lstReturn.Add(arTempReturn(intCounter).Substring(arTempReturn(intCounter).LastIndexOf(" ") + 1))
+                    End If
                 End If
             Next
             arReturn = lstReturn.ToArray
