@@ -62,7 +62,10 @@ Public Module GraphicsMgnt
             g.TranslateTransform(xAxe, yAxe)
             g.RotateTransform(degreR)
 
-            g.DrawString(theText, New Font(fontName, fontSize), Brushes.Black, 0.0F, 0.0F)
+            Using textFont As New Font(fontName, fontSize)
+                g.DrawString(theText, textFont, Brushes.Black, 0.0F, 0.0F)
+            End Using
+            g.Dispose()
 
             thePicture.Image = bmp
 
@@ -137,7 +140,10 @@ Public Module GraphicsMgnt
                 Dim ms As MemoryStream = New MemoryStream(byteImage)
                 If ms IsNot Nothing Then
 
-                    Dim l_BoxImage As Image = Image.FromStream(ms)
+                    Dim l_BoxImage As Image
+                    Using streamImage As Image = Image.FromStream(ms)
+                        l_BoxImage = New Bitmap(streamImage)
+                    End Using
                     thePicture.Image = l_BoxImage
 
                     ' Tag keeps the exact input bytes as Base64, independent of any later
@@ -224,7 +230,7 @@ Public Module GraphicsMgnt
         Public hbmColor As IntPtr
     End Structure
 
-    <DllImport("user32.dll", CallingConvention:=CallingConvention.Cdecl)>
+    <DllImport("user32.dll")>
     Private Function GetIconInfo(ByVal hIcon As IntPtr, ByRef piconinfo As ICONINFO) As Boolean
     End Function
 
@@ -242,6 +248,7 @@ Public Module GraphicsMgnt
         DeleteObject(ii.hbmMask)
         ' A colour bitmap below 32 bpp has no alpha byte to look at.
         If Image.GetPixelFormatSize(bmp.PixelFormat) < 32 Then
+            bmp.Dispose()
             Return ico.ToBitmap()
         End If
 
@@ -269,9 +276,16 @@ Public Module GraphicsMgnt
         Next
         bmp.UnlockBits(bmd)
         If (AlphaExists) Then
-            Return New Bitmap(nd32)
+            Dim alphaCopy As New Bitmap(nd32)
+            nd32.Dispose()
+            bmp.Dispose()
+            Return alphaCopy
         Else
-            Return New Bitmap(ico.ToBitmap)
+            nd32.Dispose()
+            bmp.Dispose()
+            Using icoBmp As Bitmap = ico.ToBitmap
+                Return New Bitmap(icoBmp)
+            End Using
         End If
     End Function
 
@@ -454,7 +468,9 @@ Public Module GraphicsMgnt
                 End If
 
                 myCallback = New System.Drawing.Image.GetThumbnailImageAbort(AddressOf ThumbnailCallback)
-                GetThumbnail = New System.Drawing.Bitmap(ImagePath).GetThumbnailImage(withValue, heighValue, myCallback, System.IntPtr.Zero)
+                Using fullImage As New System.Drawing.Bitmap(ImagePath)
+                    GetThumbnail = fullImage.GetThumbnailImage(withValue, heighValue, myCallback, System.IntPtr.Zero)
+                End Using
 
             Catch ex As Exception
                 ErrorListMgnt.AddError(InfoLabel + "- getting thumbnail operation failed: " + ImagePath + "|" + ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
