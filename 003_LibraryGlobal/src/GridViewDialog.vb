@@ -255,6 +255,10 @@ Public Class GridViewDialog
                                 ' made visible before FirstDisplayedScrollingRowIndex is set
                                 ' below.
                                 searchGridViewRow.Visible = True
+                                ' The found row also becomes the current row, so CurrentRow returns it.
+                                Dim firstVisibleColumn As DataGridViewColumn = DataGVlist.Columns.GetFirstColumn(DataGridViewElementStates.Visible)
+                                If firstVisibleColumn IsNot Nothing Then DataGVlist.CurrentCell = searchGridViewRow.Cells(firstVisibleColumn.Index)
+                                searchGridViewRow.Selected = True
                                 If Not searchGridViewRow.Displayed Then
                                     ' The grid scrolls only when the row is off screen, so a row
                                     ' already in view does not make the view jump.
