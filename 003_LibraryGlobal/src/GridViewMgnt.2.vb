@@ -409,7 +409,7 @@ Partial Public Module GridViewMgnt
                                         If Not mItemCols.Visible Then
                                             mArrayLine(u) = ""
                                         Else
-                                            mArrayLine(u) = mFileLine(v)
+                                            mArrayLine(u) = If(v < mFileLine.Length, mFileLine(v), "")
                                             v += 1
                                         End If
                                         u += 1
@@ -427,8 +427,9 @@ Partial Public Module GridViewMgnt
                                     End While
                                 End If
                             End If
-                            ' After the truncation above this always holds. A shorter line adds a
-                            ' row whose missing cells stay empty.
+                            ' Fields that a joined record adds beyond the column count are dropped
+                            ' here. A shorter line adds a row whose missing cells stay empty.
+                            If mArrayLine.Length > theDataGridView.ColumnCount Then Array.Resize(mArrayLine, theDataGridView.ColumnCount)
                             If mArrayLine.Length <= theDataGridView.ColumnCount Then theDataGridView.Rows.Add(RemoveQuotes(mArrayLine)) ' Fill grid with data line
                         End If
                     End While
@@ -477,9 +478,9 @@ Partial Public Module GridViewMgnt
                                 ' give the pieces def", x and y. The value becomes abc, CRLF, def,
                                 ' and x and y become two new items.
                                 theLine(theLine.GetUpperBound(0)) += vbCrLf & Microsoft.VisualBasic.Left(mLineRecord, mLineRecord.Length - 1)
-                                ' The array grows by one slot for each piece after the first. The
-                                ' pieces after the closing one are written into the last slots.
-                                Array.Resize(theLine, theLine.Length + (mLineSplit.Length - 1))
+                                ' The array grows by one slot for each piece after the closing one.
+                                ' Those pieces are written into the last slots.
+                                Array.Resize(theLine, theLine.Length + (mLineSplit.Length - 1 - j))
                                 For k As Integer = j + 1 To mLineSplit.Length - 1
                                     theLine(theLine.GetUpperBound(0) - (mLineSplit.Length - 1) + k) = mLineSplit(k)
                                 Next
@@ -510,7 +511,7 @@ Partial Public Module GridViewMgnt
         Try
             ' An empty grid returns False before any save dialog is shown.
             If theGrid.RowCount <= 0 Then Exit Function
-            ExportGridToHTML = DGVExportToHTML(theGrid, DialogMgnt.DialogFileSave(LanguageMgnt.GetMessage(61, Nothing), "html", theFileLabel & ".html", LanguageMgnt.GetMessage(5, Nothing), Nothing, True), theTitle, existHeader, exportUnvisible, Color.LightGray.Name, Color.WhiteSmoke.Name, Color.White.Name, usingColAsId)
+            ExportGridToHTML = DGVExportToHTML(theGrid, DialogMgnt.DialogFileSave(LanguageMgnt.GetMessage(61, Nothing), "html", theFileLabel & ".html", LanguageMgnt.GetMessage(5, Nothing), Nothing, True), theTitle, existHeader, exportUnvisible, If(headerColor, Color.LightGray.Name), If(rowColor1, Color.WhiteSmoke.Name), If(rowColor2, Color.White.Name), usingColAsId)
         Catch ex As Exception
             ErrorListMgnt.AddError("DGViewMgnt- exporting table to HTML file operation failed." & "|" & ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
         End Try
