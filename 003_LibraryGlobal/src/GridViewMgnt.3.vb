@@ -171,11 +171,12 @@ Partial Public Module GridViewMgnt
                 theLine = String.Empty
                 ' The grid's placeholder row for new input holds no data and is never exported.
                 If theDataGridView.Rows(row).IsNewRow Then Continue For
+                If Not (theDataGridView.Rows(row).Visible Or exportUnvisible) Then Continue For
                 For col = 0 To theDataGridView.Rows(row).Cells.Count - 1
                     If theDataGridView.Rows(row).Cells(col).Visible Or exportUnvisible Then
                         ' A Nothing value still adds the separator so later values keep their
                         ' column position. Example: "1", Nothing, "x" gives "1;;x".
-                        If theDataGridView.Rows(row).Cells(col).Value IsNot Nothing Then theLine &= theDataGridView.Rows(row).Cells(col).Value.ToString & theSeparator Else theLine &= theSeparator
+                        If theDataGridView.Rows(row).Cells(col).Value IsNot Nothing Then theLine &= CsvField(theDataGridView.Rows(row).Cells(col).Value.ToString, theSeparator) & theSeparator Else theLine &= theSeparator
                     End If
                 Next
                 ' Removes the separator added after the last exported cell, the same as for the
@@ -193,6 +194,10 @@ Partial Public Module GridViewMgnt
         Finally
             theContents = Nothing
         End Try
+    End Function
+    Private Function CsvField(ByVal theValue As String, ByVal theSeparator As String) As String
+        If theValue.Contains(theSeparator) OrElse theValue.Contains(vbCr) OrElse theValue.Contains(vbLf) Then Return """" & theValue.Replace("""", """""") & """"
+        Return theValue
     End Function
     ''' <summary>
     ''' Export DataGridView to DaTaTable
@@ -328,7 +333,7 @@ Partial Public Module GridViewMgnt
                     If usingColAsId = -1 OrElse row.Cells(usingColAsId).Value Is Nothing Then
                         theLine &= vbTab & "<tr" & If(usingColAsId <> -1, " name=""""", "") & ">" & vbNewLine
                     Else
-                        theLine &= vbTab & "<tr" & If(usingColAsId <> -1, " name=""" & row.Cells(usingColAsId).Value.ToString & """", "") & ">" & vbNewLine
+                        theLine &= vbTab & "<tr" & If(usingColAsId <> -1, " name=""" & HtmlEncode(row.Cells(usingColAsId).Value.ToString) & """", "") & ">" & vbNewLine
                     End If
                     'update color each row
                     currentRowColor = If(currentRowColor = rowColor2, rowColor1, rowColor2)
@@ -396,7 +401,7 @@ Partial Public Module GridViewMgnt
             Dim pageHead As String = "<?xml version=""1.0"" encoding=""UTF-8""?>" & vbNewLine _
             & "<xsl:stylesheet version=""1.0"" xmlns:xsl=""http://www.w3.org/1999/XSL/Transform"">" & vbNewLine _
             & vbTab & "<xsl:output method=""html"" indent=""yes""/>" & vbNewLine
-            ' The header declares UTF-8, but the file is written with Encoding.Default.
+            ' The header declares UTF-8, and the file is written with Encoding.UTF8.
             theContents.AppendLine(pageHead)
 
 
@@ -411,7 +416,7 @@ Partial Public Module GridViewMgnt
                     If row.Cells(usingColAsId).Value Is Nothing Then
                         theLine = vbTab & "<xsl:variable>"
                     Else
-                        theLine = vbTab & "<xsl:variable" & If(usingColAsId >= 0, " name=""" & row.Cells(usingColAsId).Value.ToString & """", "") & ">"
+                        theLine = vbTab & "<xsl:variable" & If(usingColAsId >= 0, " name=""" & HtmlEncode(row.Cells(usingColAsId).Value.ToString) & """", "") & ">"
                     End If
                     If row.Cells(usingColAsValue).Value Is Nothing Then
                         theLine &= "</xsl:variable>"
@@ -428,7 +433,7 @@ Partial Public Module GridViewMgnt
             theContents.AppendLine(pageFoot)
 
             'write to file
-            File.WriteAllText(theFile, theContents.ToString, Encoding.Default)
+            File.WriteAllText(theFile, theContents.ToString, Encoding.UTF8)
             'cleanup
             theContents = Nothing
             DGVExportToXSLT = True
@@ -586,12 +591,12 @@ Partial Public Module GridViewMgnt
             If theContents Is Nothing Then Exit Function
             'build file
             theContents.AppendLine("{" & vbNewLine & vbTab _
-                                    & ReplaceExtraChar(mainSection.ToUpper, "_") & " :" & vbNewLine _
+                                    & """" & JavaScriptStringEncode(ReplaceExtraChar(mainSection.ToUpper, "_")) & """ :" & vbNewLine _
                                     & vbTab & "{" & vbNewLine _
-                                    & vbTab & vbTab & "$attribute : null," & vbNewLine _
-                                    & vbTab & vbTab & "$value     : """ & mainTitle & """," & vbNewLine _
-                                    & vbTab & vbTab & "$count     : " & theDataGridView.RowCount & "," & vbNewLine _
-                                    & vbTab & vbTab & "ROW        : " & vbNewLine _
+                                    & vbTab & vbTab & """$attribute"" : null," & vbNewLine _
+                                    & vbTab & vbTab & """$value""     : """ & JavaScriptStringEncode(mainTitle) & """," & vbNewLine _
+                                    & vbTab & vbTab & """$count""     : " & (theDataGridView.RowCount - If(theDataGridView.NewRowIndex >= 0, 1, 0)) & "," & vbNewLine _
+                                    & vbTab & vbTab & """ROW""        : " & vbNewLine _
                                     & vbTab & vbTab & "[")
 
             Dim lastRow As Integer = theDataGridView.RowCount - 1
@@ -608,9 +613,9 @@ Partial Public Module GridViewMgnt
                 Dim theRow As DataGridViewRow = theDataGridView.Rows(i)
                 If theRow.IsNewRow Then Continue For
                 theContents.AppendLine(vbTab & vbTab & vbTab & "{" & vbNewLine _
-                                       & vbTab & vbTab & vbTab & vbTab & "$attribute : null," & vbNewLine _
-                                       & vbTab & vbTab & vbTab & vbTab & "$value     : """"," & vbNewLine _
-                                       & vbTab & vbTab & vbTab & vbTab & "$count     : " & theRow.Cells.Count & ",")
+                                       & vbTab & vbTab & vbTab & vbTab & """$attribute"" : null," & vbNewLine _
+                                       & vbTab & vbTab & vbTab & vbTab & """$value""     : """"," & vbNewLine _
+                                       & vbTab & vbTab & vbTab & vbTab & """$count""     : " & theRow.Cells.Count & ",")
                 ' To be sure export the header
                 For j = 0 To theRow.Cells.Count - 1
                     'here elaborate column: export colmnX
@@ -623,11 +628,11 @@ Partial Public Module GridViewMgnt
                     ' the HeaderText length, not the key: a four-character header such as "Name"
                     ' gives 11 - 4 = 7.
                     theContents.AppendLine(vbTab & vbTab & vbTab & vbTab &
-                               ReplaceExtraChar(theKey.ToUpper, "_") & StringChar(" ", 11 - Len(theCell.OwningColumn.HeaderText)) & ":" & vbNewLine _
+                               """" & JavaScriptStringEncode(ReplaceExtraChar(theKey.ToUpper, "_")) & """" & StringChar(" ", 11 - Len(theCell.OwningColumn.HeaderText)) & ":" & vbNewLine _
                                & vbTab & vbTab & vbTab & vbTab & "{" & vbNewLine _
-                               & vbTab & vbTab & vbTab & vbTab & vbTab & "$attribute : { HEADER : """ & theCell.OwningColumn.HeaderText & """ }," & vbNewLine _
-                               & vbTab & vbTab & vbTab & vbTab & vbTab & "$value     : """ & theValue & """," & vbNewLine _
-                               & vbTab & vbTab & vbTab & vbTab & vbTab & "$count     : 0" & vbNewLine _
+                               & vbTab & vbTab & vbTab & vbTab & vbTab & """$attribute"" : { ""HEADER"" : """ & JavaScriptStringEncode(theCell.OwningColumn.HeaderText) & """ }," & vbNewLine _
+                               & vbTab & vbTab & vbTab & vbTab & vbTab & """$value""     : """ & JavaScriptStringEncode(theValue) & """," & vbNewLine _
+                               & vbTab & vbTab & vbTab & vbTab & vbTab & """$count""     : 0" & vbNewLine _
                                & vbTab & vbTab & vbTab & vbTab & "}" & If(j <> theRow.Cells.Count - 1, ",", ""))
                     'here ended elaborate column: export colmnX
                 Next
