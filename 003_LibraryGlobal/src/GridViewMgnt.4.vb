@@ -26,7 +26,7 @@ Partial Public Module GridViewMgnt
             If Not Len(theFile) > 0 Then Exit Function
             '
             '
-            Dim writetof As IO.StreamWriter = New IO.StreamWriter(theFile, False)
+            Using writetof As IO.StreamWriter = New IO.StreamWriter(theFile, False)
             '
             writetof.WriteLine("<?xml version=""1.0""?>")
             ' This processing instruction lets Windows open the file with Excel instead of
@@ -71,7 +71,8 @@ Partial Public Module GridViewMgnt
             '
             ' 2023.08.23- write Rows
             '
-            For j = 0 To theGrid.RowCount - 2
+            For j = 0 To theGrid.RowCount - 1
+                If theGrid.Rows(j).IsNewRow Then Continue For
                 writetof.WriteLine(String.Format("            <ss:Row ss:Height =""{0}"">", theGrid.Rows.Item(j).Height))
                 For i = 0 To theGrid.Columns.Count - 1
                     ' This tests the cell's Visible rather than the column's. A cell is visible
@@ -98,7 +99,7 @@ Partial Public Module GridViewMgnt
             writetof.WriteLine("</ss:Workbook>")
             '
             writetof.Close()
-            writetof = Nothing
+            End Using
             '
             DGVexportToExcel = True
             '
@@ -335,9 +336,9 @@ Partial Public Module GridViewMgnt
                         If theNodeGrid.SelectSingleNode(XmlGridCol) IsNot Nothing Then
                             ' ReDim takes an upper bound, not a length. With 4 child nodes the
                             ' array has 5 slots, and the last one stays Nothing.
-                            ReDim theRows(theNode.SelectSingleNode(XmlGridCol).ChildNodes.Count)
+                            ReDim theRows(theNodeGrid.SelectSingleNode(XmlGridCol).ChildNodes.Count)
                             Dim k As Integer = 0
-                            For Each theCol As XmlNode In theNode.SelectSingleNode(XmlGridCol).ChildNodes
+                            For Each theCol As XmlNode In theNodeGrid.SelectSingleNode(XmlGridCol).ChildNodes
                                 theRows(k) = theCol.InnerText
                                 k = k + 1
                             Next
