@@ -92,7 +92,7 @@ Partial Public Module GridViewMgnt
             If theGrid Is Nothing Or Len(theHeader) <= 0 Then Exit Function
             ' An existing column with that name is left alone and the call returns False;
             ' AddColumns ignores that result and still returns True.
-            If theGrid.Columns.Contains(If(Len(theName) > 0, theName, theHeader)) Then Exit Function
+            If theGrid.Columns.Contains(StringMgnt.ReplaceExtraChar(If(Len(theName) > 0, theName, theHeader), "_")) Then Exit Function
 
             Dim xCellType As DataGridViewCell = Nothing
             If (checkBoxType) Then
@@ -274,7 +274,7 @@ Partial Public Module GridViewMgnt
                                         ' catch ends the whole load with False, and rows added so
                                         ' far stay in the grid.
                                         Dim xTagInt As Integer = CInt(xPropNode.Tag.ToString)
-                                        If xTagInt <= xRowNode.Cells.Count Then
+                                        If xTagInt < xRowNode.Cells.Count Then
                                             xItemSuccess += 1
                                             ' Combo cells are recognised by the name of their
                                             ' editing control type and go through
@@ -292,7 +292,7 @@ Partial Public Module GridViewMgnt
                                         End If
                                     Case icoTag 'add TAG text to prior node entry
                                         Dim xTagInt As Integer = CInt(xPropNode.Tag.ToString)
-                                        If xTagInt <= xRowNode.Cells.Count Then
+                                        If xTagInt < xRowNode.Cells.Count Then
                                             xRowNode.Cells(xTagInt).Tag = xPropNode.Text
                                         End If
                                 End Select
@@ -502,8 +502,8 @@ Partial Public Module GridViewMgnt
         SetTableFromGridView = False
         Try
             If theGrid Is Nothing Then Exit Function
+            If theTable Is Nothing Then theTable = BuildColumnsToTable(theGrid, useNameHeader)
             If theTable Is Nothing Then theTable = New DataTable
-            If theTable Is Nothing Then Exit Function
             ' Clear drops the rows but keeps the columns, so a table reused from an earlier call
             ' must still have one column per grid cell.
             theTable.Clear()
@@ -511,6 +511,7 @@ Partial Public Module GridViewMgnt
             ' Rows that fail to copy are only logged; the function still returns True even when
             ' none were added.
             For Each xRow As DataGridViewRow In theGrid.Rows
+                If xRow.IsNewRow Then Continue For
                 If AddRow(theTable, xRow, useNameHeader) Is Nothing Then
                     LogEventManagement.WriteTheLog(
                         "DGViewMgnt- Unable to add DGV row to Table: " & theTable.TableName,
