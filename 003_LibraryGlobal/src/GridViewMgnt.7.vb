@@ -116,7 +116,7 @@ Partial Public Module GridViewMgnt
             Dim offsetPart% = 0%
             For Each aList As List(Of String) In theList
                 If Not aList Is Nothing Then
-                    If theGrid.ColumnCount < offsetNb% Then theGrid.Columns.Add(New DataGridViewColumn)
+                    If theGrid.ColumnCount <= offsetNb% Then theGrid.Columns.Add(New DataGridViewColumn(New DataGridViewTextBoxCell))
 
                     offsetPart = 0%
                     For Each part As String In aList
@@ -352,7 +352,7 @@ Partial Public Module GridViewMgnt
 
             If CopyColumnHeaders(gridSrc, gridDst) Then
                 For Each row As DataGridViewRow In gridSrc.Rows
-                    gridDst.Rows.Add(CloneRow(row))
+                    If Not row.IsNewRow Then gridDst.Rows.Add(CloneRow(row))
                 Next
             End If
             DGVcopy = True
