@@ -558,7 +558,9 @@ Partial Public Module GridViewMgnt
                     Busy(Nothing, False, False)
 
                     ' write id index column and the content of selected row
-                    SaveSortConfDGV(theDialog.DataGVlist, theDialog.DataGVlist.SortedColumn.Index, tagPreferences)
+                    If theDialog.DataGVlist.SortedColumn IsNot Nothing Then
+                        SaveSortConfDGV(theDialog.DataGVlist, theDialog.DataGVlist.SortedColumn.Index, tagPreferences)
+                    End If
 
                     ' Only the first entry of SelectedRows is returned.
                     For Each theRow As DataGridViewRow In theDialog.DataGVlist.SelectedRows
