@@ -300,9 +300,9 @@ Public Module HistoryView
                     For Each key As Long In HistoryList.Keys
                         Row(0) = HistoryList.Item(key).Id.ToString
 
-                        ' The stored date is converted to local time before it is formatted for
-                        ' display.
-                        Row(1) = Format(LanguageMgnt.currentLanguage.GetMessage(28, Nothing, False), HistoryList.Item(key).aDate.ToLocalTime.ToShortDateString)
+                        ' The stored date is formatted for display as it is, without any time zone
+                        ' conversion.
+                        Row(1) = Format(LanguageMgnt.currentLanguage.GetMessage(28, Nothing, False), HistoryList.Item(key).aDate.ToShortDateString)
                         aStatus = HistoryList.Item(key).Status.ToString
                         ' A list that already contains the enum name, such as "Completed", shows
                         ' that name unchanged and skips the position lookup.
@@ -638,7 +638,7 @@ Public Module HistoryView
                             Me.aDate = aForm.DateInfo.Value
                             ' Only Status is updated from the list; StatusLabel keeps its previous
                             ' text.
-                            Me.Status = GetHistoryStatus(aForm.ListType.Text, aTypeList)
+                            Me.Status = GetHistoryStatus(aForm.ListType.Text, If(aTypeList, HistoryView.GetDefaultHistoryStatus()))
                             Me.Information = Trim(aForm.TextInfo.Text)
 
                             Display = True
