@@ -76,7 +76,7 @@ Public Module HtmlDataMgnt
                 For Each tabRow As DataRow In _tablesList(idTable - 1).Rows
                     ' Keys already in theList are skipped, so the caller's existing entries win
                     ' over table rows.
-                    If Not theList.ContainsKey(tabRow(0).ToString) Then
+                    If Not theList.ContainsKey(If(decodeValue, HttpUtility.HtmlDecode(tabRow(0).ToString), tabRow(0).ToString)) Then
                         If decodeValue Then
                             theList.Add(HttpUtility.HtmlDecode(tabRow(0).ToString), HttpUtility.HtmlDecode(tabRow(1).ToString))
                         Else
@@ -153,6 +153,7 @@ Public Module HtmlDataMgnt
                 If Exists(theFile) Then
                     ' A new browser on each load, and WithEvents moves the DocumentCompleted
                     ' handler to it.
+                    If _theWebBrowser IsNot Nothing Then _theWebBrowser.Dispose()
                     _theWebBrowser = New WebBrowser
                     If _theWebBrowser IsNot Nothing Then
                         _processingType = dataProcess
@@ -176,6 +177,7 @@ Public Module HtmlDataMgnt
                 _isLoaded = False
                 _isError = False
                 If Len(theUrl) > 0 Then
+                    If _theWebBrowser IsNot Nothing Then _theWebBrowser.Dispose()
                     _theWebBrowser = New WebBrowser
                     If _theWebBrowser IsNot Nothing Then
                         _processingType = dataProcess
@@ -253,7 +255,7 @@ Public Module HtmlDataMgnt
                                             Dim tabRow As New Collection
                                             ' When the row has a name, it becomes the first value
                                             ' and the TD cells shift one column right.
-                                            If rows.Name IsNot Nothing Then
+                                            If Not String.IsNullOrEmpty(rows.Name) Then
                                                 '//Cells name as replace of indice.
                                                 tabRow.Add(rows.Name.ToString)
                                             End If
