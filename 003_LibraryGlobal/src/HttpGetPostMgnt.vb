@@ -114,7 +114,7 @@ Public Module HttpGetPostMgnt
 
                     If Not checkWWW = True Then Exit Try
 
-                    If _lowUrl.Contains("www.") Then
+                    If _lowUrl.StartsWith("http://www.") Then
                         result = "https://www." & theUrl.Substring(11, theUrl.Length - 11)
                     Else
                         result = "https://www." & theUrl.Substring(7, theUrl.Length - 7)
@@ -128,7 +128,7 @@ Public Module HttpGetPostMgnt
 
                     If Not checkWWW = True Then Exit Try
 
-                    If _lowUrl.Contains("www.") Then
+                    If _lowUrl.StartsWith("https://www.") Then
                         result = "https://" & theUrl.Substring(12, theUrl.Length - 12)
                     Else
                         result = "https://www." & theUrl.Substring(8, theUrl.Length - 8)
@@ -160,7 +160,7 @@ Public Module HttpGetPostMgnt
         Dim result As Boolean = False
 
         Try
-            Dim client As WebClient = New WebClient()
+            Using client As WebClient = New WebClient()
 
             ' Add a user agent header in case the 
             ' requested URI contains a query.
@@ -179,13 +179,16 @@ Public Module HttpGetPostMgnt
 
             ' After the upload, the same URL is read once and the body is discarded. True is
             ' returned only if both steps succeed.
-            Dim data As Stream = client.OpenRead(_sendedTo)
-            Dim reader As StreamReader = New StreamReader(data)
+            Using data As Stream = client.OpenRead(_sendedTo)
+            Using reader As StreamReader = New StreamReader(data)
             reader.ReadToEnd()
             data.Close()
             reader.Close()
+            End Using
+            End Using
 
             result = True
+            End Using
 
         Catch ex As Exception
             AddError(InfoLabel & "- posting file through operation failed: " & ex.Message & "|" & theFile)
@@ -205,9 +208,8 @@ Public Module HttpGetPostMgnt
 
             Dim request As HttpWebRequest = WebRequest.Create(url)
             request.Timeout = timeout
-            ' This replaces the process-wide default proxy, which stays in effect for later
-            ' requests.
-            If Not proxy = "" Then WebRequest.DefaultWebProxy = New WebProxy(proxy, proxyport)
+            ' A given proxy applies to this request only.
+            If Not proxy = "" Then request.Proxy = New WebProxy(proxy, proxyport)
             Dim response As HttpWebResponse
 
             If login <> "" Then
@@ -216,15 +218,19 @@ Public Module HttpGetPostMgnt
             End If
             If Not cookies = "" Then
                 request.CookieContainer = New CookieContainer
-                request.CookieContainer.SetCookies(New Uri(url.Substring(0, url.IndexOf("/", 8))), cookies)
+                request.CookieContainer.SetCookies(New Uri(New Uri(url).GetLeftPart(UriPartial.Authority)), cookies)
             End If
             response = request.GetResponse
 
-            Dim reader2 As New StreamReader(response.GetResponseStream)
-            Dim page As String = reader2.ReadToEnd
-            reader2.Close() : response.Close()
+            Try
+                Dim reader2 As New StreamReader(response.GetResponseStream)
+                Dim page As String = reader2.ReadToEnd
+                reader2.Close() : response.Close()
 
-            result = page
+                result = page
+            Finally
+                response.Close()
+            End Try
         Catch ex As Exception
         AddError(InfoLabel & "- getting http request operation failed." & "|" & ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
         End Try
@@ -243,7 +249,7 @@ Public Module HttpGetPostMgnt
         Try
 
             Dim request As HttpWebRequest = HttpWebRequest.Create(url)
-            If Not proxy = "" Then WebRequest.DefaultWebProxy = New WebProxy(proxy, proxyport)
+            If Not proxy = "" Then request.Proxy = New WebProxy(proxy, proxyport)
             Dim response As HttpWebResponse
 
             If login <> "" Then
@@ -252,7 +258,7 @@ Public Module HttpGetPostMgnt
             End If
             If Not cookies = "" Then
                 request.CookieContainer = New CookieContainer
-                request.CookieContainer.SetCookies(New Uri(url.Substring(0, url.IndexOf("/", 8))), cookies)
+                request.CookieContainer.SetCookies(New Uri(New Uri(url).GetLeftPart(UriPartial.Authority)), cookies)
             End If
 
             request.Method = "POST"
@@ -266,11 +272,15 @@ Public Module HttpGetPostMgnt
 
             response = request.GetResponse
 
-            Dim reader2 As New StreamReader(response.GetResponseStream)
-            html = reader2.ReadToEnd
-            reader2.Close()
+            Try
+                Dim reader2 As New StreamReader(response.GetResponseStream)
+                html = reader2.ReadToEnd
+                reader2.Close()
 
-            result = html
+                result = html
+            Finally
+                response.Close()
+            End Try
         Catch ex As Exception
         AddError(InfoLabel & "- posting http request operation failed." & "|" & ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
         End Try
