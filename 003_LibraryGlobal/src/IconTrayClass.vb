@@ -40,6 +40,9 @@ Public Class IconTrayClass
             'Bind the form's SizeChanged event to the minimize procedure.
             AddHandler mainForm.SizeChanged, AddressOf execute
 
+            'Bind the form's FormClosed event to the icon release procedure.
+            AddHandler mainForm.FormClosed, AddressOf releaseIcon
+
             'Bind the icon's DoubleClick event to the Restore procedure.
             AddHandler trayIcon.DoubleClick, AddressOf restore
 
@@ -52,10 +55,10 @@ Public Class IconTrayClass
                 trayIcon.Icon = icon
             End If
 
-            ' In .NET Framework, text longer than 63 characters throws. The catch then leaves
-            ' the context menu unassigned.
-            trayIcon.Text = iconText
+            ' In .NET Framework, text longer than 63 characters throws. The context menu is
+            ' assigned first so it stays reachable in that case.
             trayIcon.ContextMenu = trayMenu
+            trayIcon.Text = iconText
 
         Catch ex As Exception
             ErrorListMgnt.AddError(InfoLabel + "- newing Tray object operation failed.|" + ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
@@ -93,6 +96,19 @@ Public Class IconTrayClass
 
         Catch ex As Exception
             ErrorListMgnt.AddError(InfoLabel + "- closing Form Tray operation failed.|" + ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
+        End Try
+
+    End Sub
+
+    Private Sub releaseIcon(ByVal sender As Object, ByVal e As FormClosedEventArgs)
+
+        Try
+
+            trayIcon.Visible = False
+            trayIcon.Dispose()
+
+        Catch ex As Exception
+            ErrorListMgnt.AddError(InfoLabel + "- releasing Tray icon operation failed.|" + ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
         End Try
 
     End Sub
