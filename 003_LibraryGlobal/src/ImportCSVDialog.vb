@@ -154,31 +154,29 @@ Public Class ImportCSVDialog
                         valueField = theDataCell.Value.ToString
 
                         ' Several source columns can feed one destination. The current cell's
-                        ' value is placed before the text already collected, with a space between,
+                        ' value is placed after the text already collected, with a space between,
                         ' and the result is trimmed. For example, A="John" then B="Smith" into the
-                        ' same destination gives "Smith John".
+                        ' same destination gives "John Smith".
                         If arrayOfValue(destinationIndex) IsNot Nothing Then
-                            valueField = valueField & " " & arrayOfValue(destinationIndex).ToString
+                            valueField = arrayOfValue(destinationIndex).ToString & " " & valueField
                             arrayOfValue.SetValue(Trim(valueField), destinationIndex)
                         Else
                             arrayOfValue.SetValue(valueField, destinationIndex)
                         End If
                     End If
-                    'contrôle de la présence des données obligatoires
-                    If mandatoryFields IsNot Nothing Then
-                        ' Collection.Contains tests keys, so mandatoryFields must be keyed by
-                        ' field name. Here the key is compared with the source column header, not
-                        ' the destination name. A row is flagged when any such cell is Nothing or
-                        ' empty, even if the column is mapped nowhere.
-                        If mandatoryFields.Contains(theDataCell.OwningColumn.HeaderText) Then
-                            If theDataCell.Value Is Nothing Then
-                                unAutorizedImport = True
-                            Else
-                                If Len(theDataCell.Value.ToString) <= 0 Then unAutorizedImport = True
-                            End If
-                        End If
-                    End If
                 Next
+                'contrôle de la présence des données obligatoires
+                If mandatoryFields IsNot Nothing Then
+                    ' Collection.Contains tests keys, so mandatoryFields must be keyed by
+                    ' field name. Here the key is compared with the destination column header. A
+                    ' row is flagged when any such destination value is Nothing or empty,
+                    ' including a destination mapped to no source.
+                    For columnIndex As Integer = 0 To DataGridResult.ColumnCount - 1
+                        If mandatoryFields.Contains(DataGridResult.Columns(columnIndex).HeaderText) Then
+                            If Len(arrayOfValue(columnIndex)) <= 0 Then unAutorizedImport = True
+                        End If
+                    Next
+                End If
                 'Insertion de la valeur dans le grid de résultat
                 Dim newRow As Integer = GridViewMgnt.AddRow(DataGridResult, arrayOfValue, False)
                 ' A failed AddRow only logs. The row is dropped from the result and the loop
@@ -424,14 +422,17 @@ Public Class ImportCSVDialog
         Try
             'multiline actif, la ligne d'entête est forcé à vrai puisqu'un champ ne peut pas être un multiline en: titre.
             CheckBoxHeader.Enabled = Not (CheckBoxMultiLine.Checked)
+            Dim headerChanged As Boolean = (CheckBoxHeader.Checked <> CheckBoxMultiLine.Checked)
             ' When this changes the value, CheckBoxHeader_CheckedChanged runs as well. That
             ' handler has its own reload prompt when a file and rows are present.
             CheckBoxHeader.Checked = CheckBoxMultiLine.Checked
             Dim selectedFile As String = TextSourceFile.Text.ToString
 
-            If DialogMgnt.DialogTrueFalse("Souhaitez-vous relancer la lecture des données ?", "Import") = True Then
-                If GridViewMgnt.ImportCSVorTSV(DataGridImport, selectedFile, selectedFile, RadioButtonCSV.Checked, "Import", CheckBoxHeader.Checked, TextCSVvalue.Text, CheckBoxMultiLine.Checked, False) Then
-                    UpdateWindowImport(selectedFile)
+            If Not headerChanged AndAlso TextSourceFile.TextLength > 0 AndAlso DataGridImport.RowCount > 0 Then
+                If DialogMgnt.DialogTrueFalse("Souhaitez-vous relancer la lecture des données ?", "Import") = True Then
+                    If GridViewMgnt.ImportCSVorTSV(DataGridImport, selectedFile, selectedFile, RadioButtonCSV.Checked, "Import", CheckBoxHeader.Checked, TextCSVvalue.Text, CheckBoxMultiLine.Checked, False) Then
+                        UpdateWindowImport(selectedFile)
+                    End If
                 End If
             End If
 
@@ -551,10 +552,14 @@ Public Class ImportCSVDialog
                 destinationItem = Nothing
                 For Each sourceItem As ListViewItem In ListHeaderSource.Items
 
-                    ' Only sources not yet associated are counted. They go to the destinations by
-                    ' position from the first, overwriting existing entries. For example, sources
-                    ' A (associated), B and C with destinations X, Y and Z give B to X and C to Y.
+                    ' Only sources not yet associated are counted. They go in order to the
+                    ' destinations still empty, existing entries being kept. For example, sources
+                    ' A (associated to X), B and C with destinations X, Y and Z give B to Y and C to Z.
                     If sourceItem.ForeColor = Color.DarkBlue Then Continue For
+                    Do While indexItemSource < ListFieldDestination.Items.Count AndAlso ListFieldDestination.Items(indexItemSource).SubItems.Count > 1 AndAlso Len(ListFieldDestination.Items(indexItemSource).SubItems(1).Text) > 0
+                        indexItemSource += 1
+                    Loop
+                    If indexItemSource >= ListFieldDestination.Items.Count Then Exit For
                     destinationItem = ListFieldDestination.Items(indexItemSource)
                     If destinationItem.SubItems.Count <= 1 Then
                         destinationItem.SubItems.Add("")
@@ -927,13 +932,15 @@ Public Class ImportCSVDialog
 
             cellFault = False
             'si le champ fait partie des champs obligatoires, teste sa validité
-            If mandatoryFields.Contains(DataGridResult.Rows(e.RowIndex).Cells(e.ColumnIndex).OwningColumn.HeaderText) Then
-                If DataGridResult.Rows(e.RowIndex).Cells(e.ColumnIndex).Value Is Nothing Then
-                    cellFault = True
-                Else
-                    If Len(DataGridResult.Rows(e.RowIndex).Cells(e.ColumnIndex).Value.ToString) <= 0 Then cellFault = True
+            For Each rowCell As DataGridViewCell In DataGridResult.Rows(e.RowIndex).Cells
+                If mandatoryFields.Contains(rowCell.OwningColumn.HeaderText) Then
+                    If rowCell.Value Is Nothing Then
+                        cellFault = True
+                    Else
+                        If Len(rowCell.Value.ToString) <= 0 Then cellFault = True
+                    End If
                 End If
-            End If
+            Next
             'condition de mise en couleur de la ligne
             If cellFault = True Then
                 'la ligne complète est colorée non validée par rapport à l'absence de champ obligatoire renseignée
