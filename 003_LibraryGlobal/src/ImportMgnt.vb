@@ -146,7 +146,7 @@ Public Module ImportMgnt
                     If .ShowDialog() = DialogResult.OK Then
                         ' The typed value is used whole as the delimiter, so a multi-character
                         ' value such as "; " splits only on that exact string.
-                        Dim sep As String = .TextCSVvalue.Text
+                        Dim sep As String = If(.RadioButtonCSV.Checked, .TextCSVvalue.Text, Microsoft.VisualBasic.vbTab)
 
                         If Not IO.File.Exists(.TextSourceFile.Text) Then
                             logIt("Unable to import data, file does not exist: " & .TextSourceFile.Text, False, False, EventLogEntryType.Information)
@@ -196,7 +196,7 @@ Public Module ImportMgnt
                         ' line sets the initial column count.
                         line = theReader.ReadLine
                         theValues = RemoveQuotes(Split(line, sep))
-                        If theValues.Length <= 0 Then
+                        If line Is Nothing OrElse theValues.Length <= 0 Then
                             logIt("Unable to continue import process, file is empty: " & theFile, False, False, EventLogEntryType.Information)
                             Exit Try
                         End If
@@ -217,6 +217,11 @@ Public Module ImportMgnt
                         ''read others
                         While theReader.Peek > -1
                             line = theReader.ReadLine
+                            If .CheckBoxMultiLine.Checked Then
+                                While (line.Length - line.Replace("""", "").Length) Mod 2 = 1 AndAlso theReader.Peek > -1
+                                    line &= Environment.NewLine & theReader.ReadLine
+                                End While
+                            End If
                             ' Lines without the separator are skipped, so blank lines and
                             ' single-field lines never become rows. Peek above guarantees line is
                             ' not Nothing here.
