@@ -50,16 +50,17 @@ Partial Public Module LanguageMgnt
                     theClassWindow.DisableMainButton()
                     Call SetComboFromColl(theClassWindow.CountryList, GetCountries(), theCountry)
                     Call PushLabelsClassToWindow(theClassWindow, theCountry, className, False, True)
+                    theClassWindow.DataGridClass.AllowUserToAddRows = allowAddMsg
 
                     ' Cancel or close leaves both the data and the file untouched.
                     If theClassWindow.ShowDialog = Windows.Forms.DialogResult.OK Then
 
-                        ' A different country picked in the combo is renamed first. The new name
-                        ' is used below even if Rename fails, and the following check decides
-                        ' whether anything is saved.
+                        ' A different country picked in the combo is renamed first. When Rename
+                        ' fails nothing is saved, and the following check decides otherwise.
                         If theClassWindow.CountryList.Text <> theCountry Then
                             If Rename(theCountry, theClassWindow.CountryList.Text) = False Then
                                 logIt("Unable to rename duplicated country: " & theCountry & "=" & theClassWindow.CountryList.Text)
+                                Exit Try
                             End If
                         End If
                         theCountry = theClassWindow.CountryList.Text
@@ -118,8 +119,8 @@ Partial Public Module LanguageMgnt
                 ' null.
                 theLanguageWindow.TabPageClass.ToolTipText = Nothing
                 Dim theClass As LabelClass = _LabelsByCountry(theCountry).classList(className)
-                ' When called from DisplayLabelClass this runs after allowAddMsg was applied, so
-                ' row adding ends up turned off.
+                ' When called from DisplayLabelClass, allowAddMsg is applied again after this
+                ' call.
                 theLanguageWindow.DataGridClass.AllowUserToAddRows = False
 
                 If theClass IsNot Nothing Then
@@ -180,11 +181,18 @@ Partial Public Module LanguageMgnt
                 If theLanguageWindow.dataGridClassChanged Then
                     ' The grid is the whole source. Ids removed from the grid are dropped from the
                     ' class, not only the edited ones.
+                    Dim theIds As New HashSet(Of Integer)
+                    For Each row As DataGridViewRow In theLanguageWindow.DataGridClass.Rows
+                        If CInt(row.Cells(0).Value) > 0 AndAlso theIds.Add(CInt(row.Cells(0).Value)) = False Then
+                            AddError("Duplicate message id in Class: " & theCountry & "\" & className, displayErr)
+                            Exit Try
+                        End If
+                    Next
                     theClass.theMessageList.Clear()
                     For Each row As DataGridViewRow In theLanguageWindow.DataGridClass.Rows
                         ' CInt of an empty cell, such as the new-row placeholder, gives 0, so
-                        ' those rows are skipped. Non-numeric text throws, and since the list was
-                        ' already cleared, the Catch leaves it holding only the rows read so far.
+                        ' those rows are skipped. Non-numeric text throws in the first pass,
+                        ' before the list is cleared.
                         If CInt(row.Cells(0).Value) > 0 Then
                             theClass.theMessageList.Add(row.Cells(0).Value, row.Cells(1).Value)
                         End If
@@ -365,6 +373,7 @@ Partial Public Module LanguageMgnt
 
             Catch ex As Exception
                 AddError(InfoLabel & "- importing INI file data operation failed: " & ex.Message & "|" & theFile)
+                delivery = False
             End Try
 
             Return delivery
@@ -498,6 +507,7 @@ Partial Public Module LanguageMgnt
 
             Catch ex As Exception
                 AddError(InfoLabel & "- importing LNG file data operation failed: " & ex.Message & "|" & theFile)
+                delivery = False
             End Try
 
             Return delivery
