@@ -242,9 +242,10 @@ Partial Public Class LanguageDialog
                 ' Important - must be first column
                 theId = CInt(theLine.Cells(0).Value)
                 infoLine(0) = theId.ToString
-                ' Every row except the new row needs a value in column 1, because calling ToString
-                ' on Nothing raises.
-                infoLine(1) = theLine.Cells(1).Value.ToString
+                ' An empty message cell in column 1 is read as an empty string.
+                infoLine(1) = Convert.ToString(theLine.Cells(1).Value)
+                infoLine(2) = ""
+                theColor = Nothing
 
                 ' Only displaying not existing message and empty row will be displayed
                 If theMessages.ContainsKey(theId) Then
