@@ -451,6 +451,7 @@ Partial Public Class LanguageDialog
                     theColumnHeader.Width = 80
                 End If
                 ' Add other language statistic
+                ListViewStatScreen.SelectedItems.Clear()
                 For Each theItem As ListViewItem In ListViewStatScreen.Items
                     If theItem.SubItems.Count <= 4 Then theItem.SubItems.Add("")
                     ' Subitems 1 to 3 hold the current language's message, label and tip counts.
@@ -522,14 +523,14 @@ Partial Public Class LanguageDialog
                             DisableMainButton(Not theLanguageDB.WriteToFile)
                         End If
                     End If
+                    ' data recorded: not changed
+                    dataGridApplicationChanged = False
+                    returnValue = True
                 End If
                 ' Setting this label fires LabelNbApplication_TextChanged, which refreshes the
                 ' all-languages total next to it.
                 LabelNbApplication.Text = theLanguageDB.CountryMessageCount(CountryList.Text).ToString
                 '
-                ' data recorded: not changed
-                dataGridApplicationChanged = False
-                returnValue = True
             End If
             '
         Catch ex As Exception
