@@ -438,7 +438,7 @@ Handles ButtonBingTranslateAllApplication.Click
                 ListViewStatScreen.Items.Remove(listItem)
             End If
 
-            WindowList.Items.Remove(WindowList.SelectedItem)
+            WindowList.Items.Remove(theWindow)
             LabelNbTotal.Text = theLanguageDB.CountryNbAllLabel(CountryDisplay.Text).ToString
             LabelNbMessage.Text = theLanguageDB.CountryMsgFormCount(CountryList.Text).ToString
             LabelNbControl.Text = theLanguageDB.CountryControlCount(CountryList.Text).ToString
