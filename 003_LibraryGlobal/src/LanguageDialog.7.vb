@@ -42,7 +42,7 @@ Partial Public Class LanguageDialog
 
 
         Catch ex As Exception
-            AddError("LanguageDialog- applying Tip-Label operation failed: " + WindowList.Tag.ToString + "|" + ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
+            AddError("LanguageDialog- applying Tip-Label operation failed: " + Convert.ToString(WindowList.Tag) + "|" + ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
         End Try
 
     End Sub
@@ -85,12 +85,20 @@ Partial Public Class LanguageDialog
                             dataGridWindowChanged = False
 
                         Case 2 ' cancel
-                            ' Setting the text back may raise this event again, so the flag is
-                            ' cleared first. That way the nested call does not ask the question a
-                            ' second time.
+                            ' Setting the text back would raise this event again, so the handler is
+                            ' detached while the previous window is restored. That way the grid is
+                            ' not reloaded and the question is not asked a second time; the buttons disabled above
+                            ' are enabled again for the restored window.
                             If WindowList.Tag IsNot Nothing Then
                                 dataGridWindowChanged = False
+                                RemoveHandler WindowList.SelectedIndexChanged, AddressOf WindowList_SelectedIndexChanged
                                 WindowList.Text = WindowList.Tag.ToString
+                                AddHandler WindowList.SelectedIndexChanged, AddressOf WindowList_SelectedIndexChanged
+                                ButtonDeleteWindow.Enabled = True
+                                ButtonChangeWindow.Enabled = True
+                                ButtonImportControl.Enabled = True
+                                ButtonImportMessage.Enabled = True
+                                DataGridMessage.AllowUserToAddRows = DataGridMessage.AllowUserToDeleteRows
                             End If
 
                             ' Set again after restoring the previous window so the edits the user
