@@ -174,17 +174,16 @@ Partial Public Class LanguageDialog
                     End If
                 Else
                     ErrorListMgnt.AddError("LanguageDialog- storing Label's Class operation failed.|" & ClassList.Tag.ToString, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
+                    Exit Function
                 End If
                 LabelNbClass.Text = theLanguageDB.CountryClassCount(CountryList.Text).ToString
 
-                ' This is reached even when StoreLabelsClass returned False, so a failed store
-                ' also clears the flag. Only an exception skips it, and then the Finally leaves
-                ' Apply enabled for another try.
+                ' This is reached only when StoreLabelsClass returned True. A failed store or an
+                ' exception skips it, and then the Finally leaves Apply enabled for another try.
                 dataGridClassChanged = False
 
-                ' True means a non-empty class was processed without an exception, not that the
-                ' database accepted it. The result is False when there is no class name or an
-                ' exception occurred.
+                ' True means the database accepted the class. The result is False when there is
+                ' no class name, the store failed or an exception occurred.
                 StoreClassLabel = True
             End If
         Catch ex As Exception
@@ -214,7 +213,7 @@ Partial Public Class LanguageDialog
             End If
 
             ' Delete also from the window
-            ClassList.Items.Remove(ClassList.SelectedItem)
+            ClassList.Items.Remove(theClass)
             LabelNbTotal.Text = theLanguageDB.CountryNbAllLabel(CountryDisplay.Text).ToString
             LabelNbClass.Text = theLanguageDB.CountryClassCount(CountryList.Text).ToString
             ClassNameLabelCount.Text = ClassList.Items.Count.ToString
@@ -403,7 +402,7 @@ Partial Public Class LanguageDialog
                     ' off. The Finally then sets Apply from the still-set flag.
                     Select Case DialogMgnt.DialogYesNo(LanguageMgnt.GetFormMessage(Name, 7) & vbCrLf & vbCrLf & vbTab & CountryDisplay.Text & " / " & ClassList.Tag.ToString)
                         Case MsgBoxResult.Yes
-                            StoreClassLabel()
+                            If Not StoreClassLabel() Then Exit Sub
                         Case MsgBoxResult.No
                             dataGridClassChanged = False
                         Case MsgBoxResult.Cancel
