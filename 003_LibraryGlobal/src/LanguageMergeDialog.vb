@@ -198,6 +198,8 @@ Public Class LanguageMergeDialog
         Catch ex As Exception
             ErrorListMgnt.AddError("LanguageMergeDlg- selecting file operation failed." & "|" & ex.Message, True, False, True, True, LogEventManagement.TypeOfLog.LogError)
         Finally
+            ' Clear the busy cursor
+            BusyMgnt.NotBusy(False, False)
             languageToMerge = Nothing  ' Language to merge    
         End Try
     End Sub
