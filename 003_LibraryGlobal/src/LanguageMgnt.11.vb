@@ -411,11 +411,11 @@ Partial Public Module LanguageMgnt
                                 If Len(itms.ToolTipText) > 0 Then
                                     If theLabelControl.theTipList.ContainsKey(itms.Name) = False Then
                                         theLabelControl.theTipList.Add(itms.Name, itms.ToolTipText)
-                                        theLabelControl.theControlListChanged = Now
+                                        theLabelControl.theTipListChanged = Now
                                     Else
                                         If forceLoading = True Then
                                             theLabelControl.theTipList.Item(itms.Name) = itms.ToolTipText
-                                            theLabelControl.theControlListChanged = Now
+                                            theLabelControl.theTipListChanged = Now
                                         End If
                                     End If
                                 End If
