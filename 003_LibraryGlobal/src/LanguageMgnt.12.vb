@@ -26,7 +26,7 @@ Partial Public Module LanguageMgnt
             Try
                 If Not toolStripObject Is Nothing Then
                     If toolStripObject.IsDropDown Then
-                        ReadItemsColl(CTypeDynamic(Of System.Windows.Forms.ToolStripDropDownItem)(toolStripObject).DropDownItems, theLabelControl, dontLoadEmptyLabel)
+                        ReadItemsColl(CTypeDynamic(Of System.Windows.Forms.ToolStripDropDown)(toolStripObject).Items, theLabelControl, dontLoadEmptyLabel)
                     Else
                         ReadItemsColl(toolStripObject.Items, theLabelControl, dontLoadEmptyLabel)
                     End If
