@@ -33,7 +33,7 @@ Partial Public Module LanguageMgnt
                         ' Selects the entry whose text matches the value stored under the list's
                         ' own name. If several match, the last one wins.
                         If theTempItem = theLabelControl.theControlList(theList.Name) Then
-                            theList.SelectedIndex = intCounter
+                            theList.SelectedIndex = theList.Items.IndexOf(theTempItem)
                         End If
                         intCounter += 1
                     End While
