@@ -1,5 +1,6 @@
 Imports System.IO
 Imports System.Windows.Forms
+Imports System.Runtime.Serialization
 Imports System.Runtime.Serialization.Formatters.Binary
 
 Partial Public Module LanguageMgnt
@@ -18,6 +19,8 @@ Partial Public Module LanguageMgnt
             End If
 
             If theEvent.Control And theEvent.Alt And theEvent.KeyCode = Keys.L Then
+
+                CheckLanguageFormKeyPress = True
 
                 ' extract language data for active Form
                 Dim theFileName As String = DialogFileSave(GetMessage(24, Nothing), "xml", GetMessage(4, Nothing) & ".xml", GetMessage(5, Nothing), Nothing, True)
@@ -118,6 +121,7 @@ Partial Public Module LanguageMgnt
             End If
 
             Dim BF As New BinaryFormatter
+            BF.Binder = New MessageStructV1Binder
 
             Dim tabBytes As Byte() = My.Computer.FileSystem.ReadAllBytes(theFile)
             Dim theStruct As MessageStructV1 = BF.Deserialize(New MemoryStream(tabBytes))
@@ -131,6 +135,19 @@ Partial Public Module LanguageMgnt
 
         Exit Sub
     End Sub
+
+    ' limits types read from MGE v1 data
+    Private Class MessageStructV1Binder
+        Inherits SerializationBinder
+
+        Public Overrides Function BindToType(assemblyName As String, typeName As String) As Type
+            Dim theBoundType As Type = Type.GetType(typeName & ", " & assemblyName)
+            If theBoundType Is GetType(MessageStructV1) OrElse theBoundType Is GetType(String()) Then
+                Return theBoundType
+            End If
+            Throw New SerializationException("Type not allowed in MGE v1 data: " & typeName)
+        End Function
+    End Class
 
     Public Function GetOptimizedLabel(ByVal theKey As String, Optional ByVal upperIt As Boolean = True) As String
 
@@ -169,7 +186,7 @@ Partial Public Module LanguageMgnt
                 Exit Function
             End If
 
-            If Len(theKey) <= 0 Or Len(theKey) <= 0 Then
+            If Len(theKey) <= 0 Or Len(theValue) <= 0 Then
                 Exit Function
             End If
 
@@ -438,7 +455,7 @@ Partial Public Module LanguageMgnt
 
                     ' replace all values
                     If keepLastDate Then
-                        copyReplaceIt = replaceIt
+                        copyReplaceIt = False
 
                         If sourceLabels.theControlListChanged.CompareTo(theControlListChanged) > 0 Then
                             copyReplaceIt = True
@@ -470,7 +487,7 @@ Partial Public Module LanguageMgnt
 
                     ' replace all values
                     If keepLastDate Then
-                        copyReplaceIt = replaceIt
+                        copyReplaceIt = False
 
                         If sourceLabels.theTipListChanged.CompareTo(theTipListChanged) > 0 Then
                             copyReplaceIt = True
@@ -502,7 +519,7 @@ Partial Public Module LanguageMgnt
 
                     ' replace all values
                     If keepLastDate Then
-                        copyReplaceIt = replaceIt
+                        copyReplaceIt = False
 
                         If sourceLabels.theMessageListChanged.CompareTo(theMessageListChanged) > 0 Then
                             copyReplaceIt = True
