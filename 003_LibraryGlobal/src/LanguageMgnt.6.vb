@@ -396,9 +396,9 @@ Partial Public Module LanguageMgnt
 
                 '//Execution of storage
                 Dim listLabel As SortedDictionary(Of Integer, String) = _LabelsByCountry(theCountry).labelList
+                Dim gridLabel As New SortedDictionary(Of Integer, String)
                 ' The stored list is rebuilt from the whole grid, so an entry missing from the
                 ' grid is gone after this call.
-                listLabel.Clear()
                 ' The file's data lose them too, so a row deleted from the grid does not come back on the next write.
                 If _XmlData.isPathExist("/Root/" & theCountry & XmlMessage) > 0 Then _XmlData.DeleteElement("/Root/" & theCountry & "/", "Message")
 
@@ -406,11 +406,14 @@ Partial Public Module LanguageMgnt
                 For Each theRow As DataGridViewRow In theLanguageWindow.DataGridApplication.Rows
                     ' CInt of an empty cell gives 0, so the new-row placeholder and blank ids are
                     ' skipped. A non-numeric id such as "abc", or an id added twice, throws. The
-                    ' list was already cleared, so it keeps only the rows read before the error,
-                    ' and the function returns False.
+                    ' stored list is then left as it was, and the function returns False.
                     If CInt(theRow.Cells(0).Value) > 0 Then
-                        listLabel.Add(CInt(theRow.Cells(0).Value), CStr(theRow.Cells(1).Value))
+                        gridLabel.Add(CInt(theRow.Cells(0).Value), CStr(theRow.Cells(1).Value))
                     End If
+                Next
+                listLabel.Clear()
+                For Each pair As KeyValuePair(Of Integer, String) In gridLabel
+                    listLabel.Add(pair.Key, pair.Value)
                 Next
                 ' Stamped only after every row was read without error.
                 LabelsChanged(theCountry) = Now
@@ -813,6 +816,8 @@ Partial Public Module LanguageMgnt
                                 Select Case theCell.ColumnIndex
                                     Case 0 'Control ID
                                         controlKey = currentValue
+                                        ' A row without a control id cannot be filed, so its label and tip are skipped.
+                                        If controlKey Is Nothing Then Exit For
 
                                     Case 1 'Control label
                                         ' theControlList was cleared above, so the key exists here
