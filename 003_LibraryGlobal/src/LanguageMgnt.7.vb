@@ -650,7 +650,7 @@ Partial Public Module LanguageMgnt
             Try
                 Dim worker As BackgroundWorker = CType(sender, BackgroundWorker)
                 ' e.Argument must be a String array with at least one element, or the cast or the
-                ' index throws. The outer Catch then swallows it and leaves e.Result unset.
+                ' index throws. The outer Catch then logs it and sets e.Result to False.
                 ' workOrder is only used in the error text.
                 Dim workOrder As String = CType(e.Argument, String())(0)
 
@@ -700,8 +700,9 @@ Partial Public Module LanguageMgnt
                 End If
 
             Catch ex As Exception
-                ' The exception is swallowed, so RunWorkerCompleted sees no Error and a Nothing
-                ' Result, the same as a successful load.
+                ' The exception is not rethrown, so RunWorkerCompleted sees no Error; the False
+                ' Result marks the load as failed.
+                e.Result = False
                 AddError(InfoLabel & "- starting background language database loading operation failed." & "|" & ex.Message)
             End Try
         End Sub
