@@ -43,6 +43,9 @@ Partial Public Module LanguageMgnt
                 ElseIf e.Cancelled Then
                     logIt("Loading language database operation cancelled.", False, False)
                     If theBusyDialog IsNot Nothing Then theBusyDialog.DialogResult = DialogResult.Cancel
+                ElseIf e.Result IsNot Nothing AndAlso Not CBool(e.Result) Then
+                    logIt("Loading language database operation failed.", False, False)
+                    If theBusyDialog IsNot Nothing Then theBusyDialog.DialogResult = DialogResult.Abort
                 Else
                     logIt("Successful loading language database operation.", False, False)
                     ' Setting DialogResult closes the modal busy dialog. This value is what
@@ -126,6 +129,7 @@ Partial Public Module LanguageMgnt
                                         False, False, True, True, TypeOfLog.LogError)
                 End If
             Catch ex As Exception
+                e.Result = False
                 AddError(InfoLabel _
                                     & "- starting background language database saving operation failed." _
                                     & "|" _
@@ -156,6 +160,9 @@ Partial Public Module LanguageMgnt
                 ElseIf e.Cancelled Then
                     logIt("Saving language database operation cancelled.", False, False)
                     If theBusyDialog IsNot Nothing Then theBusyDialog.DialogResult = DialogResult.Cancel
+                ElseIf e.Result Is Nothing OrElse Not CBool(e.Result) Then
+                    logIt("Saving language database operation failed.", False, False)
+                    If theBusyDialog IsNot Nothing Then theBusyDialog.DialogResult = DialogResult.Abort
                 Else
                     logIt("Successful saving language database operation.", False, False)
                     ' Setting DialogResult closes the modal busy dialog. This value is what
