@@ -657,7 +657,7 @@ Partial Public Module LanguageMgnt
                     theLanguageWindow.LabelNbClass.Visible = displayMsgClass
 
                     theLanguageWindow.DataGridApplication.AllowUserToAddRows = allowAddMsg
-                    theLanguageWindow.DataGridApplication.AllowUserToDeleteRows = allowAddMsg
+                    theLanguageWindow.DataGridApplication.AllowUserToDeleteRows = allowRemoveMsg
                     ' RemoveByKey takes the page out of this window instance for good. A later
                     ' call with the flag True does not bring it back, and a key that is already
                     ' gone is ignored.
@@ -669,7 +669,7 @@ Partial Public Module LanguageMgnt
                             theLanguageWindow.TabPageScreen.TabPages.RemoveByKey("TabPageMessage")
                         Else
                             theLanguageWindow.DataGridMessage.AllowUserToAddRows = allowAddMsg
-                            theLanguageWindow.DataGridMessage.AllowUserToDeleteRows = allowAddMsg
+                            theLanguageWindow.DataGridMessage.AllowUserToDeleteRows = allowRemoveMsg
                         End If
                         If displayMsgFormLabelTip = False Then
                             theLanguageWindow.TabPageScreen.TabPages.RemoveByKey("TabPageControl")
@@ -700,7 +700,7 @@ Partial Public Module LanguageMgnt
                             theLanguageWindow.TabDatabase.TabPages.RemoveByKey("TabPageClass")
                         Else
                             theLanguageWindow.DataGridClass.AllowUserToAddRows = allowAddMsg
-                            theLanguageWindow.DataGridClass.AllowUserToDeleteRows = allowAddMsg
+                            theLanguageWindow.DataGridClass.AllowUserToDeleteRows = allowRemoveMsg
                         End If
                         theLanguageWindow.ClassNameLabelCount.Text = theLanguageWindow.ClassList.Items.Count.ToString
 
