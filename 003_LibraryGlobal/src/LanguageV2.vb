@@ -329,6 +329,9 @@ Partial Public Class Language
     Public Function InitFromXML(Optional setBusyDialog As Boolean = False) As Boolean
         Dim theCountries As Generic.Dictionary(Of String, String)
         Dim theAttribute As String
+        Dim autoLoadingSaved As Boolean
+        Dim autoSavingSaved As Boolean
+        Dim flagsSaved As Boolean = False
 
         InitFromXML = False
         theCountries = Nothing
@@ -347,9 +350,10 @@ Partial Public Class Language
                 Exit Function
             End If
 
-            ' The flags are turned off here and set back only after the country loop finishes.
-            Dim autoLoadingSaved As Boolean = _XmlData.AutoFileLoading
-            Dim autoSavingSaved As Boolean = _XmlData.AutoFileSaving
+            ' The flags are turned off here and set back in the Finally block.
+            autoLoadingSaved = _XmlData.AutoFileLoading
+            autoSavingSaved = _XmlData.AutoFileSaving
+            flagsSaved = True
             _XmlData.AutoFileLoading = False
             _XmlData.AutoFileSaving = False
             theAttribute = _XmlData.GetAttributePath("/Root/", "created")
@@ -373,8 +377,6 @@ Partial Public Class Language
                 Next
             End If
 
-            _XmlData.AutoFileLoading = autoLoadingSaved
-            _XmlData.AutoFileSaving = autoSavingSaved
             ' After a full load the count is reset to 0. Only GetInfoFromXML sets it to the number
             ' of countries.
             _CountryCount = 0
@@ -383,6 +385,10 @@ Partial Public Class Language
             ErrorListMgnt.AddError(InfoLabel & "- reading from Xml file operation failed." & "|" _
                                        & ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
         Finally
+            If flagsSaved Then
+                _XmlData.AutoFileLoading = autoLoadingSaved
+                _XmlData.AutoFileSaving = autoSavingSaved
+            End If
             theCountries = Nothing
         End Try
     End Function
@@ -394,6 +400,9 @@ Partial Public Class Language
     Public Function GetInfoFromXML() As Boolean
         Dim theCountries As Generic.Dictionary(Of String, String)
         Dim theAttribute As String
+        Dim autoLoadingSaved As Boolean
+        Dim autoSavingSaved As Boolean
+        Dim flagsSaved As Boolean = False
 
         GetInfoFromXML = False
         theCountries = Nothing
@@ -412,8 +421,9 @@ Partial Public Class Language
                 Exit Function
             End If
 
-            Dim autoLoadingSaved As Boolean = _XmlData.AutoFileLoading
-            Dim autoSavingSaved As Boolean = _XmlData.AutoFileSaving
+            autoLoadingSaved = _XmlData.AutoFileLoading
+            autoSavingSaved = _XmlData.AutoFileSaving
+            flagsSaved = True
             _XmlData.AutoFileLoading = False
             _XmlData.AutoFileSaving = False
             theAttribute = _XmlData.GetAttributePath("/Root/", "created")
@@ -430,13 +440,15 @@ Partial Public Class Language
             End If
             _CountryCount = theCountries.Count
 
-            _XmlData.AutoFileLoading = autoLoadingSaved
-            _XmlData.AutoFileSaving = autoSavingSaved
             Return True
         Catch ex As Exception
             ErrorListMgnt.AddError(InfoLabel & "- reading from Xml file operation failed." & "|" _
                                        & ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
         Finally
+            If flagsSaved Then
+                _XmlData.AutoFileLoading = autoLoadingSaved
+                _XmlData.AutoFileSaving = autoSavingSaved
+            End If
             theCountries = Nothing
         End Try
     End Function
