@@ -297,7 +297,7 @@ Public Module ListMgnt
                 If Not uniqValue Then
                     theList.Add(Trim(theVal))
                 Else
-                    If Not theList.Contains(theVal) Then theList.Add(Trim(theVal))
+                    If Not theList.Contains(Trim(theVal)) Then theList.Add(Trim(theVal))
                 End If
             Next
 
@@ -381,7 +381,7 @@ Public Module ListMgnt
                     ' value. A repeated key throws, and the function returns False.
                     theCollection.Add(Trim(theVal) + addKeyValue, Trim(theVal))
                 Else
-                    If Not theCollection.Contains(Trim(theVal)) Then theCollection.Add(Trim(theVal) + addKeyValue, Trim(theVal))
+                    If Not theCollection.Contains(Trim(theVal) + addKeyValue) Then theCollection.Add(Trim(theVal) + addKeyValue, Trim(theVal))
                 End If
             Next
 
@@ -686,9 +686,9 @@ Public Module ListMgnt
                             theVal = Split(theLine, theSeparator)
                             minLng = CDate(theVal(thePos))
                         End If
-                        ' A colliding date moves forward one whole day to find a free slot. The
+                        ' A colliding date moves forward one tick to find a free slot. The
                         ' line itself keeps its original date text.
-                        lng = lng.AddDays(1)
+                        lng = lng.AddTicks(1)
                     Loop
                     newList.Add(lng, theLine)
                 End If
@@ -750,7 +750,7 @@ Public Module ListMgnt
                 xmlLst = New Xml.Serialization.XmlSerializer(GetType(DataList))
                 If xmlLst Is Nothing Then Exit Function
 
-                s = New FileStream(theFile, FileMode.Open)
+                s = New FileStream(theFile, FileMode.Open, FileAccess.Read)
                 If s Is Nothing Then Exit Function
 
                 r = New Xml.XmlTextReader(s)
@@ -794,11 +794,16 @@ Public Module ListMgnt
                 w = New Xml.XmlTextWriter(s, System.Text.Encoding.Default)
                 If w Is Nothing Then Exit Function
 
+                Dim allElements As New Generic.List(Of ListElement)
                 For Each theKey As String In theList.Keys
-                    ' Each key is written as its own DataList, and every element in it carries
-                    ' that key.
-                    xmlLst.Serialize(w, New DataList(theKey, theList(theKey)))
+                    ' All keys go into one DataList, and every element in it carries its own
+                    ' key.
+                    Dim keyData As DataList = New DataList(theKey, theList(theKey))
+                    If keyData.Elements IsNot Nothing Then allElements.AddRange(keyData.Elements)
                 Next
+                Dim AllData As DataList = New DataList
+                AllData.Elements = allElements.ToArray()
+                xmlLst.Serialize(w, AllData)
 
                 change = True
             Catch ex As Exception
