@@ -223,7 +223,7 @@ Public Module ListViewMgnt
                     List.Items(actualitem - multiSelected).SubItems(subsq1n).Text = List.Items(actualitem).SubItems(subsq1n).Text
                     ' Shift the subitems in between, 
                     ' then use text stored in temporary string
-                    For q As Integer = actualitem To subSelected Step -1
+                    For q As Integer = actualitem To actualitem - multiSelected + 2 Step -1
                         List.Items(q).SubItems(subsq1n).Text = List.Items(q - 1).SubItems(subsq1n).Text
                     Next
                     List.Items(actualitem - multiSelected + 1).SubItems(subsq1n).Text = tempS
@@ -362,7 +362,7 @@ Public Module ListViewMgnt
                 End If
                 ' The group filter applies to single-value cells only.
                 If Len(groupName) > 0 Then
-                    If theItem.Group.Name <> groupName Then Continue For
+                    If theItem.Group Is Nothing OrElse theItem.Group.Name <> groupName Then Continue For
                 End If
                 If searchStrict Then
                     If currentValue <> theString Then Continue For
@@ -1066,9 +1066,9 @@ Public Module ListViewMgnt
 
             theList.SelectedItems.Clear()
 
-            Dim theValue As String = DialogText(defaultValue, theTitle, Nothing, False, Nothing, True, False, False)
+            Dim theValue As String = DialogText(Nothing, theTitle, defaultValue, False, Nothing, True, False, False)
 
-            If IsExistItemString(theList, theValue) = False Then
+            If Len(Trim(theValue)) > 0 AndAlso IsExistItemString(theList, theValue) = False Then
                 Dim Itm As ListViewItem = theList.Items.Add(Trim(theValue))
                 Itm.Selected = True
                 Itm.EnsureVisible()
@@ -1126,7 +1126,7 @@ Public Module ListViewMgnt
             If theList.SelectedItems.Count > 0 Then
                 Dim theValue As String = DialogText(GetMessage(3, Nothing), theTitle, theList.SelectedItems(0).Text, False, Nothing, True, False, False)
 
-                If IsExistItemString(theList, theValue) = False Then
+                If Len(Trim(theValue)) > 0 AndAlso IsExistItemString(theList, theValue) = False Then
                     theList.SelectedItems(0).Text = Trim(theValue)
                     theResult = True
                 End If
@@ -1407,7 +1407,7 @@ Public Module ListViewMgnt
             line = trlIn.ReadLine
             tabl0 = Split(line, theSeparator)
             ' create columns
-            If theList.Columns Is Nothing And tabl0.Length > 0 Then
+            If theList.Columns.Count = 0 And tabl0.Length > 0 Then
                 For q As Integer = 1 To tabl0.Length
                     theList.Columns.Add("item #" & q)
                 Next
@@ -1430,7 +1430,7 @@ nextRL:
 
                 tabl0 = Split(line, theSeparator)
                 ' create columns
-                If theList.Columns Is Nothing And tabl0.Length > 0 Then
+                If theList.Columns.Count = 0 And tabl0.Length > 0 Then
                     For q As Integer = 1 To tabl0.Length
                         theList.Columns.Add("item #" & q)
                     Next
@@ -1523,7 +1523,7 @@ nextR0:
                     newLineStr &= theDouble & col.Text & theDouble & separatorValue
                 Next
                 ' remove last separatorValue
-                newLineStr = newLineStr.Remove(newLineStr.LastIndexOf(separatorValue), 1)
+                newLineStr = newLineStr.Remove(newLineStr.LastIndexOf(separatorValue), separatorValue.Length)
                 ' write header
                 sb.AppendLine(newLineStr)
             End If
@@ -1554,7 +1554,7 @@ nextR0:
                     newLineStr &= theDouble & Itm.SubItems(q).Text & theDouble & separatorValue
                 Next
                 ' remove last separatorValue
-                newLineStr = newLineStr.Remove(newLineStr.LastIndexOf(separatorValue), 1)
+                newLineStr = newLineStr.Remove(newLineStr.LastIndexOf(separatorValue), separatorValue.Length)
                 ' write line
                 sb.AppendLine(newLineStr)
             Next
@@ -1929,7 +1929,7 @@ nextR0:
                     If theResult.Length <= 0 Then
                         theResult = SubItems(theKey)(0)
                     Else
-                        theResult = SubItems(theKey)(0) & "]|[" & theResult
+                        theResult = SubItems(theKey)(0) & theSeparator & theResult
                     End If
                 Next
 
@@ -2174,6 +2174,7 @@ nextR0:
                 If Items Is Nothing Then
                     Items = New SortedList(Of Integer, ListViewItemStore)
                 End If
+                Items.Clear()
                 If Items Is Nothing = False AndAlso theListV.Items Is Nothing = False AndAlso theListV.Items.Count > 0 Then
                     For q As Integer = 0 To theListV.Items.Count - 1
                         Dim LIst0 As New ListViewItemStore(False)
