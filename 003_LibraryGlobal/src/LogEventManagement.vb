@@ -22,6 +22,7 @@ Public Module LogEventManagement
     Private lastLogFile As String = Nothing
     Public theAppLogs As LogMgnt = Nothing
     Private mMutex As Threading.Mutex = Nothing
+    Private ReadOnly logLock As New Object
 #End Region
 #Region "Log Class"
     ''' <summary>
@@ -195,6 +196,7 @@ Public Module LogEventManagement
         ' The result stays Nothing when there is no log instance or the message is empty. In that
         ' case the callback reports nothing.
         WriteThreadLog = Nothing
+        SyncLock logLock
         Try
             ' The mutex exists only when logging was created with threadedLog. It is a named
             ' system-wide mutex, so it also serializes other processes that use the same name. The
@@ -225,6 +227,7 @@ Public Module LogEventManagement
                 mMutex.ReleaseMutex()
             End If
         End Try
+        End SyncLock
     End Function
 #End Region
 #Region "Log management"
@@ -238,9 +241,11 @@ Public Module LogEventManagement
             If Not theAppLogs Is Nothing Then
                 If Len(theMessage) > 0 Then
                     Dim ColMessage() As String = Split(theMessage, vbNewLine)
-                    For t As Integer = 0 To ColMessage.Length - 1
-                        theAppLogs.WriteLog(ColMessage(t), theCategory, displayIt, addEventSystem, eventType)
-                    Next
+                    SyncLock logLock
+                        For t As Integer = 0 To ColMessage.Length - 1
+                            theAppLogs.WriteLog(ColMessage(t), theCategory, displayIt, addEventSystem, eventType)
+                        Next
+                    End SyncLock
                     ' True means the lines were passed on. Single lines may still have been
                     ' dropped as repeats or with collection off.
                     WriteLog = True
@@ -278,7 +283,7 @@ Public Module LogEventManagement
                     WriteTheLog = If(aSync.BeginInvoke(theMessage, theCategory, displayIt, addEventSystem,
                                                                      eventType, cbk, "log_" & theCategory) Is Nothing, 0, 1)
                 Else
-                    WriteTheLog = WriteLog(theMessage, theCategory, displayIt, addEventSystem)
+                    WriteTheLog = WriteLog(theMessage, theCategory, displayIt, addEventSystem, eventType)
                 End If
             End If
 
@@ -301,9 +306,11 @@ Public Module LogEventManagement
             If Not theAppLogs Is Nothing Then
                 If Len(theMessage) > 0 Then
                     Dim ColMessage() As String = Split(theMessage, vbNewLine)
-                    For t As Integer = 0 To ColMessage.Length - 1
-                        theAppLogs.WriteLog(ColMessage(t), theCategory, displayIt, addEventSystem)
-                    Next
+                    SyncLock logLock
+                        For t As Integer = 0 To ColMessage.Length - 1
+                            theAppLogs.WriteLog(ColMessage(t), theCategory, displayIt, addEventSystem)
+                        Next
+                    End SyncLock
                     WriteClassicLog = True
                 End If
             End If
@@ -336,10 +343,10 @@ Public Module LogEventManagement
         WriteTheLog = Nothing
         Try
             If Not theAppLogs Is Nothing Then
-                ' "\r\n" and "\n" are literal backslash texts here, not control characters,
-                ' because Visual Basic has no escape sequences. These markers become spaces so the
-                ' entry stays on one line, while a real line break is kept as it is.
-                WriteTheLog = theAppLogs.WriteLog(Replace(Replace(Replace(Replace(theMessage, "\r\n", " "), "\n", " "), "[BR]", " "), "[TAB]", " "), theType, displayIt, addEventSystem)
+                ' The [BR] and [TAB] markers become spaces, while a real line break is kept as it is.
+                SyncLock logLock
+                    WriteTheLog = theAppLogs.WriteLog(Replace(Replace(theMessage, "[BR]", " "), "[TAB]", " "), theType, displayIt, addEventSystem)
+                End SyncLock
             End If
 
         Catch ex As Exception
@@ -370,7 +377,7 @@ Public Module LogEventManagement
                     mMutex = New Threading.Mutex(False, "LogThreadMutex")
                 End If
                 WriteTheLog("Object Log creating: " & theFile, "Global")
-                CreateAppLog = WriteTheLog(theMessage, theCategory, threadedLog)
+                CreateAppLog = WriteTheLog(theMessage, theCategory, , , , threadedLog)
             End If
 
         Catch ex As Exception
@@ -423,6 +430,7 @@ Public Module LogEventManagement
         End Try
     End Sub
     Public Sub CloseLog(Optional theMessage As String = Nothing, Optional theCategory As String = Nothing)
+        SyncLock logLock
         Try
             ' A Nothing message is ignored, because Len(Trim(Nothing)) is 0.
             WriteTheLog(theMessage, theCategory)
@@ -448,6 +456,7 @@ Public Module LogEventManagement
             theAppLogs = Nothing
             theErrorList = Nothing
         End Try
+        End SyncLock
     End Sub
     Public Function DisplayLog(Optional ByVal buildIt As Boolean = False, Optional backupFolder As String = Nothing) As Boolean
 
@@ -828,6 +837,7 @@ Public Module LogEventManagement
 
             WriteLog = Nothing
             Dim tempFlush As Boolean = AutoFileSaving
+            Dim tempCollect As Boolean = StartLogCollect
             Try
 
                 Static lastEntry As String
@@ -898,9 +908,9 @@ Public Module LogEventManagement
                 AddError(InfoLabel & "- adding category message operation failed: " & ex.Message &
                          "|" & theCategory & ":" & theMessage, False, True, True, True, LogEventManagement.TypeOfLog.LogError)
             Finally
-                ' This runs after the early exits above as well, so collection is always switched
-                ' on when this call ends, and the saved AutoFileSaving value comes back.
-                StartLogCollect = True
+                ' This runs after the early exits above as well, so the saved collection and
+                ' AutoFileSaving values come back when this call ends.
+                StartLogCollect = tempCollect
                 AutoFileSaving = tempFlush
                 ' When saving is on, the file is saved once, after the element and all three
                 ' attributes are in place.
