@@ -13,6 +13,9 @@ Public Class MySound
     Public Const SND_FILENAME As Integer = &H20000
     Public Const SND_RESOURCE As Integer = &H40004
 
+    ' Buffer of the last wave resource, kept pinned while the system may still read it.
+    Private Shared pinnedWave As System.Runtime.InteropServices.GCHandle
+
     Sub New(Optional ByVal traceActivity As Boolean = False)
         Try
             logActivity = traceActivity
@@ -44,7 +47,15 @@ Public Class MySound
             ' A Visual Basic array bound is the upper index, so this buffer holds Length+1 bytes
             ' and the last one stays zero.
             Dim b(CInt(WaveResStream.Length)) As Byte
-            WaveResStream.Read(b, 0, CInt(WaveResStream.Length))
+            Try
+                WaveResStream.Read(b, 0, CInt(WaveResStream.Length))
+            Finally
+                WaveResStream.Dispose()
+            End Try
+            ' Stop any sound still reading the previous buffer before releasing it.
+            PlaySound(CType(Nothing, String), 0, 0)
+            If pinnedWave.IsAllocated Then pinnedWave.Free()
+            pinnedWave = System.Runtime.InteropServices.GCHandle.Alloc(b, System.Runtime.InteropServices.GCHandleType.Pinned)
             PlaySound(b, 0, SND_MEMORY Or SND_ASYNC)
         Catch ex As Exception
             ErrorListMgnt.AddError(InfoLabel & "- playing wav resource operation failed: " & WaveResourceName & "|" & ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
