@@ -17,7 +17,7 @@ Public Module NetWorkMgnt
         Dim result As String = theHostname
 
         Try
-            Dim pingSender As Ping = New Ping()
+            Using pingSender As Ping = New Ping()
             Dim options As PingOptions = New PingOptions()
 
             ' Use the default Ttl value which is 128,
@@ -35,7 +35,7 @@ Public Module NetWorkMgnt
                 Dim hostName As String = Nothing
 
                 Dim bytes As Byte() = reply.Address.GetAddressBytes()
-                hostName = reply.Address.AddressFamily.ToString()
+                hostName = reply.Address.ToString()
 
                 For i As Integer = 0 To bytes.Length - 1
                 Next
@@ -48,6 +48,7 @@ Public Module NetWorkMgnt
                 result = hostName
 
             End If
+            End Using
 
         Catch ex As Exception
             AddError(InfoLabel & "- sending Ping to host operation failed: " & theHostname & "|" & ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
@@ -92,7 +93,7 @@ Public Module NetWorkMgnt
                             If address.Address.MapToIPv4().ToString() = address.Address.ToString() Then
                                 resultIP4 = address.Address.MapToIPv4().ToString() & If(addName = True, " (" & firstInterface.Description & ")", "")
                             Else
-                                resultIP6 = address.Address.MapToIPv4().ToString() & If(addName = True, " (" & firstInterface.Description & ")", "")
+                                resultIP6 = address.Address.ToString() & If(addName = True, " (" & firstInterface.Description & ")", "")
                             End If
 
                         End If
@@ -135,7 +136,8 @@ Public Module NetWorkMgnt
 
             End If
 
-            result = objPing.Send(IPaddress, 0).RoundtripTime.ToString()
+            Dim reply As PingReply = objPing.Send(IPaddress)
+            If reply.Status = IPStatus.Success Then result = reply.RoundtripTime.ToString()
 
         Catch ex As PingException
 
@@ -144,6 +146,7 @@ Public Module NetWorkMgnt
             AddError(InfoLabel & "- IP ping operation failed." & "|" & ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
 
         Finally
+            If objPing IsNot Nothing Then objPing.Dispose()
             objPing = Nothing
 
         End Try
@@ -260,7 +263,7 @@ Public Module NetWorkMgnt
             Dim dhcpAddresses As IPAddressCollection
 
             ' DHCP servers are listed only when IPv4 DHCP is enabled on the interface.
-            If theProperties.GetIPv4Properties.IsDhcpEnabled = True Then
+            If _theInterfaces(netInterface).Supports(NetworkInterfaceComponent.IPv4) AndAlso theProperties.GetIPv4Properties.IsDhcpEnabled = True Then
                 dhcpAddresses = theProperties.DhcpServerAddresses
 
                 For Each dhcp As System.Net.IPAddress In dhcpAddresses
