@@ -423,7 +423,7 @@ Public Module PreferencesMgnt
             If theAppPrefs IsNot Nothing Then
                 Dim theContents() As Byte = Nothing 'Les fichiers textes sont traités comme du binaire !
                 Dim theCompleteRootPath As String = mainCategory & "/" & StringMgnt.ReplaceExtraChar(subCategory, "_")
-                If Not DelPreferences(theCompleteRootPath, "Logo") Then
+                If Not DelPreferences("Logo", theCompleteRootPath) Then
                     Call logIt("Unable to delete option Logo before to update it. May be it does not exist: " & theCompleteRootPath & "/Logo")
                 End If
                 ' With no image in the box nothing new is stored and the result is False.
@@ -466,7 +466,7 @@ Public Module PreferencesMgnt
                 Dim Idx As Integer
 
                 If ListViewMgnt.GetListVColumns(theArray, theCheckBoxesList, 1, addSelectedValue) Then
-                    If Not DelPreferences(theOption) Then
+                    If Not DelPreferences(StringMgnt.ReplaceExtraChar(theOption, "_"), theCategory) Then
                         Call logIt("Unable to delete option listV before to update it: " & theOption)
                     End If
                     Idx = 1 'Première valeur cochée !
@@ -494,7 +494,7 @@ Public Module PreferencesMgnt
         Try
             If (Len(theOption) <= 0 Or Len(theCategory) <= 0) OrElse theCategoryList Is Nothing Then Exit Function
             If theAppPrefs IsNot Nothing Then
-                If Not DelPreferences(theOption) Then
+                If Not DelPreferences(StringMgnt.ReplaceExtraChar(theOption, "_"), theCategory) Then
                     Call logIt("Unable to delete option Colelction before to update it: " & theOption)
                 End If
                 Dim Idx As Integer = 1 'Première valeur cochée !
