@@ -111,12 +111,13 @@ Public Module SMTPMgnt
             Dim newThread As Threading.Thread
 
             Try
-                ' A new socket is made on every send, replacing the one made in the constructor.
-                _socketCommand = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
+                ' A new socket is made on every send, closing and replacing the one made in the constructor.
+                If _socketCommand IsNot Nothing Then _socketCommand.Close()
                 _etape = 1
                 RaiseEvent OnSendCommand("> Asking for connection")
                 ' Uses the first resolved address only.
                 IPserver = New IPEndPoint((Dns.GetHostEntry(_serverSMTP).AddressList)(0), _port)
+                _socketCommand = New Socket(IPserver.AddressFamily, SocketType.Stream, ProtocolType.Tcp)
                 _socketCommand.Connect(IPserver)
 
 
@@ -186,7 +187,7 @@ Public Module SMTPMgnt
 
                 Dim subject As String = SingleLine(_subject)
                 RaiseEvent OnSendCommand("> SUBJECT : " & subject)
-                _socketCommand.Send(System.Text.ASCIIEncoding.ASCII.GetBytes("SUBJECT:" & Convert.ToChar(32) & subject & Convert.ToChar(13) & Convert.ToChar(10)))
+                _socketCommand.Send(System.Text.ASCIIEncoding.ASCII.GetBytes("SUBJECT:" & Convert.ToChar(32) & subject & Convert.ToChar(13) & Convert.ToChar(10) & Convert.ToChar(13) & Convert.ToChar(10)))
 
                 RaiseEvent OnSendCommand("> content : " & _content)
                 _socketCommand.Send(System.Text.ASCIIEncoding.ASCII.GetBytes(DotStuff(_content) & Convert.ToChar(13) & Convert.ToChar(10)))
@@ -236,24 +237,29 @@ Public Module SMTPMgnt
 
         ''' <summary>
         ''' Runs on its own thread, so every OnReceiveMessage and follow-up OnSendCommand event is
-        ''' raised off the UI thread, and Windows Forms listeners must marshal back themselves. Each
-        ''' Receive is handled as one whole server reply.
+        ''' raised off the UI thread, and Windows Forms listeners must marshal back themselves.
+        ''' Received bytes are gathered until one whole server reply, final line included, is in hand.
         ''' </summary>
         Private Sub ReceiveCommandResponse()
+            Dim pending As String = ""
             While True
                 Try
                     Dim RecBuffer(1024) As Byte
                     Dim bytesread As Integer
                     Dim BufferString As String = Nothing
 
-                    bytesread = _socketCommand.Receive(RecBuffer)
-                    If bytesread = 0 Then
-                        Exit Sub
-                    End If
-                    ' Each byte is mapped to one char, one to one.
-                    For i As Integer = 0 To bytesread - 1
-                        BufferString &= System.Convert.ToChar(RecBuffer(i)).ToString
-                    Next
+                    BufferString = TakeReply(pending)
+                    While BufferString Is Nothing
+                        bytesread = _socketCommand.Receive(RecBuffer)
+                        If bytesread = 0 Then
+                            Exit Sub
+                        End If
+                        ' Each byte is mapped to one char, one to one.
+                        For i As Integer = 0 To bytesread - 1
+                            pending &= System.Convert.ToChar(RecBuffer(i)).ToString
+                        Next
+                        BufferString = TakeReply(pending)
+                    End While
                     ' The first three characters are the SMTP reply code. A reply that is shorter
                     ' or not numeric throws here and is reported below.
                     Dim returnCode As Integer = CInt(BufferString.Substring(0, 3))
@@ -288,6 +294,10 @@ Public Module SMTPMgnt
                         ' A 555 reply goes straight to QUIT, whatever the current step.
                         Case 555
                             Sendquit()
+                        Case Is >= 400
+                            If _etape <> 7 Then
+                                Sendquit()
+                            End If
                     End Select
                 Catch ex As Exception
                     RaiseEvent OnReceiveMessageError(">< " & ex.Message)
@@ -299,6 +309,26 @@ Public Module SMTPMgnt
                 End Try
             End While
         End Sub
+
+        ''' <summary>
+        ''' Removes and returns the first complete reply (up to its final line) from pending, or
+        ''' Nothing when no complete reply has arrived yet.
+        ''' </summary>
+        Private Shared Function TakeReply(ByRef pending As String) As String
+            Dim crlf As String = Convert.ToChar(13) & Convert.ToChar(10)
+            Dim start As Integer = 0
+            Dim lineEnd As Integer = pending.IndexOf(crlf, start)
+            While lineEnd >= 0
+                If lineEnd - start < 4 OrElse pending.Chars(start + 3) <> "-"c Then
+                    Dim reply As String = pending.Substring(0, lineEnd + 2)
+                    pending = pending.Substring(lineEnd + 2)
+                    Return reply
+                End If
+                start = lineEnd + 2
+                lineEnd = pending.IndexOf(crlf, start)
+            End While
+            Return Nothing
+        End Function
 
 #Region "IDisposable Support"
         Private disposedValue As Boolean = False
