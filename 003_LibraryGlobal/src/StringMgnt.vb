@@ -664,7 +664,7 @@ Partial Public Module StringMgnt
                     ' Replace swaps every occurrence of the entity at once, so a repeated entity
                     ' is fully handled by its first match. The table values are decimal code
                     ' points that ChrW turns into the character.
-                    ReplaceHtmlChar = Replace(ReplaceHtmlChar, match.Value, ChrW(chars(match.Value)))
+                    If chars.ContainsKey(match.Value) Then ReplaceHtmlChar = Replace(ReplaceHtmlChar, match.Value, ChrW(chars(match.Value)))
                 Next
             End If
 
@@ -860,8 +860,8 @@ Partial Public Module StringMgnt
             Dim theString As String = theValue
             ' Group separators are removed before the other culture's decimal mark is mapped. In a
             ' culture that uses "." for grouping and "," for decimals, dots are therefore stripped
-            ' rather than read as decimal marks.
-            If StrIn(theString, CultureInfo.CurrentCulture.NumberFormat.NumberGroupSeparator) Then
+            ' rather than read as decimal marks, unless they come after the last comma.
+            If StrIn(theString, CultureInfo.CurrentCulture.NumberFormat.NumberGroupSeparator) AndAlso Not (InStr(theString, CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator) > 0 AndAlso InStrRev(theString, CultureInfo.CurrentCulture.NumberFormat.NumberGroupSeparator) > InStrRev(theString, CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)) Then
                 theString = theString.Replace(CultureInfo.CurrentCulture.NumberFormat.NumberGroupSeparator, "")
             End If
 
@@ -882,7 +882,7 @@ Partial Public Module StringMgnt
 
             '... if more tha one decimal separator
             If StrCount(theString, CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator) > 1 Then
-                theString = StrRemoveLast(theString, CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator) & CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator & StrLast(theString, CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
+                theString = StrRemoveLast(theString, CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator).Replace(CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator, "") & CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator & StrLast(theString, CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
             End If
 
             If Not IsNumeric(theString) Then Exit Function
@@ -907,7 +907,7 @@ Partial Public Module StringMgnt
             ' The current culture's currency symbol is removed and surrounding spaces are trimmed
             ' before the separators are handled.
             Dim theString As String = theValue.Replace(CultureInfo.CurrentCulture.NumberFormat.CurrencySymbol, "").Trim
-            If StrIn(theString, CultureInfo.CurrentCulture.NumberFormat.CurrencyGroupSeparator) Then
+            If StrIn(theString, CultureInfo.CurrentCulture.NumberFormat.CurrencyGroupSeparator) AndAlso Not (InStr(theString, CultureInfo.CurrentCulture.NumberFormat.CurrencyDecimalSeparator) > 0 AndAlso InStrRev(theString, CultureInfo.CurrentCulture.NumberFormat.CurrencyGroupSeparator) > InStrRev(theString, CultureInfo.CurrentCulture.NumberFormat.CurrencyDecimalSeparator)) Then
                 theString = theString.Replace(CultureInfo.CurrentCulture.NumberFormat.CurrencyGroupSeparator, "")
             End If
 
@@ -928,7 +928,7 @@ Partial Public Module StringMgnt
 
             '... if more tha one decimal separator
             If StrCount(theString, CultureInfo.CurrentCulture.NumberFormat.CurrencyDecimalSeparator) > 1 Then
-                theString = StrRemoveLast(theString, CultureInfo.CurrentCulture.NumberFormat.CurrencyDecimalSeparator) & CultureInfo.CurrentCulture.NumberFormat.CurrencyDecimalSeparator & StrLast(theString, CultureInfo.CurrentCulture.NumberFormat.CurrencyDecimalSeparator)
+                theString = StrRemoveLast(theString, CultureInfo.CurrentCulture.NumberFormat.CurrencyDecimalSeparator).Replace(CultureInfo.CurrentCulture.NumberFormat.CurrencyDecimalSeparator, "") & CultureInfo.CurrentCulture.NumberFormat.CurrencyDecimalSeparator & StrLast(theString, CultureInfo.CurrentCulture.NumberFormat.CurrencyDecimalSeparator)
             End If
 
             If Not IsNumeric(theString) Then Exit Function
