@@ -30,10 +30,9 @@ Public Class ThreadManager
     Private ThreadProcess As Thread
     Private mWaitStartProcess As Boolean = True
     ''' <summary>
-    ''' The name makes this a system-wide mutex, so every process that opens "ThreadMgntMutex"
-    ''' shares the same lock.
+    ''' The mutex is unnamed, so the lock is local to this process.
     ''' </summary>
-    Private mMutex As New Mutex(False, "ThreadMgntMutex")
+    Private mMutex As New Mutex(False)
 
     Private Sub New()
 
@@ -111,7 +110,7 @@ Public Class ThreadManager
                 ' pass.
                 For i = 0 To mMaxThread - 1
 
-                    If ThreadTaskList.Count > 0 Then
+                    If i < ThreadList.Length AndAlso ThreadTaskList.Count > 0 Then
                         ' A slot gets a new job only when it has never been used or its thread has
                         ' finished.
                         If ThreadList(i) Is Nothing Then
@@ -141,12 +140,14 @@ Public Class ThreadManager
         Try
             ' A new dispatcher is created only when none is alive. A dispatcher created here is
             ' unnamed, unlike the one from the constructor.
-            If ThreadProcess Is Nothing OrElse ThreadProcess.IsAlive = False Then
-                ThreadProcess = New Thread(AddressOf Process)
-                If ThreadProcess IsNot Nothing Then
-                    ThreadProcess.Start()
+            SyncLock (mylock)
+                If ThreadProcess Is Nothing OrElse ThreadProcess.IsAlive = False Then
+                    ThreadProcess = New Thread(AddressOf Process)
+                    If ThreadProcess IsNot Nothing Then
+                        ThreadProcess.Start()
+                    End If
                 End If
-            End If
+            End SyncLock
         Catch ex As Exception
             ErrorListMgnt.AddError("ThreadMgnt- starting thread operation failed.|" & ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
         End Try
@@ -251,6 +252,11 @@ Public Class ThreadManager
                     End If
                     ThreadProcess = Nothing
 
+                    SyncLock (mylock)
+                        If _ThreadManager Is Me Then
+                            _ThreadManager = Nothing
+                        End If
+                    End SyncLock
 
                 End If
 
