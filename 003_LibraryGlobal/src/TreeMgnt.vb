@@ -220,17 +220,17 @@ End_Sub:
 
             If treview.SelectedNode IsNot tempNode Then
                 treview.SelectedNode = tempNode
-
-                'Check that mouse node is different of selected node (to avaoid embranchment issue)
-                Dim dragNode As TreeNode = CType(e.Data.GetData("System.Windows.Forms.TreeNode"), TreeNode)
-                Do Until tempNode Is Nothing
-                    If tempNode Is dragNode Then
-                        e.Effect = DragDropEffects.None
-                        Exit Function
-                    End If
-                    tempNode = tempNode.Parent
-                Loop
             End If
+
+            'Check that mouse node is different of selected node (to avaoid embranchment issue)
+            Dim dragNode As TreeNode = CType(e.Data.GetData("System.Windows.Forms.TreeNode"), TreeNode)
+            Do Until tempNode Is Nothing
+                If tempNode Is dragNode Then
+                    e.Effect = DragDropEffects.None
+                    Exit Function
+                End If
+                tempNode = tempNode.Parent
+            Loop
 
             'Authorized to paste data
             e.Effect = DragDropEffects.Move
@@ -471,17 +471,17 @@ End_Function:
                         Case CompareType.DecimalCompare
                             If IsNumeric(tempNode.Text) And IsNumeric(theLabel) Then
                                 If strictComparison Then
-                                    If CInt(tempNode.Text) = CInt(theLabel) Then bIsOk = True
+                                    If CDbl(tempNode.Text) = CDbl(theLabel) Then bIsOk = True
                                 Else
                                     If InStr(tempNode.Text, theLabel) > 0 Then bIsOk = True
                                 End If
                             End If
 
                         Case CompareType.DecimalCompareLess
-                            If IsNumeric(tempNode.Text) And IsNumeric(theLabel) AndAlso CInt(tempNode.Text) < CInt(theLabel) Then bIsOk = True
+                            If IsNumeric(tempNode.Text) And IsNumeric(theLabel) AndAlso CDbl(tempNode.Text) < CDbl(theLabel) Then bIsOk = True
 
                         Case CompareType.DecimalCompareMore
-                            If IsNumeric(tempNode.Text) And IsNumeric(theLabel) AndAlso CInt(tempNode.Text) > CInt(theLabel) Then bIsOk = True
+                            If IsNumeric(tempNode.Text) And IsNumeric(theLabel) AndAlso CDbl(tempNode.Text) > CDbl(theLabel) Then bIsOk = True
 
                         Case CompareType.DateCompare
                             If IsDate(tempNode.Text) And IsDate(theLabel) AndAlso CDate(tempNode.Text) = CDate(theLabel) Then bIsOk = True
@@ -559,7 +559,7 @@ End_Function:
                     Case CompareType.DecimalCompare
                         If IsNumeric(tempNode.Text) And IsNumeric(theLabel) Then
                             If strictComparison Then
-                                If CInt(tempNode.Text) = CInt(theLabel) Then
+                                If CDbl(tempNode.Text) = CDbl(theLabel) Then
                                     theResult = CType(tempNode, TreeNode)
                                     Exit For
                                 End If
@@ -572,13 +572,13 @@ End_Function:
                         End If
 
                     Case CompareType.DecimalCompareLess
-                        If IsNumeric(tempNode.Text) And IsNumeric(theLabel) AndAlso CInt(tempNode.Text) < CInt(theLabel) Then
+                        If IsNumeric(tempNode.Text) And IsNumeric(theLabel) AndAlso CDbl(tempNode.Text) < CDbl(theLabel) Then
                             theResult = CType(tempNode, TreeNode)
                             Exit For
                         End If
 
                     Case CompareType.DecimalCompareMore
-                        If IsNumeric(tempNode.Text) And IsNumeric(theLabel) AndAlso CInt(tempNode.Text) > CInt(theLabel) Then
+                        If IsNumeric(tempNode.Text) And IsNumeric(theLabel) AndAlso CDbl(tempNode.Text) > CDbl(theLabel) Then
                             theResult = CType(tempNode, TreeNode)
                             Exit For
                         End If
@@ -691,7 +691,7 @@ End_Function:
                     Case CompareType.DecimalCompare
                         If IsNumeric(tempNode.Text) And IsNumeric(theNode.Text) Then
                             If strictComparison Then
-                                If CInt(tempNode.Text) = CInt(theNode.Text) Then
+                                If CDbl(tempNode.Text) = CDbl(theNode.Text) Then
                                     If compareIndex Then
                                         If tempNode.Index = theNode.Index Then
                                             bResult = True
@@ -714,7 +714,7 @@ End_Function:
                         End If
 
                     Case CompareType.DecimalCompareLess
-                        If IsNumeric(tempNode.Text) And IsNumeric(theNode.Text) AndAlso CInt(tempNode.Text) < CInt(theNode.Text) Then
+                        If IsNumeric(tempNode.Text) And IsNumeric(theNode.Text) AndAlso CDbl(tempNode.Text) < CDbl(theNode.Text) Then
                             If compareIndex Then
                                 If tempNode.Index = theNode.Index Then
                                     bResult = True
@@ -725,7 +725,7 @@ End_Function:
                         End If
 
                     Case CompareType.DecimalCompareMore
-                        If IsNumeric(tempNode.Text) And IsNumeric(theNode.Text) AndAlso CInt(tempNode.Text) > CInt(theNode.Text) Then
+                        If IsNumeric(tempNode.Text) And IsNumeric(theNode.Text) AndAlso CDbl(tempNode.Text) > CDbl(theNode.Text) Then
                             If compareIndex Then
                                 If tempNode.Index = theNode.Index Then
                                     bResult = True
@@ -803,21 +803,21 @@ End_Function:
                         If upperCompare Then
                             If strictComparison Then
                                 If UCase(tempNode.Text) = UCase(theLabel) Then
-                                    If tempNode.Index <> exceptNode.Index Then bResult = True
+                                    If tempNode IsNot exceptNode Then bResult = True
                                 End If
                             Else
                                 If InStr(UCase(tempNode.Text), UCase(theLabel)) > 0 Then
-                                    If tempNode.Index <> exceptNode.Index Then bResult = True
+                                    If tempNode IsNot exceptNode Then bResult = True
                                 End If
                             End If
                         Else
                             If strictComparison Then
                                 If tempNode.Text = theLabel Then
-                                    If tempNode.Index <> exceptNode.Index Then bResult = True
+                                    If tempNode IsNot exceptNode Then bResult = True
                                 End If
                             Else
                                 If InStr(tempNode.Text, theLabel) > 0 Then
-                                    If tempNode.Index <> exceptNode.Index Then bResult = True
+                                    If tempNode IsNot exceptNode Then bResult = True
                                 End If
                             End If
                         End If
@@ -826,39 +826,39 @@ End_Function:
                     Case CompareType.DecimalCompare
                         If IsNumeric(tempNode.Text) And IsNumeric(theLabel) Then
                             If strictComparison Then
-                                If CInt(tempNode.Text) = CInt(theLabel) Then
-                                    If tempNode.Index <> exceptNode.Index Then bResult = True
+                                If CDbl(tempNode.Text) = CDbl(theLabel) Then
+                                    If tempNode IsNot exceptNode Then bResult = True
                                 End If
                             Else
                                 If InStr(tempNode.Text, theLabel) > 0 Then
-                                    If tempNode.Index <> exceptNode.Index Then bResult = True
+                                    If tempNode IsNot exceptNode Then bResult = True
                                 End If
                             End If
                         End If
 
                     Case CompareType.DecimalCompareLess
-                        If IsNumeric(tempNode.Text) And IsNumeric(theLabel) AndAlso CInt(tempNode.Text) < CInt(theLabel) Then
-                            If tempNode.Index <> exceptNode.Index Then bResult = True
+                        If IsNumeric(tempNode.Text) And IsNumeric(theLabel) AndAlso CDbl(tempNode.Text) < CDbl(theLabel) Then
+                            If tempNode IsNot exceptNode Then bResult = True
                         End If
 
                     Case CompareType.DecimalCompareMore
-                        If IsNumeric(tempNode.Text) And IsNumeric(theLabel) AndAlso CInt(tempNode.Text) > CInt(theLabel) Then
-                            If tempNode.Index <> exceptNode.Index Then bResult = True
+                        If IsNumeric(tempNode.Text) And IsNumeric(theLabel) AndAlso CDbl(tempNode.Text) > CDbl(theLabel) Then
+                            If tempNode IsNot exceptNode Then bResult = True
                         End If
 
                     Case CompareType.DateCompare
                         If IsDate(tempNode.Text) And IsDate(theLabel) AndAlso CDate(tempNode.Text) = CDate(theLabel) Then
-                            If tempNode.Index <> exceptNode.Index Then bResult = True
+                            If tempNode IsNot exceptNode Then bResult = True
                         End If
 
                     Case CompareType.DateCompareLess
                         If IsDate(tempNode.Text) And IsDate(theLabel) AndAlso CDate(tempNode.Text) < CDate(theLabel) Then
-                            If tempNode.Index <> exceptNode.Index Then bResult = True
+                            If tempNode IsNot exceptNode Then bResult = True
                         End If
 
                     Case CompareType.DateCompareMore
                         If IsDate(tempNode.Text) And IsDate(theLabel) AndAlso CDate(tempNode.Text) > CDate(theLabel) Then
-                            If tempNode.Index <> exceptNode.Index Then bResult = True
+                            If tempNode IsNot exceptNode Then bResult = True
                         End If
 
                 End Select
@@ -959,9 +959,16 @@ End_Function:
                             End If
                         End If
                     Else
-                        If tempNode.Tag.ToString = theTag Then
-                            theResult = CType(tempNode, TreeNode)
-                            Exit For
+                        If strictComparison Then
+                            If tempNode.Tag.ToString = theTag Then
+                                theResult = CType(tempNode, TreeNode)
+                                Exit For
+                            End If
+                        Else
+                            If InStr(tempNode.Tag.ToString, theTag) > 0 Then
+                                theResult = CType(tempNode, TreeNode)
+                                Exit For
+                            End If
                         End If
                     End If
                 End If
@@ -1007,7 +1014,7 @@ End_Function:
                 If Not tempNode.Tag Is Nothing Then
                     'Split the value
                     Dim tabNodeValue As String() = Split(tempNode.Tag.ToString, separatorValue)
-                    If splitValue > tabNodeValue.Length - 1 Then Continue For
+                    If splitValue <= tabNodeValue.Length - 1 Then
                     Dim theText As String = CStr(tabNodeValue(splitValue))
 
                     If upperCompare Then
@@ -1035,14 +1042,15 @@ End_Function:
                             End If
                         End If
                     End If
+                    End If
+                End If
 
-                    'if need children before ?
-                    If recursiveSearch Then
-                        tempNode = SearchNodeChildTagSplit(theTag, tempNode, splitValue, recursiveSearch, upperCompare, separatorValue, strictComparison)
-                        If Not tempNode Is Nothing Then
-                            theResult = tempNode
-                            Exit For
-                        End If
+                'if need children before ?
+                If recursiveSearch Then
+                    tempNode = SearchNodeChildTagSplit(theTag, tempNode, splitValue, recursiveSearch, upperCompare, separatorValue, strictComparison)
+                    If Not tempNode Is Nothing Then
+                        theResult = tempNode
+                        Exit For
                     End If
                 End If
 
@@ -1069,6 +1077,7 @@ End_Function:
             Dim newIndex As Integer
             Dim tabNodeTemp(theRoot.GetNodeCount(False) - 1) As String
             Dim newRoot As TreeNode = CType(theRoot.Clone, TreeNode)
+            Dim nodeUsed(newRoot.GetNodeCount(False) - 1) As Boolean
 
             'Get the list of node to add
             For intLoop = 0 To tabNodeTemp.Length - 1
@@ -1090,7 +1099,11 @@ End_Function:
             'Add new sort value
             For newIndex = 0 To tabNodeTemp.Length - 1
                 For intLoop = 0 To newRoot.GetNodeCount(False) - 1
-                    If Trim(tabNodeTemp(newIndex)) = newRoot.Nodes(intLoop).Text Then theRoot.Nodes.Add(newRoot.Nodes(intLoop))
+                    If Not nodeUsed(intLoop) AndAlso tabNodeTemp(newIndex) = newRoot.Nodes(intLoop).Text Then
+                        theRoot.Nodes.Add(newRoot.Nodes(intLoop))
+                        nodeUsed(intLoop) = True
+                        Exit For
+                    End If
                 Next
             Next
 
@@ -1377,9 +1390,11 @@ End_Function:
                 If System.IO.File.Exists(theName) Then
                     'File found
                     'Add the file
-                    tempNode_files = AddTreeNode(sValue, theMainNode, IconType.iconFile)
+                    If addFileNode Then
+                        tempNode_files = AddTreeNode(sValue, theMainNode, IconType.iconFile)
 
-                    If tempNode_files Is Nothing Then ErrorListMgnt.AddError(InfoLabel & "- unable to add file to tree." & "|" & sValue, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
+                        If tempNode_files Is Nothing Then ErrorListMgnt.AddError(InfoLabel & "- unable to add file to tree." & "|" & sValue, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
+                    End If
 
                 ElseIf System.IO.Directory.Exists(theName) Then
                     'Directory
@@ -1387,7 +1402,7 @@ End_Function:
                     tempNode_files = AddTreeNode(sValue, theMainNode, IconType.iconFolderEmpty)
 
                     If Not tempNode_files Is Nothing Then
-                        bResult = ExploreTheDir(theName, tempNode_files)
+                        bResult = ExploreTheDir(theName, tempNode_files, addFileNode)
                         If tempNode_files.Nodes.Count > 0 Then
                             tempNode_files.ImageKey = CStr(cIcoFolder)
                             tempNode_files.SelectedImageKey = CStr(cIcoFolder)
@@ -1480,16 +1495,17 @@ End_Explore:
 
                         If extensionTitle = UCase(theName) Or Len(extensionTitle) <= 0 Then extensionTitle = " (Null)"
 
+                        Dim typeSize As Long = sizeFile
                         If topTypeBySize.ContainsKey(extensionTitle) Then
                             'Key already exist
                             tempArray = Split(topTypeBySize.Item(extensionTitle).ToString, "]|[")
                             intCounter = CInt(tempArray(1)) + 1
-                            sizeFile = CLng(tempArray(2)) + sizeFile
+                            typeSize = CLng(tempArray(2)) + sizeFile
                             topTypeBySize.Remove(extensionTitle)
                         End If
 
                         'Update the key
-                        topTypeBySize.Add(extensionTitle, extensionTitle & "]|[" & intCounter & "]|[" & sizeFile)
+                        topTypeBySize.Add(extensionTitle, extensionTitle & "]|[" & intCounter & "]|[" & typeSize)
 
                         'TOP: file list by size
                         topFileBySize.Add(theName & "]|[" & System.IO.File.GetLastWriteTime(theName) & "]|[" & sizeFile)
