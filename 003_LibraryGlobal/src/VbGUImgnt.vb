@@ -54,10 +54,9 @@ Public Module VbGUImgnt
         Try
             If theList Is Nothing Then Exit Function
             GetCollFromListBox = New Collection
-            ' Items are cast to String. A non-string item throws, and the collection built so far
-            ' is still returned, holding only the items before it.
-            For Each myItem As String In theList.Items
-                GetCollFromListBox.Add(myItem)
+            ' Each item is stored as its ToString text, so non-string items are kept as well.
+            For Each myItem As Object In theList.Items
+                GetCollFromListBox.Add(myItem.ToString)
             Next
         Catch ex As Exception
             ErrorListMgnt.AddError("VbGUImgnt- unable to get collection content from List.|" & ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
@@ -266,10 +265,9 @@ Public Module VbGUImgnt
         Try
             If theList Is Nothing Then Exit Function
             GetCollFromCombo = New Collection
-            ' Same cast as the ListBox version: a non-string item stops the copy and a partial
-            ' collection is returned.
-            For Each myItem As String In theList.Items
-                GetCollFromCombo.Add(myItem)
+            ' Same as the ListBox version: each item is stored as its ToString text.
+            For Each myItem As Object In theList.Items
+                GetCollFromCombo.Add(myItem.ToString)
             Next
         Catch ex As Exception
             ErrorListMgnt.AddError("VbGUImgnt- unable to get collection content from Combo.|" & ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
@@ -284,8 +282,8 @@ Public Module VbGUImgnt
         Try
             If theList Is Nothing Then Exit Function
             GetCollFromCombo = New Collection
-            For Each myItem As String In theList.Items
-                GetCollFromCombo.Add(myItem)
+            For Each myItem As Object In theList.Items
+                GetCollFromCombo.Add(myItem.ToString)
             Next
         Catch ex As Exception
             ErrorListMgnt.AddError("VbGUImgnt- unable to get collection content from ToolCombo.|" & ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
@@ -396,7 +394,7 @@ Public Module VbGUImgnt
             If Asc(e.KeyChar) = 46 Then e.KeyChar = ","c 'Point to Comma
             ' A comma is refused in an empty box or when the text already holds one, so a value
             ' like ",5" or "1,2,3" cannot be typed.
-            If Asc(e.KeyChar) = 44 And (CType(sender, TextBox).Text.IndexOf(",") > 0 Or CType(sender, TextBox).Text = "") Then
+            If Asc(e.KeyChar) = 44 And (CType(sender, TextBox).Text.IndexOf(",") >= 0 Or CType(sender, TextBox).Text = "") Then
                 Return False
             End If
             ' Only digits, Backspace (8) and the comma pass. False means the key breaks the rule;
@@ -413,9 +411,8 @@ Public Module VbGUImgnt
     Public Function IsIntegerTextBoxKeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) As Boolean
         IsIntegerTextBoxKeyPress = True
         Try
-            ' Char.IsDigit is false for control characters, so Backspace also returns False here,
-            ' unlike the decimal version.
-            If Not Char.IsDigit(e.KeyChar) Then Return False
+            ' Only digits and Backspace (8) pass, as in the decimal version.
+            If Not Char.IsDigit(e.KeyChar) And Not Asc(e.KeyChar) = 8 Then Return False
         Catch ex As Exception
             ErrorListMgnt.AddError("VbGUImgnt- unable to check currency rule.|" & ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
         End Try
