@@ -340,8 +340,8 @@ Public Class WordReferenceDialog
             ' A False result also covers the early exits and exceptions, and the link text is
             ' reset to the address kept in its Tag.
             If result = False Then
-                ' Validate icon
-                Me.LinkTranslatedLanguage.Image = Me.ImageIconValidate.Images(1)
+                ' Bad pic on Link
+                Me.LinkTranslatedLanguage.Image = Me.ImageIconValidate.Images(0)
                 Me.LinkTranslatedLanguage.Text = Me.LinkTranslatedLanguage.Tag.ToString
             End If
 
