@@ -124,9 +124,9 @@ Module WordReferenceMgnt
             Try
                 ' An empty or Nothing WRkey falls back to the module key. The language codes are
                 ' joined with no separator, so "fr" and "en" give "fren".
-                Dim myUrl As String = "http://" & WRurl & "/" & WRversion & "/" & If(Len(WRkey) > 0, WRkey, WordReferenceKey) & "/json/" & fromLang & toLang & "/" & theTerm
+                Dim myUrl As String = "http://" & WRurl & "/" & WRversion & "/" & If(Len(WRkey) > 0, WRkey, WordReferenceKey) & "/json/" & fromLang & toLang & "/" & System.Uri.EscapeDataString(If(theTerm, ""))
                 ' currentURL holds the same address with #KEY# where the key goes.
-                _currentURL = "http://" & WRurl & "/" & WRversion & "/#KEY#/json/" & fromLang & toLang & "/" & theTerm
+                _currentURL = "http://" & WRurl & "/" & WRversion & "/#KEY#/json/" & fromLang & toLang & "/" & System.Uri.EscapeDataString(If(theTerm, ""))
                 Dim WRrequest As HttpWebRequest = DirectCast(WebRequest.Create(myUrl), HttpWebRequest)
 
                 ' Send request / get response
