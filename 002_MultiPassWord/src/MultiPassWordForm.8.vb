@@ -139,7 +139,7 @@ Partial Public Class MultiPassWordForm
             ' The trash test reads FullPath before Remove, because a node detached from its
             ' TreeView has no path to compare. A node already under the trash is removed for good
             ' instead of being moved into the trash again.
-            Dim theInTrash As Boolean = StringMgnt.StrIn(theNode.FullPath, trashNode.FullPath)
+            Dim theInTrash As Boolean = (theNode.FullPath = trashNode.FullPath OrElse theNode.FullPath.StartsWith(trashNode.FullPath & TreeViewData.PathSeparator))
             theNode.Remove()
             If Not theInTrash Then
                 If moveToTrash Then
