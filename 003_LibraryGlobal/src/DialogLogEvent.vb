@@ -606,7 +606,7 @@ Public Class DialogLogEvent
             ' The grip image is drawn only when the global Splitter preference is on.
             If GetPreferences("Splitter", True, "Global") Then
                 Dim theSplitContainerVertical As SplitContainer = CType(sender, SplitContainer)
-                Dim theSplitVImage As System.Drawing.Image = My.Resources.SplitVertical
+                Using theSplitVImage As System.Drawing.Image = My.Resources.SplitVertical
 
                 ' Rearrange width for splitter
                 theSplitContainerVertical.SplitterWidth = 9
@@ -623,6 +623,7 @@ Public Class DialogLogEvent
 
                 '  Display it in splitter
                 e.Graphics.DrawImage(theSplitVImage, theImageRectangle, 0, 0, theSplitVImage.Width, theSplitVImage.Height, GraphicsUnit.Pixel)
+                End Using
             End If
         Catch ex As Exception
             AddError("LogDialog- painting vertial splitter operation failed.|" & ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
