@@ -128,7 +128,7 @@ Public Class DialogOpinion
       End If
 
       'Contrôle du login et du password
-      If Not (Len(TextLogin.Text) > 0 And Len(TextPassword.Text) > 0) Then
+      If CheckAuthentication.Checked AndAlso Not (Len(TextLogin.Text) > 0 And Len(TextPassword.Text) > 0) Then
         Exit Sub
       End If
 
@@ -167,7 +167,7 @@ Public Class DialogOpinion
     Try
       ' This opens the system's default mail client with the recipient and subject already filled
       ' in.
-      Process.Start("mailto:" & Me.TextTo.Text & "?subject=" & Me.TextSubject.Text)
+      Process.Start("mailto:" & Me.TextTo.Text & "?subject=" & Uri.EscapeDataString(Me.TextSubject.Text))
       Call System.Threading.Thread.Sleep(500)
       ' Setting DialogResult closes the modal dialog. It reports Cancel because nothing is sent
       ' from this dialog itself.
@@ -245,6 +245,7 @@ Public Class DialogOpinion
       TextLogin.Enabled = CheckAuthentication.Checked
       TextPassword.Enabled = CheckAuthentication.Checked
       CheckPassword.Enabled = CheckAuthentication.Checked
+      CheckOk()
     Catch ex As Exception
       AddError("OpinionDlg- setting authentication choice operation failed.|" + ex.Message, True, False, True, True, LogEventManagement.TypeOfLog.LogError)
     End Try
