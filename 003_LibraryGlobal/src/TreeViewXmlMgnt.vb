@@ -643,7 +643,7 @@ Public Module TreeViewXmlMgnt
                 ' catch logs it and False is returned.
                 If theSerializer IsNot Nothing Then
                     ' seach the file to load the Xml data
-                    theStream = New System.IO.FileStream(theFile, System.IO.FileMode.Open)
+                    theStream = New System.IO.FileStream(theFile, System.IO.FileMode.Open, System.IO.FileAccess.Read)
                     If theStream IsNot Nothing Then
                         ' Load the data from the Xml file reader
                         theReader = New System.Xml.XmlTextReader(theStream)
@@ -693,7 +693,7 @@ Public Module TreeViewXmlMgnt
                 theSerializer = New System.Xml.Serialization.XmlSerializer(GetType(DataTree))
                 If theSerializer IsNot Nothing Then
                     ' seach the file to load the Xml data
-                    theStream = New System.IO.FileStream(theFile, System.IO.FileMode.Open)
+                    theStream = New System.IO.FileStream(theFile, System.IO.FileMode.Open, System.IO.FileAccess.Read)
                     If theStream IsNot Nothing Then
                         ' Load the data from the Xml file reader
                         theReader = New System.Xml.XmlTextReader(theStream)
