@@ -104,6 +104,18 @@ Public Class MultiPassWordTests
             NewDatabase(f, theFile, "")
             Dim root = Tree(f).Nodes(0)
             Assert.Equal({"Info", "Stat", "Option", "Trash", "Main"}, root.Nodes.Cast(Of TreeNode)().Select(Function(n) n.ImageKey).ToArray())
+            ' a new database on that file, stopped at a wrong key confirmation, leaves the file as it was
+            Dim before = File.ReadAllBytes(theFile)
+            Click(f, "FileMenuItemClose")
+            Answering(Sub() Click(f, "FileMenuItemNew"),
+                      Function(d)
+                          ' the save dialog's question on the existing file comes from its OK, so OK is pressed after this answer
+                          Modal.Controls(d).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown AndAlso c.Visible).Text = theFile
+                          d.BeginInvoke(Sub() d.AcceptButton.PerformClick())
+                          Return True
+                      End Function,
+                      Modal.Click("Yes", "Oui"), Modal.Enter("a1"), Modal.Enter("b2"), Modal.Click("OK", "Valider"))
+            Assert.Equal(before, File.ReadAllBytes(theFile))
             NoErrors()
         Finally
             f.Dispose()
@@ -275,6 +287,12 @@ Public Class MultiPassWordTests
             list.Items(2).Selected = True
             Click(f, "ToolMPWdataCopy")
             Assert.Equal("pa55word", Clipboard.GetText())
+            ' an edit of the entry's title by a double-click is kept: leaving the entry asks first
+            list.SelectedItems.Clear()
+            list.Items.Cast(Of ListViewItem)().First(Function(i) i.ImageKey = "Main").Selected = True
+            Answering(Sub() [Call](f, "ListMPWdata_MouseDoubleClick", list, New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0)), Modal.Enter("Account2"))
+            Answering(Sub() [Select](f, "Banque"), Modal.Click("Annuler", "Cancel"))
+            Assert.Equal("Account", Tree(f).SelectedNode.Text)
             NoErrors()
         Finally
             f.Dispose()
@@ -313,6 +331,10 @@ Public Class MultiPassWordTests
             [Select](f, "Banque")
             Answering(Sub() Click(f, "ToolDataViewCategoryChange"), Modal.Enter("Money"))
             Assert.Null(Find(f, "Banque"))
+            ' the name of a sibling is refused with a message
+            [Select](f, "Money")
+            Answering(Sub() Click(f, "ToolDataViewCategoryChange"), Modal.Enter("Internet"), Modal.Click("OK", "Valider"))
+            Assert.NotNull(Find(f, "Money"))
             [Select](f, "Money")
             Answering(Sub() Click(f, "ToolDataViewCategoryDelete"), Modal.Click("Oui", "Yes", "OK", "Valider"))
             Assert.Equal("Trash", Find(f, "Money").Parent.ImageKey)

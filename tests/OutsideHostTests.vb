@@ -230,6 +230,7 @@ Public Class OutsideHostTests
     <Fact>
     Public Sub MessagesEditorMailsTheLogFromTheTraceWindow()
         Dim sender = "log." & Guid.NewGuid().ToString("N") & "@example.org"
+        Dim sendableWithoutLogin As Boolean
         UiContext()
         Dim f As New MessagesEditor.MessagesEditorForm
         Try
@@ -246,6 +247,11 @@ Public Class OutsideHostTests
                                      Box(mail, "TextFrom").Text = sender
                                      Box(mail, "TextSMTP").Text = "127.0.0.1"
                                      Box(mail, "TextPort").Text = SmtpPort
+                                     ' a server without login: OK with authentication unchecked and no account
+                                     Dim authentication = Modal.Controls(mail).OfType(Of CheckBox)().First(Function(x) x.Name = "CheckAuthentication")
+                                     authentication.Checked = False
+                                     sendableWithoutLogin = Modal.Controls(mail).OfType(Of Button)().First(Function(x) x.Name = "OK_Button").Enabled
+                                     authentication.Checked = True
                                      Box(mail, "TextLogin").Text = "tester"
                                      Box(mail, "TextPassword").Text = "secret"
                                      Return Send(mail)
@@ -258,6 +264,7 @@ Public Class OutsideHostTests
         Finally
             f.Close()
         End Try
+        Assert.True(sendableWithoutLogin)
         Dim received = ReceivedMail(sender)
         Assert.Contains("X-Stub-Rcpt-To: contact@vendor.example", received)
         Dim parts = MailParts(received)
