@@ -100,26 +100,26 @@ Public Module ListViewMgnt
     Private Sub MoveDownItem(ByRef List As ListView)
 
         If List Is Nothing = False Then
-            Dim subsq0n As Integer
-            Dim subsq1n As Integer
+            Dim selectionIndex As Integer
+            Dim subItemIndex As Integer
             Dim tempS As String
             Dim actualitem As Integer
             Dim multiSelected As Integer = List.SelectedItems.Count - 1
-            Dim selectedAray(multiSelected, 0) As String
+            Dim selectedArray(multiSelected, 0) As String
 
             ' Get the current selected item index to be swapped from the ListView
-            subsq0n = multiSelected
+            selectionIndex = multiSelected
             ' Indexes are stored in reverse, so the array starts with the bottom-most selected row
             ' and each row is swapped down before the row above it arrives. Example: rows 2 and 5
             ' selected gives {5, 2}; row 5 swaps with 6, then row 2 with 3. With no selection the
             ' upper bound is -1, the array is empty and both loops are skipped.
             For Each selitem As ListViewItem In List.SelectedItems
-                selectedAray(subsq0n, 0) = selitem.Index
-                subsq0n -= 1
+                selectedArray(selectionIndex, 0) = selitem.Index
+                selectionIndex -= 1
             Next
 
-            For subsq0n = 0 To multiSelected
-                actualitem = selectedAray(subsq0n, 0)
+            For selectionIndex = 0 To multiSelected
+                actualitem = selectedArray(selectionIndex, 0)
                 ' Only the first entry can be the last row. When it is, the move stops before any
                 ' swap, so no row of the block moves.
                 If actualitem = List.Items.Count - 1 Then
@@ -130,14 +130,14 @@ Public Module ListViewMgnt
                 ' The loop runs over the moving row's subitem count and indexes the neighbour at
                 ' the same positions, so both rows need at least that many subitems. This routine
                 ' has no error handling of its own.
-                For subsq1n = 0 To List.Items(actualitem).SubItems.Count - 1
+                For subItemIndex = 0 To List.Items(actualitem).SubItems.Count - 1
                     ' Store text of subitem into temporary string
-                    tempS = CStr(List.Items(actualitem + 1).SubItems(subsq1n).Text)
+                    tempS = CStr(List.Items(actualitem + 1).SubItems(subItemIndex).Text)
                     ' Replace text of next subitem with current subitem
-                    List.Items(actualitem + 1).SubItems(subsq1n).Text = List.Items(actualitem).SubItems(subsq1n).Text
+                    List.Items(actualitem + 1).SubItems(subItemIndex).Text = List.Items(actualitem).SubItems(subItemIndex).Text
                     ' Replace text of current subitem with next subitem, 
                     ' using text stored in temporary string
-                    List.Items(actualitem).SubItems(subsq1n).Text = tempS
+                    List.Items(actualitem).SubItems(subItemIndex).Text = tempS
                 Next
                 ' Deselect current item, and select next item
                 List.Items(actualitem + 1).Selected = True
@@ -152,7 +152,7 @@ Public Module ListViewMgnt
     End Sub
 
     Private Sub MoveUpItem(ByRef List As ListView)
-        Dim subsq1n As Integer
+        Dim subItemIndex As Integer
         Dim tempS As String
         Dim actualitem As Integer
 
@@ -167,14 +167,14 @@ Public Module ListViewMgnt
                     List.Focus()
                     Exit Sub
                 End If
-                For subsq1n = 0 To List.Items(actualitem).SubItems.Count - 1
+                For subItemIndex = 0 To List.Items(actualitem).SubItems.Count - 1
                     ' Store text of subitem into temporary string
-                    tempS = CStr(List.Items(actualitem - 1).SubItems(subsq1n).Text)
+                    tempS = CStr(List.Items(actualitem - 1).SubItems(subItemIndex).Text)
                     ' Replace text of previous subitem with current subitem
-                    List.Items(actualitem - 1).SubItems(subsq1n).Text = List.Items(actualitem).SubItems(subsq1n).Text
+                    List.Items(actualitem - 1).SubItems(subItemIndex).Text = List.Items(actualitem).SubItems(subItemIndex).Text
                     ' Replace text of current subitem with previous subitem, 
                     ' using text stored in temporary string
-                    List.Items(actualitem).SubItems(subsq1n).Text = tempS
+                    List.Items(actualitem).SubItems(subItemIndex).Text = tempS
                 Next
                 ' Deselect current item, and select previous item
                 List.Items(actualitem - 1).Selected = True
@@ -192,7 +192,7 @@ Public Module ListViewMgnt
     ''' rotated; the rows passed over shift down by one.
     ''' </summary>
     Private Sub MoveTopItem(ByRef List As ListView)
-        Dim subsq1n As Integer
+        Dim subItemIndex As Integer
         Dim tempS As String
         Dim actualitem As Integer
         Dim multiSelected As Integer
@@ -216,17 +216,17 @@ Public Module ListViewMgnt
                 ' Example with rows A B C D E and D, E selected (indexes 3 and 4): the first pass
                 ' rotates rows 0 to 3 into D A B C E, and the second rotates rows 1 to 4 into D E
                 ' A B C. Each column is rotated on its own.
-                For subsq1n = 0 To List.Items(actualitem).SubItems.Count - 1
+                For subItemIndex = 0 To List.Items(actualitem).SubItems.Count - 1
                     ' Store text of subitem into temporary string
-                    tempS = CStr(List.Items(actualitem - multiSelected).SubItems(subsq1n).Text)
+                    tempS = CStr(List.Items(actualitem - multiSelected).SubItems(subItemIndex).Text)
                     ' Replace text of target subitem with current subitem
-                    List.Items(actualitem - multiSelected).SubItems(subsq1n).Text = List.Items(actualitem).SubItems(subsq1n).Text
+                    List.Items(actualitem - multiSelected).SubItems(subItemIndex).Text = List.Items(actualitem).SubItems(subItemIndex).Text
                     ' Shift the subitems in between, 
                     ' then use text stored in temporary string
                     For q As Integer = actualitem To actualitem - multiSelected + 2 Step -1
-                        List.Items(q).SubItems(subsq1n).Text = List.Items(q - 1).SubItems(subsq1n).Text
+                        List.Items(q).SubItems(subItemIndex).Text = List.Items(q - 1).SubItems(subItemIndex).Text
                     Next
-                    List.Items(actualitem - multiSelected + 1).SubItems(subsq1n).Text = tempS
+                    List.Items(actualitem - multiSelected + 1).SubItems(subItemIndex).Text = tempS
                 Next
                 ' Deselect current item, and select target item
                 List.Items(actualitem - multiSelected).Selected = True
@@ -245,8 +245,8 @@ Public Module ListViewMgnt
     ''' subitem texts move.
     ''' </summary>
     Private Sub MoveBottomItem(ByRef List As ListView)
-        Dim subsq0n As Integer
-        Dim subsq1n As Integer
+        Dim selectionIndex As Integer
+        Dim subItemIndex As Integer
         Dim tempS As String
         Dim actualitem As Integer
         Dim maxItem As Integer
@@ -257,21 +257,21 @@ Public Module ListViewMgnt
 
             maxItem = List.Items.Count
             multiSelected = List.SelectedItems.Count - 1
-            Dim selectedAray(multiSelected, 0) As String
+            Dim selectedArray(multiSelected, 0) As String
             actualitem = List.SelectedItems.Item(List.SelectedItems.Count - 1).Index
             subSelected = 0
 
             ' Get the current selected item index to be swapped from the ListView
-            subsq0n = multiSelected
+            selectionIndex = multiSelected
             ' As in MoveDownItem, the array starts with the bottom-most selected row, so the rows
             ' are placed bottom-up.
             For Each selitem As ListViewItem In List.SelectedItems
-                selectedAray(subsq0n, 0) = selitem.Index
-                subsq0n -= 1
+                selectedArray(selectionIndex, 0) = selitem.Index
+                selectionIndex -= 1
             Next
 
-            For subsq0n = 0 To multiSelected
-                actualitem = selectedAray(subsq0n, 0)
+            For selectionIndex = 0 To multiSelected
+                actualitem = selectedArray(selectionIndex, 0)
                 If actualitem = List.Items.Count - 1 Then
                     List.Refresh()
                     List.Focus()
@@ -281,17 +281,17 @@ Public Module ListViewMgnt
                 ' subSelected. Example with rows A B C D E and B, C selected: C goes to row 4
                 ' giving A B D E C, then B goes to row 3 giving A D E B C.
                 subSelected = subSelected + 1
-                For subsq1n = 0 To List.Items(actualitem).SubItems.Count - 1
+                For subItemIndex = 0 To List.Items(actualitem).SubItems.Count - 1
                     ' Store text of subitem into temporary string
-                    tempS = CStr(List.Items(maxItem - subSelected).SubItems(subsq1n).Text)
+                    tempS = CStr(List.Items(maxItem - subSelected).SubItems(subItemIndex).Text)
                     ' Replace text of target subitem with current subitem
-                    List.Items(maxItem - subSelected).SubItems(subsq1n).Text = List.Items(actualitem).SubItems(subsq1n).Text
+                    List.Items(maxItem - subSelected).SubItems(subItemIndex).Text = List.Items(actualitem).SubItems(subItemIndex).Text
                     ' Shift the subitems in between, 
                     ' then use text stored in temporary string
                     For q As Integer = actualitem To maxItem - (subSelected + 1)
-                        List.Items(q).SubItems(subsq1n).Text = List.Items(q + 1).SubItems(subsq1n).Text
+                        List.Items(q).SubItems(subItemIndex).Text = List.Items(q + 1).SubItems(subItemIndex).Text
                     Next
-                    List.Items(maxItem - (subSelected + 1)).SubItems(subsq1n).Text = tempS
+                    List.Items(maxItem - (subSelected + 1)).SubItems(subItemIndex).Text = tempS
                 Next
                 ' Deselect current item, and select target item
                 List.Items(List.Items.Count - subSelected).Selected = True
@@ -1375,7 +1375,7 @@ Public Module ListViewMgnt
     Private Function LVimport(ByRef theList As ListView, ByVal theFile As String, Optional ByVal theSeparator As String = ";", Optional ByVal existHeader As Boolean = True, Optional ByVal clearBefore As Boolean = True) As Boolean
         Dim theResult As Boolean = False
 
-        Dim trlIn As StreamReader = Nothing
+        Dim reader As StreamReader = Nothing
 
         Try
             If theList Is Nothing Or Len(theFile) <= 0 Then
@@ -1392,11 +1392,11 @@ Public Module ListViewMgnt
             End If
 
             Dim line As String = Nothing
-            Dim tabl0() As String
+            Dim lineFields() As String
             Dim thisStream As Stream = File.OpenRead(theFile)
             ' Encoding.Default is the system ANSI code page, the same encoding LVexport writes.
-            trlIn = New StreamReader(thisStream, System.Text.Encoding.Default)
-            trlIn.BaseStream.Seek(0, SeekOrigin.Begin)
+            reader = New StreamReader(thisStream, System.Text.Encoding.Default)
+            reader.BaseStream.Seek(0, SeekOrigin.Begin)
 
             ' Clearing happens only after the path, separator and file checks, so a failed check
             ' leaves the list untouched.
@@ -1404,46 +1404,46 @@ Public Module ListViewMgnt
 
             If existHeader = False Then GoTo nextRL
 
-            line = trlIn.ReadLine
-            tabl0 = Split(line, theSeparator)
+            line = reader.ReadLine
+            lineFields = Split(line, theSeparator)
             ' create columns
-            If theList.Columns.Count = 0 And tabl0.Length > 0 Then
-                For q As Integer = 1 To tabl0.Length
+            If theList.Columns.Count = 0 And lineFields.Length > 0 Then
+                For q As Integer = 1 To lineFields.Length
                     theList.Columns.Add("item #" & q)
                 Next
             End If
             ' set columns
-            If tabl0.Length <> theList.Columns.Count Then GoTo nextRL
+            If lineFields.Length <> theList.Columns.Count Then GoTo nextRL
             Dim p As Integer = 0
             For Each headr As ColumnHeader In theList.Columns
-                headr.Text = tabl0(p)
+                headr.Text = lineFields(p)
                 p += 1
             Next
 
 nextRL:
             'read line by line
-            While trlIn.Peek > -1
-                line = trlIn.ReadLine
+            While reader.Peek > -1
+                line = reader.ReadLine
 
                 ' Lines without the separator are skipped, so a one-column file imports nothing.
                 If line.Contains(theSeparator) = False Then GoTo nextR0
 
-                tabl0 = Split(line, theSeparator)
+                lineFields = Split(line, theSeparator)
                 ' create columns
-                If theList.Columns.Count = 0 And tabl0.Length > 0 Then
-                    For q As Integer = 1 To tabl0.Length
+                If theList.Columns.Count = 0 And lineFields.Length > 0 Then
+                    For q As Integer = 1 To lineFields.Length
                         theList.Columns.Add("item #" & q)
                     Next
                 End If
                 ' set columns
-                If tabl0.Length > theList.Columns.Count Then
-                    Array.Resize(tabl0, theList.Columns.Count)
+                If lineFields.Length > theList.Columns.Count Then
+                    Array.Resize(lineFields, theList.Columns.Count)
                 End If
-                If tabl0.Length <> theList.Columns.Count Then GoTo nextR0
-                Dim theItem As ListViewItem = theList.Items.Add(tabl0(0))
-                If tabl0.Length > 1 Then
-                    For q As Integer = 1 To tabl0.Length - 1
-                        theItem.SubItems.Add(tabl0(q))
+                If lineFields.Length <> theList.Columns.Count Then GoTo nextR0
+                Dim theItem As ListViewItem = theList.Items.Add(lineFields(0))
+                If lineFields.Length > 1 Then
+                    For q As Integer = 1 To lineFields.Length - 1
+                        theItem.SubItems.Add(lineFields(q))
                     Next
                 End If
 
@@ -1458,9 +1458,9 @@ nextR0:
             AddError("LstV- import file operation failed: " & ex.Message & "|" & theFile, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
         Finally
             ' Closing the reader also closes the file stream it wraps.
-            If trlIn Is Nothing = False Then
-                trlIn.Close()
-                trlIn = Nothing
+            If reader Is Nothing = False Then
+                reader.Close()
+                reader = Nothing
             End If
         End Try
 
