@@ -13,7 +13,7 @@ Public Module DataImport
         ImportCSVfileToDataTable = Nothing
 
         Dim fs As Stream = Nothing
-        Dim raf As StreamReader = Nothing
+        Dim reader As StreamReader = Nothing
 
         Try
             If Not File.Exists(theFile) Then Exit Function
@@ -26,8 +26,8 @@ Public Module DataImport
 
             ' Decodes with the system ANSI code page unless the file starts with a byte order
             ' mark.
-            raf = New StreamReader(fs, Encoding.Default)
-            If raf Is Nothing Then
+            reader = New StreamReader(fs, Encoding.Default)
+            If reader Is Nothing Then
                 ErrorListMgnt.AddError(InfoLabel & "- openning import file operation failed." & "|" & theFile, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
                 Exit Function
             End If
@@ -41,9 +41,9 @@ Public Module DataImport
             Dim tmpL() As String
             Dim row As DataRow
 
-            Do While raf.Peek > -1
+            Do While reader.Peek > -1
                 ' Fields are split on the separator string, so "a;b;c" yields three fields.
-                tmpL = StringMgnt.RemoveQuotes(Split(raf.ReadLine, CsvSeparator))
+                tmpL = StringMgnt.RemoveQuotes(Split(reader.ReadLine, CsvSeparator))
                 ' Only the first line can become the header, and only when existHeader is set.
                 ' Duplicate header names throw, and the error is logged.
                 If (existHeader And ImportCSVfileToDataTable.Columns.Count <= 0) Then
@@ -80,11 +80,11 @@ Public Module DataImport
         Catch ex As Exception
             ErrorListMgnt.AddError(InfoLabel & "- importing CSV file content to Data Table operation failed: " & theFile & "|" & ex.Message, False, False, True, True, LogEventManagement.TypeOfLog.LogError)
         Finally
-            If raf IsNot Nothing Then
+            If reader IsNot Nothing Then
                 ' Closing the reader also closes the underlying file stream.
-                raf.Close()
+                reader.Close()
             End If
-            raf = Nothing
+            reader = Nothing
         End Try
     End Function
 
