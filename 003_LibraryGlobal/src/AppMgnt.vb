@@ -563,19 +563,19 @@ Public Module AppMgnt
 	Public Function GetSystemProcessor() As String
 		Dim theResult As String = Nothing
 
-		Dim aquery As ObjectQuery
-		Dim amos As ManagementObjectSearcher
+		Dim query As ObjectQuery
+		Dim searcher As ManagementObjectSearcher
 		Try
-			aquery = New SelectQuery("SELECT * FROM Win32_Processor")
-			amos = New System.Management.ManagementObjectSearcher(aquery)
+			query = New SelectQuery("SELECT * FROM Win32_Processor")
+			searcher = New System.Management.ManagementObjectSearcher(query)
 
-			If Not amos Is Nothing Then
-				For Each abo As ManagementBaseObject In amos.Get
+			If Not searcher Is Nothing Then
+				For Each managementObject As ManagementBaseObject In searcher.Get
 					' This assigns rather than appends, so with several processors only the last
 					' one's text is kept.
-					theResult = "Processor: " & abo.Properties("Name").Value.ToString
-					theResult += ControlChars.NewLine & "Type: " & abo.Properties("Caption").Value.ToString
-					theResult += ControlChars.NewLine & "Manufacter: " & abo.Properties("Manufacturer").Value.ToString
+					theResult = "Processor: " & managementObject.Properties("Name").Value.ToString
+					theResult += ControlChars.NewLine & "Type: " & managementObject.Properties("Caption").Value.ToString
+					theResult += ControlChars.NewLine & "Manufacter: " & managementObject.Properties("Manufacturer").Value.ToString
 				Next
 			End If
 		Catch ex As Exception
@@ -587,28 +587,28 @@ Public Module AppMgnt
 	Public Function GetSystemDrive() As String
 		Dim theResult As String = Nothing
 
-		Dim aquery As ObjectQuery
-		Dim amos As ManagementObjectSearcher
-		Dim abo As ManagementBaseObject
+		Dim query As ObjectQuery
+		Dim searcher As ManagementObjectSearcher
+		Dim managementObject As ManagementBaseObject
 		Try
-			aquery = New SelectQuery("SELECT * FROM Win32_DiskDrive")
-			amos = New System.Management.ManagementObjectSearcher(aquery)
-			If Not amos Is Nothing Then
-				For Each abo In amos.Get
+			query = New SelectQuery("SELECT * FROM Win32_DiskDrive")
+			searcher = New System.Management.ManagementObjectSearcher(query)
+			If Not searcher Is Nothing Then
+				For Each managementObject In searcher.Get
 					' Each entry starts with a newline, so a non-empty result begins with one. A
 					' Nothing Caption throws, and the catch returns the drives gathered so far.
 					theResult += ControlChars.NewLine & _
 					"Disk drive: " & _
-					abo.Properties("Caption").Value.ToString
+					managementObject.Properties("Caption").Value.ToString
 				Next
 			End If
-			aquery = New SelectQuery("SELECT * FROM Win32_CdromDrive")
-			amos = New System.Management.ManagementObjectSearcher(aquery)
-			If Not amos Is Nothing Then
-				For Each abo In amos.Get
+			query = New SelectQuery("SELECT * FROM Win32_CdromDrive")
+			searcher = New System.Management.ManagementObjectSearcher(query)
+			If Not searcher Is Nothing Then
+				For Each managementObject In searcher.Get
 					theResult += ControlChars.NewLine & _
 					"Optical drive: " & _
-					abo.Properties("Caption").Value.ToString
+					managementObject.Properties("Caption").Value.ToString
 				Next
 			End If
 		Catch ex As Exception
@@ -620,15 +620,15 @@ Public Module AppMgnt
 	Public Function GetSystemNetworkCard() As String
 		Dim theResult As String = Nothing
 
-		Dim aquery As ObjectQuery
-		Dim amos As ManagementObjectSearcher
+		Dim query As ObjectQuery
+		Dim searcher As ManagementObjectSearcher
 		Try
-			aquery = New SelectQuery("SELECT * FROM Win32_NetworkAdapter")
-			amos = New ManagementObjectSearcher(aquery)
-			If Not amos Is Nothing Then
-				For Each abo As ManagementBaseObject In amos.Get
+			query = New SelectQuery("SELECT * FROM Win32_NetworkAdapter")
+			searcher = New ManagementObjectSearcher(query)
+			If Not searcher Is Nothing Then
+				For Each managementObject As ManagementBaseObject In searcher.Get
 					theResult += ControlChars.NewLine & _
-					"Network card: " + abo.Properties("Caption").Value.ToString
+					"Network card: " + managementObject.Properties("Caption").Value.ToString
 				Next
 			End If
 		Catch ex As Exception
@@ -640,15 +640,15 @@ Public Module AppMgnt
 	Public Function GetSystemVideoCard() As String
 		Dim theResult As String = Nothing
 
-		Dim aquery As ObjectQuery
-		Dim amos As ManagementObjectSearcher
+		Dim query As ObjectQuery
+		Dim searcher As ManagementObjectSearcher
 		Try
-			aquery = New SelectQuery("SELECT * FROM Win32_VideoController")
-			amos = New ManagementObjectSearcher(aquery)
-			If Not amos Is Nothing Then
-				For Each abo As ManagementBaseObject In amos.Get
+			query = New SelectQuery("SELECT * FROM Win32_VideoController")
+			searcher = New ManagementObjectSearcher(query)
+			If Not searcher Is Nothing Then
+				For Each managementObject As ManagementBaseObject In searcher.Get
 					theResult += ControlChars.NewLine & _
-					"Video card: " & abo.Properties("Caption").Value.ToString
+					"Video card: " & managementObject.Properties("Caption").Value.ToString
 				Next
 			End If
 		Catch ex As Exception
@@ -660,17 +660,17 @@ Public Module AppMgnt
 	Public Function GetSystemMainBoardCard() As String
 		Dim theResult As String = Nothing
 
-		Dim aquery As ObjectQuery
-		Dim amos As ManagementObjectSearcher
+		Dim query As ObjectQuery
+		Dim searcher As ManagementObjectSearcher
 		Try
-			aquery = New SelectQuery("SELECT * FROM Win32_BaseBoard")
-			amos = New ManagementObjectSearcher(aquery)
-			If Not amos Is Nothing Then
-				For Each abo As ManagementBaseObject In amos.Get
+			query = New SelectQuery("SELECT * FROM Win32_BaseBoard")
+			searcher = New ManagementObjectSearcher(query)
+			If Not searcher Is Nothing Then
+				For Each managementObject As ManagementBaseObject In searcher.Get
 					theResult += ControlChars.NewLine & _
-					"Manufacturer: " & abo.Properties("Manufacturer").Value.ToString
+					"Manufacturer: " & managementObject.Properties("Manufacturer").Value.ToString
 					theResult += ControlChars.NewLine & _
-					"Model : " & abo.Properties("Product").Value.ToString
+					"Model : " & managementObject.Properties("Product").Value.ToString
 				Next
 			End If
 
@@ -709,12 +709,12 @@ Public Module AppMgnt
 						For Each Uniip As UnicastIPAddressInformation In Netwk.GetIPProperties.UnicastAddresses
 							If Uniip.Address.ToString = fromIP Then
 								Dim myAdresse As String = Nothing
-								Dim strCurrentMACaddress As Byte() = Netwk.GetPhysicalAddress.GetAddressBytes()
+								Dim macBytes As Byte() = Netwk.GetPhysicalAddress.GetAddressBytes()
 								' Builds the dashed form, e.g. 00-1A-2B-3C-4D-5E, only for the
 								' adapter that owns fromIP.
-								For I As Integer = 0 To strCurrentMACaddress.Length - 1
-									myAdresse += String.Format("{0}", strCurrentMACaddress(I).ToString("X2"))
-									If I <> strCurrentMACaddress.Length - 1 Then
+								For I As Integer = 0 To macBytes.Length - 1
+									myAdresse += String.Format("{0}", macBytes(I).ToString("X2"))
+									If I <> macBytes.Length - 1 Then
 										myAdresse += "-"
 									End If
 								Next
