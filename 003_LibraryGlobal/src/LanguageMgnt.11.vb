@@ -67,15 +67,15 @@ Partial Public Module LanguageMgnt
                 ' into Case Else and are only logged.
                 Select Case typeControl
                     Case "System.Windows.Forms.ContextMenuStrip"
-                        Dim thems As ContextMenuStrip = CTypeDynamic(Of ContextMenuStrip)(componentForm)
-                        ReadItemsColl(thems.Items, theLabelControl)
+                        Dim contextMenu As ContextMenuStrip = CTypeDynamic(Of ContextMenuStrip)(componentForm)
+                        ReadItemsColl(contextMenu.Items, theLabelControl)
                     Case "System.Windows.Forms.NotifyIcon"
-                        Dim thems As NotifyIcon = CTypeDynamic(Of NotifyIcon)(componentForm)
-                        If thems.ContextMenuStrip IsNot Nothing Then
-                            ReadItemsColl(thems.ContextMenuStrip.Items, theLabelControl)
+                        Dim notifyIcon As NotifyIcon = CTypeDynamic(Of NotifyIcon)(componentForm)
+                        If notifyIcon.ContextMenuStrip IsNot Nothing Then
+                            ReadItemsColl(notifyIcon.ContextMenuStrip.Items, theLabelControl)
                         End If
                     Case "System.Windows.Forms.ToolTip"
-                        Dim thems As ToolTip = CTypeDynamic(Of ToolTip)(componentForm)
+                        Dim toolTip As ToolTip = CTypeDynamic(Of ToolTip)(componentForm)
                         ' Keys come from theControlList, so a tip stored under a name absent from
                         ' theControlList is never applied. For each name the search stops at the
                         ' first control that takes the tip.
@@ -83,13 +83,13 @@ Partial Public Module LanguageMgnt
                             If theLabelControl.theTipList.ContainsKey(keyControl) Then
                                 For Each ctl As Control In theForm.Controls
                                     If ctl.Name = keyControl Then
-                                        thems.SetToolTip(ctl, theLabelControl.theTipList.Item(keyControl))
+                                        toolTip.SetToolTip(ctl, theLabelControl.theTipList.Item(keyControl))
                                         Exit For
                                     Else
                                         Select Case ctl.GetType.FullName
                                             Case "System.Windows.Forms.StatusStrip"
-                                                Dim sttps As StatusStrip = CTypeDynamic(Of StatusStrip)(ctl)
-                                                If SetTipControl(sttps.Items, thems, theLabelControl, keyControl) = False Then
+                                                Dim statusStrip As StatusStrip = CTypeDynamic(Of StatusStrip)(ctl)
+                                                If SetTipControl(statusStrip.Items, toolTip, theLabelControl, keyControl) = False Then
                                                     ' Continue For moves on to the next top-level
                                                     ' control of the form, not to the next key.
                                                     Continue For
@@ -98,13 +98,13 @@ Partial Public Module LanguageMgnt
                                                 ' outer loop goes on with the next key.
                                                 Exit For
                                             Case "System.Windows.Forms.ToolStrip"
-                                                Dim sttps As ToolStrip = CTypeDynamic(Of ToolStrip)(ctl)
-                                                If SetTipControl(sttps.Items, thems, theLabelControl, keyControl) = False Then
+                                                Dim toolStrip As ToolStrip = CTypeDynamic(Of ToolStrip)(ctl)
+                                                If SetTipControl(toolStrip.Items, toolTip, theLabelControl, keyControl) = False Then
                                                     Continue For
                                                 End If
                                                 Exit For
                                             Case Else
-                                                If SetTipControl(ctl.Controls, thems, theLabelControl, keyControl) = True Then
+                                                If SetTipControl(ctl.Controls, toolTip, theLabelControl, keyControl) = True Then
                                                     Exit For
                                                 End If
                                         End Select
@@ -222,15 +222,15 @@ Partial Public Module LanguageMgnt
                     Select Case compAdd.GetType.FullName
                         Case "System.Windows.Forms.ImageList", "System.Windows.Forms.Timer"
                         Case "System.Windows.Forms.ContextMenuStrip"
-                            Dim thems As ContextMenuStrip = CTypeDynamic(Of ContextMenuStrip)(compAdd)
-                            LoadItemsColl(thems.Items, theLabelControl, forceLoading)
+                            Dim contextMenu As ContextMenuStrip = CTypeDynamic(Of ContextMenuStrip)(compAdd)
+                            LoadItemsColl(contextMenu.Items, theLabelControl, forceLoading)
                         Case "System.Windows.Forms.NotifyIcon"
-                            Dim thems As NotifyIcon = CTypeDynamic(Of NotifyIcon)(compAdd)
-                            If thems.ContextMenuStrip IsNot Nothing Then
-                                LoadItemsColl(thems.ContextMenuStrip.Items, theLabelControl, forceLoading)
+                            Dim notifyIcon As NotifyIcon = CTypeDynamic(Of NotifyIcon)(compAdd)
+                            If notifyIcon.ContextMenuStrip IsNot Nothing Then
+                                LoadItemsColl(notifyIcon.ContextMenuStrip.Items, theLabelControl, forceLoading)
                             End If
                         Case "System.Windows.Forms.ToolTip"
-                            Dim thems As ToolTip = CTypeDynamic(Of ToolTip)(compAdd)
+                            Dim toolTip As ToolTip = CTypeDynamic(Of ToolTip)(compAdd)
 
                             Dim theTip As String = Nothing
 
@@ -247,7 +247,7 @@ Partial Public Module LanguageMgnt
                                     ' is left as it is, whatever forceLoading says.
                                     ctlTool = GeControlByName(theForm.Controls, labelName)
                                     If ctlTool IsNot Nothing Then
-                                        theTip = thems.GetToolTip(ctlTool)
+                                        theTip = toolTip.GetToolTip(ctlTool)
                                         ' Len treats Nothing and "" alike, so a control without a
                                         ' tooltip counts as empty.
                                         If Len(theTip) > 0 Then
@@ -264,7 +264,7 @@ Partial Public Module LanguageMgnt
                                     If forceLoading = True Then
                                         ctlTool = GeControlByName(theForm.Controls, labelName)
                                         If ctlTool IsNot Nothing Then
-                                            theTip = thems.GetToolTip(ctlTool)
+                                            theTip = toolTip.GetToolTip(ctlTool)
                                             If Len(theTip) > 0 Then
                                                 theLabelControl.theTipList.Item(labelName) = theTip
                                                 theLabelControl.theTipListChanged = Now
