@@ -148,14 +148,14 @@ Partial Public Class MultiPassWordForm
                 End If
             End If
             If DisplayMenuItemSimplyGUI.Checked And ListViewEasyPassword.SelectedItems.Count > 0 Then
-                Dim theVLp As ListViewGroup = ListViewEasyPassword.SelectedItems(0).Group
+                Dim theGroup As ListViewGroup = ListViewEasyPassword.SelectedItems(0).Group
                 ListViewEasyPassword.Items.Remove(ListViewEasyPassword.SelectedItems(0))
-                If theVLp IsNot Nothing Then
+                If theGroup IsNot Nothing Then
                     ' A group left with no items gets an empty placeholder item so the group
                     ' itself stays shown in the list.
-                    If theVLp.Items.Count <= 0 Then
+                    If theGroup.Items.Count <= 0 Then
                         Dim newItem As ListViewItem = ListViewEasyPassword.Items.Add("")
-                        If newItem IsNot Nothing Then newItem.Group = theVLp
+                        If newItem IsNot Nothing Then newItem.Group = theGroup
                     End If
                 End If
             End If
