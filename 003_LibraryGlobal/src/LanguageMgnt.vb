@@ -361,12 +361,12 @@ Partial Public Module LanguageMgnt
             End If
 
             If currentLanguage IsNot Nothing Then
-                Dim mgnt1 As String = Replace(currentLanguage.GetFormMessage(formName, idName1, countryName), "[BR]", vbCrLf)
+                Dim firstMessage As String = Replace(currentLanguage.GetFormMessage(formName, idName1, countryName), "[BR]", vbCrLf)
                 ' The first text is joined with a line break only when it is non-empty and not
                 ' unkownValue, while the second text is always appended. For example, "A" and "B"
                 ' give "A" & vbCrLf & "B", and an unknown first id gives just "B". The result
                 ' equals unkownValue only when the second lookup also failed.
-                theMessage = If(Len(mgnt1) > 0 And mgnt1 <> unkownValue, mgnt1 & vbCrLf, "") &
+                theMessage = If(Len(firstMessage) > 0 And firstMessage <> unkownValue, firstMessage & vbCrLf, "") &
                         Replace(currentLanguage.GetFormMessage(formName, idName2, countryName), "[BR]", vbCrLf)
             End If
 
