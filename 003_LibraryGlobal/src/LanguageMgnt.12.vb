@@ -56,36 +56,36 @@ Partial Public Module LanguageMgnt
                 AddError(InfoLabel & "- ToolStripSplitButton items reading: " & dropDownItemsList.Text & "|" & ex.Message, False, False, True, True, TypeOfLog.LogError)
             End Try
         End Sub
-        Private Sub ReadStripItems(ByRef dropDowmnItemsList As System.Windows.Forms.ToolStripMenuItem, ByVal theLabelControl As LabelControl, Optional ByVal dontLoadEmptyLabel As Boolean = True)
+        Private Sub ReadStripItems(ByRef dropDownItemsList As System.Windows.Forms.ToolStripMenuItem, ByVal theLabelControl As LabelControl, Optional ByVal dontLoadEmptyLabel As Boolean = True)
             Try
-                If Not dropDowmnItemsList Is Nothing Then
-                    ReadItemsColl(dropDowmnItemsList.DropDownItems, theLabelControl, dontLoadEmptyLabel)
+                If Not dropDownItemsList Is Nothing Then
+                    ReadItemsColl(dropDownItemsList.DropDownItems, theLabelControl, dontLoadEmptyLabel)
                 End If
             Catch ex As Exception
-                AddError(InfoLabel & "- submenu items reading: " & dropDowmnItemsList.Text & "|" & ex.Message, False, False, True, True, TypeOfLog.LogError)
+                AddError(InfoLabel & "- submenu items reading: " & dropDownItemsList.Text & "|" & ex.Message, False, False, True, True, TypeOfLog.LogError)
             End Try
 
         End Sub
         ''' <summary>
         ''' Copies the drop-down item texts into the label control; a null control is a no-op.
         ''' </summary>
-        Private Sub LoadStripItems(ByVal dropDowmnItemsList As System.Windows.Forms.ToolStripSplitButton, ByRef theLabelControl As LabelControl, Optional ByVal forceLoading As Boolean = False)
+        Private Sub LoadStripItems(ByVal dropDownItemsList As System.Windows.Forms.ToolStripSplitButton, ByRef theLabelControl As LabelControl, Optional ByVal forceLoading As Boolean = False)
             Try
-                If Not dropDowmnItemsList Is Nothing Then
-                    LoadItemsColl(dropDowmnItemsList.DropDownItems, theLabelControl, forceLoading)
+                If Not dropDownItemsList Is Nothing Then
+                    LoadItemsColl(dropDownItemsList.DropDownItems, theLabelControl, forceLoading)
                 End If
             Catch ex As Exception
-                AddError(InfoLabel & "- subSplitMenu items loading: " & dropDowmnItemsList.Text & "|" & ex.Message, False, False, True, True, TypeOfLog.LogError)
+                AddError(InfoLabel & "- subSplitMenu items loading: " & dropDownItemsList.Text & "|" & ex.Message, False, False, True, True, TypeOfLog.LogError)
             End Try
 
         End Sub
-        Private Sub LoadStripItems(ByVal dropDowmnItemsList As System.Windows.Forms.ToolStripMenuItem, ByRef theLabelControl As LabelControl, Optional ByVal forceLoading As Boolean = False)
+        Private Sub LoadStripItems(ByVal dropDownItemsList As System.Windows.Forms.ToolStripMenuItem, ByRef theLabelControl As LabelControl, Optional ByVal forceLoading As Boolean = False)
             Try
-                If Not dropDowmnItemsList Is Nothing Then
-                    LoadItemsColl(dropDowmnItemsList.DropDownItems, theLabelControl, forceLoading)
+                If Not dropDownItemsList Is Nothing Then
+                    LoadItemsColl(dropDownItemsList.DropDownItems, theLabelControl, forceLoading)
                 End If
             Catch ex As Exception
-                AddError(InfoLabel & "- dropDown menu items loading: " & dropDowmnItemsList.Text & "|" & ex.Message, False, False, True, True, TypeOfLog.LogError)
+                AddError(InfoLabel & "- dropDown menu items loading: " & dropDownItemsList.Text & "|" & ex.Message, False, False, True, True, TypeOfLog.LogError)
             End Try
 
         End Sub
