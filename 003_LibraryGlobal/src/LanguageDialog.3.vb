@@ -571,7 +571,7 @@ Partial Public Class LanguageDialog
         End Try
     End Sub
 
-    Private Sub LangageDialog_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
+    Private Sub LanguageDialog_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
         Try
 
             ' force display of current language labels
