@@ -595,8 +595,8 @@ Public Module ClassCategoryMgnt
             '   (</Root>)
             DeleteXmlNode = False
             If theXml IsNot Nothing Then
-                Dim _aut1 As Boolean = theXml.AutoFileLoading
-                Dim _aut2 As Boolean = theXml.AutoFileSaving
+                Dim savedAutoLoading As Boolean = theXml.AutoFileLoading
+                Dim savedAutoSaving As Boolean = theXml.AutoFileSaving
                 ' The auto load and save flags are turned off for the operation and restored in
                 ' Finally, so the caller's settings come back even after an exception.
                 Try
@@ -623,8 +623,8 @@ Public Module ClassCategoryMgnt
                 Catch ex As Exception
                     ErrorListMgnt.AddError(Me.InfoLabel & "- deleting Xml Category data operation failed.|" & ex.Message, False, False, True, True, TypeOfLog.LogError)
                 Finally
-                    theXml.AutoFileLoading = _aut1
-                    theXml.AutoFileSaving = _aut2
+                    theXml.AutoFileLoading = savedAutoLoading
+                    theXml.AutoFileSaving = savedAutoSaving
                 End Try
             End If
         End Function
@@ -656,8 +656,8 @@ Public Module ClassCategoryMgnt
             '   (</Contact></Root>)
             PushToXml = False
             If theXml IsNot Nothing Then
-                Dim _aut1 As Boolean = theXml.AutoFileLoading
-                Dim _aut2 As Boolean = theXml.AutoFileSaving
+                Dim savedAutoLoading As Boolean = theXml.AutoFileLoading
+                Dim savedAutoSaving As Boolean = theXml.AutoFileSaving
                 Try
                     theXml.AutoFileLoading = False
                     theXml.AutoFileSaving = False
@@ -709,8 +709,8 @@ Public Module ClassCategoryMgnt
                 Catch ex As Exception
                     ErrorListMgnt.AddError(Me.InfoLabel & "- pushing Xml category data operation failed.|" & ex.Message, False, False, True, True, TypeOfLog.LogError)
                 Finally
-                    theXml.AutoFileLoading = _aut1
-                    theXml.AutoFileSaving = _aut2
+                    theXml.AutoFileLoading = savedAutoLoading
+                    theXml.AutoFileSaving = savedAutoSaving
                 End Try
             End If
         End Function
