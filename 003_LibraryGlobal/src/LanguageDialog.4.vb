@@ -219,13 +219,13 @@ Partial Public Class LanguageDialog
 				End If
 
 				'3--MESSAGE management
-				Dim windowT As String = WindowList.Text
+				Dim currentWindow As String = WindowList.Text
 				Me.DataGridMessage.AllowUserToAddRows = False
 				Me.WindowList.Items.Clear()
 				DataGridMessage.Rows.Clear()
 				DataGridControl.Rows.Clear()
 				If TabDatabase.TabPages.ContainsKey("TabPageWindow") Then
-					Me.UpdateFormList(windowT)
+					Me.UpdateFormList(currentWindow)
 				End If
 
 				' Statistics are built from WindowList, so they depend on UpdateFormList having
@@ -238,12 +238,12 @@ Partial Public Class LanguageDialog
 				WindowNameLabelCount.Text = Me.WindowList.Items.Count.ToString
 
 				'4--CLASS management
-				Dim ClassT As String = Me.ClassList.Text
+				Dim currentClass As String = Me.ClassList.Text
 				Me.DataGridClass.AllowUserToAddRows = False
 				Me.ClassList.Items.Clear()
 				DataGridClass.Rows.Clear()
 				If TabDatabase.TabPages.ContainsKey("TabPageClass") Then
-					Me.UpdateClassList(ClassT)
+					Me.UpdateClassList(currentClass)
 				End If
 
 				CountryDisplay.Tag = CountryDisplay.Text
