@@ -615,7 +615,7 @@ Partial Public Class MultiPassWordForm
                 Exit Function
             End If
 
-            ' initialize issue
+            ' Nothing is added while the entry list holds no rows.
             If ListMPWdata.Items.Count > 0 Then
 
                 ' form title and login
