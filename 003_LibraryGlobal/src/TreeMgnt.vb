@@ -1299,25 +1299,25 @@ End_Function:
 
                 'Ajout photo
                 If Len(smallIcon) > 0 Then
-                    theNode.ImageKey = CStr(smallIcon)
+                    theNode.ImageKey = smallIcon
                 Else
                     Select Case typeIcon
                         Case IconType.iconRoot
-                            theNode.ImageKey = CStr(cIcoRoot)
-                            theNode.SelectedImageKey = CStr(cIcoRoot)
+                            theNode.ImageKey = cIcoRoot
+                            theNode.SelectedImageKey = cIcoRoot
                         Case IconType.iconFolder
-                            theNode.ImageKey = CStr(cIcoFolder)
-                            theNode.SelectedImageKey = CStr(cIcoFolder)
+                            theNode.ImageKey = cIcoFolder
+                            theNode.SelectedImageKey = cIcoFolder
                         Case IconType.iconFolderEmpty
-                            theNode.ImageKey = CStr(cIcoFolderEmpty)
-                            theNode.SelectedImageKey = CStr(cIcoFolderEmpty)
+                            theNode.ImageKey = cIcoFolderEmpty
+                            theNode.SelectedImageKey = cIcoFolderEmpty
                         Case IconType.iconFile
-                            theNode.ImageKey = CStr(cIcoFile)
-                            theNode.SelectedImageKey = CStr(cIcoFile)
+                            theNode.ImageKey = cIcoFile
+                            theNode.SelectedImageKey = cIcoFile
                     End Select
                 End If
                 If Len(selIcon) > 0 Then
-                    theNode.SelectedImageKey = CStr(selIcon)
+                    theNode.SelectedImageKey = selIcon
                 End If
 
                 'Ajout valeur
@@ -1404,8 +1404,8 @@ End_Function:
                     If Not tempNode_files Is Nothing Then
                         bResult = ExploreTheDir(theName, tempNode_files, addFileNode)
                         If tempNode_files.Nodes.Count > 0 Then
-                            tempNode_files.ImageKey = CStr(cIcoFolder)
-                            tempNode_files.SelectedImageKey = CStr(cIcoFolder)
+                            tempNode_files.ImageKey = cIcoFolder
+                            tempNode_files.SelectedImageKey = cIcoFolder
                         End If
 
                     End If
