@@ -399,7 +399,7 @@ continueLabel:
             ' Besides updating the title with the path, the path is added to the recent files menu
             ' of this form and stored as LastDatabase. Both happen before the main interface is
             ' enabled.
-            PreferencesMgnt.AddRecentFile(Me.defaultDatabase, DirectCast(Me, Form))
+            PreferencesMgnt.AddRecentFile(Me.defaultDatabase, Me)
             PreferencesMgnt.SetPreferences("LastDatabase", Me.defaultDatabase, "Global")
             ' The main interface is enabled only after the file name has been recorded.
             Call MainGUIenable(True)
