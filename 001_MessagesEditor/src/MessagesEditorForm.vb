@@ -1550,9 +1550,8 @@ Ending:
             ButtonStatusTraceActivate.Checked = Not ButtonStatusTraceActivate.Checked
             logActivity = ButtonStatusTraceActivate.Checked
             ButtonStatusTraceDisplay.Enabled = logActivity
-            ' The open database keeps its own logging flag, so it is updated as well. The cast
-            ' requires Language to derive from ClassLogIt.
-            If currentLanguageDB IsNot Nothing Then DirectCast(currentLanguageDB, LibraryGlobal.LogEventManagement.ClassLogIt).logActivity = logActivity
+            ' The open database keeps its own logging flag, so it is updated as well.
+            If currentLanguageDB IsNot Nothing Then currentLanguageDB.logActivity = logActivity
             StartOrStopLog(Not logActivity) ' Demande inversée requise...
 
             If theAppPrefs IsNot Nothing Then
