@@ -607,7 +607,7 @@ Public NotInheritable Class AboutSoftwareDialog
             ' - Project->Properties->Application->Assembly Information
             ' - AssemblyInfo.vb
 
-            Me.Text = LanguageMgnt.GetMessage(CInt(ENUM_MSG.M0072_ABOUT), Nothing) & " " & thisTitle
+            Me.Text = LanguageMgnt.GetMessage(ENUM_MSG.M0072_ABOUT, Nothing) & " " & thisTitle
             Me.LabelProductName.Text = My.Application.Info.ProductName
 
             Me.LabelVersion.Text = String.Format("Version {0}", My.Application.Info.Version.ToString)
@@ -635,7 +635,7 @@ Public NotInheritable Class AboutSoftwareDialog
                 LabelInfo.Text &= Environment.NewLine & PreferencesMgnt.GetPreferences("Label" & 2, "Freeware", "Licence")
             End If
 
-            OKButton.Text = LanguageMgnt.GetMessage(CInt(ENUM_MSG.M0033_OK), Nothing)
+            OKButton.Text = LanguageMgnt.GetMessage(ENUM_MSG.M0033_OK, Nothing)
 
             ' GetEntryAssembly can return Nothing, for example when the process was started from
             ' unmanaged code. The executing assembly is used then.
