@@ -150,7 +150,7 @@ Partial Public Class MultiPassWordForm
                     If Not (bCryptIt = True) Then
 
                         ' Not crypted, ask password
-                        _theCryptKey = DialogMgnt.DialogText(LanguageMgnt.GetMessage(73), Path.GetFileName(theFile))
+                        _theCryptKey = DialogMgnt.DialogText(LanguageMgnt.GetMessage(MessageNumber.Password_decrypt), Path.GetFileName(theFile))
 
                     End If
 

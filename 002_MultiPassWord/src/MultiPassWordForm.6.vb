@@ -298,7 +298,7 @@ Partial Public Class MultiPassWordForm
             ' XML header: <?xml version="1.0" standalone="yes" ?>							                            
             If (LibraryGlobal.FileMgnt.GetBytesFile(MyDialog, Len("<?xml")).ToUpper <> "<?xml".ToUpper) Then
 
-                Dim the_msg As String = LanguageMgnt.GetFormMessage(theFormName, 46) + LanguageMgnt.GetMessage(73) ' cGUIencrypted = "GUI - encrypt content of the file  ? "	73)
+                Dim the_msg As String = LanguageMgnt.GetFormMessage(theFormName, 46) + LanguageMgnt.GetMessage(MessageNumber.Password_decrypt) ' cGUIencrypted = "GUI - encrypt content of the file  ? "	73)
                 Dim the_title_info As String = System.IO.Path.GetFileName(MyDialog)
                 Dim first_icon_ok As Boolean = True
                 Dim second_icon_ok As Boolean = True
