@@ -147,7 +147,7 @@ Partial Public Module LanguageMgnt
                 SetMessage(71, "Non", myCountry, updateMsg)
                 SetMessage(72, "À propos de", myCountry, updateMsg)
 
-                SetMessage(73, "Entrez le mot de passe :", myCountry, updateMsg)
+                SetMessage(MessageNumber.Password_decrypt, "Entrez le mot de passe :", myCountry, updateMsg)
                 SetMessage(74, "Entrez à nouveau le mot de passe pour confirmer :", myCountry, updateMsg)
 
                 SetMessage(75, "Administrateur", myCountry, updateMsg)
@@ -655,7 +655,7 @@ Partial Public Module LanguageMgnt
                 SetMessage(71, "No", myCountry, updateMsg)
                 SetMessage(72, "About", myCountry, updateMsg)
 
-                SetMessage(73, "Enter password:", myCountry, updateMsg)
+                SetMessage(MessageNumber.Password_decrypt, "Enter password:", myCountry, updateMsg)
                 SetMessage(74, "Please, confirm password:", myCountry, updateMsg)
 
                 SetMessage(75, "Administrator", myCountry, updateMsg)
