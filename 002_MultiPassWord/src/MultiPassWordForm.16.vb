@@ -337,7 +337,7 @@ Partial Public Class MultiPassWordForm
     Private Sub ToolMPWimageFile_ButtonClick(sender As Object, e As EventArgs) Handles ToolMPWimageFile.ButtonClick
         Try
             logIt("Ask to load image from file...")
-            Dim theImageFile As String = DialogFileOpen(LanguageMgnt.GetMessage(21), "", "Image", LanguageMgnt.GetMessage(16))
+            Dim theImageFile As String = DialogFileOpen(LanguageMgnt.GetMessage(LanguageMgnt.Translation.ID.TypeImage), "", "Image", LanguageMgnt.GetMessage(LanguageMgnt.Translation.ID.DialogSelFile))
             If File.Exists(theImageFile) Then
                 ' Image and tag are cleared before loading, so a failed load leaves no stale
                 ' picture. The Finally block then disables Delete and Save.
@@ -406,7 +406,7 @@ Partial Public Class MultiPassWordForm
                 ' The suggested file name is the first list item's trimmed text. It falls back to
                 ' the application title when the list is empty or that text is blank.
                 If ListMPWdata.Items.Count > 0 AndAlso Len(Trim(ListMPWdata.Items.Item(0).Text)) > 0 Then theName = ListMPWdata.Items.Item(0).Text.Trim
-                SaveImage(PicturePassword, DialogFileSave(LanguageMgnt.GetMessage(21), "png", theName, ApplicationTitle.Text, defaultMainDir, True))
+                SaveImage(PicturePassword, DialogFileSave(LanguageMgnt.GetMessage(LanguageMgnt.Translation.ID.TypeImage), "png", theName, ApplicationTitle.Text, defaultMainDir, True))
             End If
         Catch ex As Exception
             AddError("MultiPassWord- saving image under a file operation failed.|" & ex.Message, False, False, True)

@@ -129,7 +129,7 @@ Public Class DialogExternalLink
 
             If Me.SelectButtonFile.Checked Then
                 logIt("Select file...")
-                resultValue = DialogFileOpen(currentLanguage.GetMessage(22, Nothing, False), "", Nothing, currentLanguage.GetMessage(16, Nothing, False), Nothing, False, False, True, True)
+                resultValue = DialogFileOpen(currentLanguage.GetMessage(22, Nothing, False), "", Nothing, currentLanguage.GetMessage(LanguageMgnt.Translation.ID.DialogSelFile, Nothing, False), Nothing, False, False, True, True)
                 ' The link is only replaced when the picker returns something, so cancelling it
                 ' keeps the current text.
                 If Len(resultValue) > 0 Then Me.TextBoxLink.Text = resultValue
@@ -137,7 +137,7 @@ Public Class DialogExternalLink
                 logIt("Select image...")
                 ' The image filter is placed in front of the general filter used for plain files,
                 ' joined by "|".
-                resultValue = DialogFileOpen(currentLanguage.GetMessage(21, Nothing, False) & "|" & currentLanguage.GetMessage(22, Nothing, False), "", Nothing, currentLanguage.GetMessage(16, Nothing, False), Nothing, False, False, True, True)
+                resultValue = DialogFileOpen(currentLanguage.GetMessage(LanguageMgnt.Translation.ID.TypeImage, Nothing, False) & "|" & currentLanguage.GetMessage(22, Nothing, False), "", Nothing, currentLanguage.GetMessage(LanguageMgnt.Translation.ID.DialogSelFile, Nothing, False), Nothing, False, False, True, True)
                 If Len(resultValue) > 0 Then Me.TextBoxLink.Text = resultValue
             ElseIf Me.SelectButtonFolder.Checked Then
                 logIt("Select folder...")
@@ -145,7 +145,7 @@ Public Class DialogExternalLink
                 If Len(resultValue) > 0 Then Me.TextBoxLink.Text = resultValue
             ElseIf Me.SelectButtonProgram.Checked Then
                 logIt("Select application...")
-                resultValue = DialogFileOpen(currentLanguage.GetMessage(25, Nothing, False) & "|" & currentLanguage.GetMessage(22, Nothing, False), "", Nothing, currentLanguage.GetMessage(16, Nothing, False), Nothing, False, False, True, True)
+                resultValue = DialogFileOpen(currentLanguage.GetMessage(25, Nothing, False) & "|" & currentLanguage.GetMessage(22, Nothing, False), "", Nothing, currentLanguage.GetMessage(LanguageMgnt.Translation.ID.DialogSelFile, Nothing, False), Nothing, False, False, True, True)
                 If Len(resultValue) > 0 Then Me.TextBoxLink.Text = resultValue
             End If
 

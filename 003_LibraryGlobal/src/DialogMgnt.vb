@@ -285,7 +285,7 @@ Public Module DialogMgnt
                 ' currentLanguage is loaded. Otherwise the title may stay empty and nothing is
                 ' appended to the filter.
                 If currentLanguage IsNot Nothing Then
-                    If Len(theDialog.Title) <= 0 Then theDialog.Title = GetMessage(16, Nothing)
+                    If Len(theDialog.Title) <= 0 Then theDialog.Title = GetMessage(LanguageMgnt.Translation.ID.DialogSelFile, Nothing)
                     If Len(theDialog.Filter) <= 0 Then
                         theDialog.Filter = If(addAllFilesFilter, GetMessage(22, Nothing), "")
                     Else
