@@ -52,7 +52,7 @@ Partial Public Module LanguageMgnt
                 SetMessage(13, "Est-il nécessaire de prendre en compte les entêtes ?", myCountry, updateMsg)
                 SetMessage(14, "Sélection d'un dossier", myCountry, updateMsg)
                 SetMessage(15, "Répondez à la question", myCountry, updateMsg)
-                SetMessage(16, "Sélection d'un fichier sur le disque dur", myCountry, updateMsg)
+                SetMessage(LanguageMgnt.Translation.ID.DialogSelFile, "Sélection d'un fichier sur le disque dur", myCountry, updateMsg)
 
                 SetMessage(17, "Confirmez-vous la suppression de l'élément ?", myCountry, updateMsg)
                 ' Several texts end in ": " or ": " followed by nothing (56, 81, 97, 101 to 108,
@@ -65,7 +65,7 @@ Partial Public Module LanguageMgnt
                 ' A missing or extra pipe makes the string invalid as a FileDialog.Filter.
                 SetMessage(19, "Format TSV - tabulation (*.tsv)|*.tsv", myCountry, updateMsg)
                 SetMessage(20, "Fichier Texte (*.txt)|*.txt", myCountry, updateMsg)
-                SetMessage(21, "Fichier Image (*.png,*.jpg,*.jpg)|*.png;*.jpg;*.gif", myCountry, updateMsg)
+                SetMessage(LanguageMgnt.Translation.ID.TypeImage, "Fichier Image (*.png,*.jpg,*.jpg)|*.png;*.jpg;*.gif", myCountry, updateMsg)
                 SetMessage(22, "Tous les fichiers (*.*)|*.*", myCountry, updateMsg)
                 SetMessage(23, "Format CSV - point virgule (*.csv)|*.csv", myCountry, updateMsg)
                 SetMessage(24, "Fichier Xml (*.xml)|*.xml", myCountry, updateMsg)
@@ -575,7 +575,7 @@ Partial Public Module LanguageMgnt
                 SetMessage(13, "Does it necessary to process grid headers?", myCountry, updateMsg)
                 SetMessage(14, "Choose a folder", myCountry, updateMsg)
                 SetMessage(15, "Please, give an answer", myCountry, updateMsg)
-                SetMessage(16, "Choose a file on hard disk", myCountry, updateMsg)
+                SetMessage(LanguageMgnt.Translation.ID.DialogSelFile, "Choose a file on hard disk", myCountry, updateMsg)
 
                 SetMessage(17, "Do you confirm the item removing?", myCountry, updateMsg)
                 SetMessage(18, "Do you confirm all selected items removing?", myCountry, updateMsg)
@@ -585,7 +585,7 @@ Partial Public Module LanguageMgnt
                 ' changes. Several patterns go after one pipe, separated by semicolons.
                 SetMessage(19, "Tabulation Separated Value (*.tsv)|*.tsv", myCountry, updateMsg)
                 SetMessage(20, "Text file (*.txt)|*.txt", myCountry, updateMsg)
-                SetMessage(21, "Image (*.png,*.jpg,*.gif)|*.png;*.jpg;*.gif", myCountry, updateMsg)
+                SetMessage(LanguageMgnt.Translation.ID.TypeImage, "Image (*.png,*.jpg,*.gif)|*.png;*.jpg;*.gif", myCountry, updateMsg)
                 SetMessage(22, "All files (*.*)|*.*", myCountry, updateMsg)
                 SetMessage(23, "Comma Separated Value (*.csv)|*.csv", myCountry, updateMsg)
                 SetMessage(24, "Xml File (*.xml)|*.xml", myCountry, updateMsg)
