@@ -38,7 +38,7 @@ Partial Public Module GridViewMgnt
             End If
 
             ' A False result ends the search with the selection and the stored value unchanged.
-            If DialogMgnt.DialogTextResult(toFind, LanguageMgnt.GetMessage(48, Nothing), Nothing, False, LanguageMgnt.GetMessage(39, Nothing),
+            If DialogMgnt.DialogTextResult(toFind, LanguageMgnt.GetMessage(48, Nothing), Nothing, False, LanguageMgnt.GetMessage(LanguageMgnt.msgSEARCH, Nothing),
                               addTitleInfo) = False Then Exit Function
 
             ' It is stored before the upper-casing below, so the next search proposes the text as

@@ -198,7 +198,7 @@ Partial Public Module GridViewMgnt
                 replaceItem = searchItem
 
                 If DialogMgnt.DialogTextTextResult(searchItem, replaceItem, GetMessage(48, Nothing), GetMessage(49, Nothing),
-                    Nothing, GetMessage(59, Nothing), addTitleInfo, Nothing, Nothing, False, False) Then
+                    Nothing, GetMessage(LanguageMgnt.msgREPLACE, Nothing), addTitleInfo, Nothing, Nothing, False, False) Then
 
                     Busy("Searching and replacing...", False, False)
                     ' unselected in order to avoid askChg on that already saved not visited cell

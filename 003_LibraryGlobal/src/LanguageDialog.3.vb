@@ -330,7 +330,7 @@ Partial Public Class LanguageDialog
                 End If
             End If
 
-            If DialogMgnt.DialogTextResult(searchedData, LanguageMgnt.GetMessage(48, Nothing), Nothing, False, LanguageMgnt.GetMessage(39, Nothing), addTitleInfo) Then
+            If DialogMgnt.DialogTextResult(searchedData, LanguageMgnt.GetMessage(48, Nothing), Nothing, False, LanguageMgnt.GetMessage(LanguageMgnt.msgSEARCH, Nothing), addTitleInfo) Then
                 SearchedValue = searchedData
                 Call GridViewMgnt.UnselectedRowsToFalse(theGrid, False)
                 ' Falls back to row 0 when the start row lies past the last row.
@@ -410,7 +410,7 @@ Partial Public Class LanguageDialog
             If theGrid.Rows.Count <= 0 Then Exit Try
             Dim searchedData As String = SearchedValue
 
-            If DialogMgnt.DialogTextResult(searchedData, LanguageMgnt.GetMessage(48, Nothing) & " ID", Nothing, False, LanguageMgnt.GetMessage(39, Nothing), addTitleInfo) Then
+            If DialogMgnt.DialogTextResult(searchedData, LanguageMgnt.GetMessage(48, Nothing) & " ID", Nothing, False, LanguageMgnt.GetMessage(LanguageMgnt.msgSEARCH, Nothing), addTitleInfo) Then
                 ' Only a confirmed dialog replaces the shared SearchedValue, which SimpleSearch
                 ' also starts from.
                 SearchedValue = searchedData
@@ -481,7 +481,7 @@ Partial Public Class LanguageDialog
             ' it leaves cell text unchanged, though matches are still counted and selected.
             Dim replaceData As String = searchedData
 
-            If DialogMgnt.DialogTextTextResult(searchedData, replaceData, LanguageMgnt.GetMessage(48, Nothing), LanguageMgnt.GetMessage(49, Nothing), Nothing, LanguageMgnt.GetMessage(59, Nothing), addTitleInfo, Nothing, Nothing, False, False) Then
+            If DialogMgnt.DialogTextTextResult(searchedData, replaceData, LanguageMgnt.GetMessage(48, Nothing), LanguageMgnt.GetMessage(49, Nothing), Nothing, LanguageMgnt.GetMessage(LanguageMgnt.msgREPLACE, Nothing), addTitleInfo, Nothing, Nothing, False, False) Then
                 Call GridViewMgnt.UnselectedRowsToFalse(theGrid, False)
                 ' replCPT counts changed cells, not occurrences: a cell "a-a" with "a" replaced
                 ' counts once, although both occurrences are replaced.
