@@ -195,7 +195,7 @@ Public Module DialogMgnt
             ' The inserted text has the form " [<date> <hh:mm:ss>] ". The date part uses the
             ' pattern in message 29, and the outer spaces keep it apart from the neighbouring
             ' text.
-            Dim theStringDate As String = " [" & Format(Now, GetMessage(29, Nothing) & " hh:mm:ss") & "] "
+            Dim theStringDate As String = " [" & Format(Now, GetMessage(LanguageMgnt.msgDATE_FORMAT2, Nothing) & " hh:mm:ss") & "] "
             Clipboard.Clear()
             Clipboard.SetData(DataFormats.Text, theStringDate)
             theTextNotes.Paste()

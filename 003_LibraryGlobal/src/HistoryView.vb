@@ -302,7 +302,7 @@ Public Module HistoryView
 
                         ' The stored date is formatted for display as it is, without any time zone
                         ' conversion.
-                        Row(1) = Format(LanguageMgnt.currentLanguage.GetMessage(28, Nothing, False), HistoryList.Item(key).aDate.ToShortDateString)
+                        Row(1) = Format(LanguageMgnt.currentLanguage.GetMessage(LanguageMgnt.msgDATE_FORMAT1, Nothing, False), HistoryList.Item(key).aDate.ToShortDateString)
                         aStatus = HistoryList.Item(key).Status.ToString
                         ' A list that already contains the enum name, such as "Completed", shows
                         ' that name unchanged and skips the position lookup.
