@@ -217,8 +217,8 @@ Partial Public Module LanguageMgnt
                 SetClassTitle(InfoLabel, "Label Langage", myCountry, True, updateMsg)
                 SetClassMessage(InfoLabel, 1, "Initialisation en cours de la base des Labels et Messages...", myCountry, True, updateMsg)
                 SetClassMessage(InfoLabel, 2, "Sauvegarde en cours des Labels et Messages dans la base. Patientez un long moment...", myCountry, True, updateMsg)
-                SetClassMessage(InfoLabel, 3, "Ouverture fichier : ", myCountry, True, updateMsg)
-                SetClassMessage(InfoLabel, 4, "Chargement de la base de messages...", myCountry, True, updateMsg)
+                SetClassMessage(InfoLabel, labelsId.Reading, "Ouverture fichier : ", myCountry, True, updateMsg)
+                SetClassMessage(InfoLabel, labelsId.Loading, "Chargement de la base de messages...", myCountry, True, updateMsg)
                 SetClassMessage(InfoLabel, 5, "Mise à jour des données de langage APPLICATION.", myCountry, True, updateMsg)
                 SetClassMessage(InfoLabel, 6, "Mise à jour des données de langage FORM.", myCountry, True, updateMsg)
                 SetClassMessage(InfoLabel, 7, "Mise à jour des données de langage CLASS.", myCountry, True, updateMsg)
@@ -716,8 +716,8 @@ Partial Public Module LanguageMgnt
                 SetClassMessage(InfoLabel, 2, "Writing all Labels and Messages in database file. Please, wait a long time...", myCountry, True, False)
                 ' From index 3 on, the English class messages follow updateMsg again, matching the
                 ' French calls.
-                SetClassMessage(InfoLabel, 3, "Open file: ", myCountry, True, updateMsg)
-                SetClassMessage(InfoLabel, 4, "Loading of Labels and Messages database...", myCountry, True, updateMsg)
+                SetClassMessage(InfoLabel, labelsId.Reading, "Open file: ", myCountry, True, updateMsg)
+                SetClassMessage(InfoLabel, labelsId.Loading, "Loading of Labels and Messages database...", myCountry, True, updateMsg)
                 SetClassMessage(InfoLabel, 5, "Update language APPLICATION data.", myCountry, True, updateMsg)
                 SetClassMessage(InfoLabel, 6, "Update language FORM data.", myCountry, True, updateMsg)
                 SetClassMessage(InfoLabel, 7, "Update language CLASS data.", myCountry, True, updateMsg)

@@ -413,7 +413,7 @@ Partial Public Module LanguageMgnt
                         LoadFromFileBackWorker.WorkerSupportsCancellation = True
                         theBusyDialog = New DialogBusy(logActivity, False)
                         If theBusyDialog Is Nothing Then Exit Try
-                        theBusyDialog.LabelInfoMsg.Tag = GetClassLabel(InfoLabel, 4, Nothing, False)
+                        theBusyDialog.LabelInfoMsg.Tag = GetClassLabel(InfoLabel, labelsId.Loading, Nothing, False)
                         Dim srcArray As String() = New String(0) {xmlFile}
                         LoadFromFileBackWorker.RunWorkerAsync(srcArray)
 
