@@ -1,4 +1,0 @@
-Partial Public Class MultiPassWordForm
-    Inherits Form
-
-End Class
