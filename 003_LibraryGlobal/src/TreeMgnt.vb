@@ -1015,29 +1015,29 @@ End_Function:
                     'Split the value
                     Dim tabNodeValue As String() = Split(tempNode.Tag.ToString, separatorValue)
                     If splitValue <= tabNodeValue.Length - 1 Then
-                    Dim theText As String = CStr(tabNodeValue(splitValue))
+                    Dim theText As String = tabNodeValue(splitValue)
 
                     If upperCompare Then
                         If strictComparison Then
-                            If UCase(theText) = UCase(CStr(tabValue(splitValue))) Then
-                                theResult = CType(tempNode, TreeNode)
+                            If UCase(theText) = UCase(tabValue(splitValue)) Then
+                                theResult = tempNode
                                 Exit For
                             End If
                         Else
-                            If InStr(UCase(theText), CStr(UCase(tabValue(splitValue)))) > 0 Then
-                                theResult = CType(tempNode, TreeNode)
+                            If InStr(UCase(theText), UCase(tabValue(splitValue))) > 0 Then
+                                theResult = tempNode
                                 Exit For
                             End If
                         End If
                     Else
                         If strictComparison Then
-                            If theText = CStr(tabValue(splitValue)) Then
-                                theResult = CType(tempNode, TreeNode)
+                            If theText = tabValue(splitValue) Then
+                                theResult = tempNode
                                 Exit For
                             End If
                         Else
-                            If InStr(theText, CStr(tabValue(splitValue))) > 0 Then
-                                theResult = CType(tempNode, TreeNode)
+                            If InStr(theText, tabValue(splitValue)) > 0 Then
+                                theResult = tempNode
                                 Exit For
                             End If
                         End If
