@@ -132,7 +132,7 @@ Public Module ListViewMgnt
                 ' has no error handling of its own.
                 For subItemIndex = 0 To List.Items(actualitem).SubItems.Count - 1
                     ' Store text of subitem into temporary string
-                    tempS = CStr(List.Items(actualitem + 1).SubItems(subItemIndex).Text)
+                    tempS = List.Items(actualitem + 1).SubItems(subItemIndex).Text
                     ' Replace text of next subitem with current subitem
                     List.Items(actualitem + 1).SubItems(subItemIndex).Text = List.Items(actualitem).SubItems(subItemIndex).Text
                     ' Replace text of current subitem with next subitem, 
@@ -169,7 +169,7 @@ Public Module ListViewMgnt
                 End If
                 For subItemIndex = 0 To List.Items(actualitem).SubItems.Count - 1
                     ' Store text of subitem into temporary string
-                    tempS = CStr(List.Items(actualitem - 1).SubItems(subItemIndex).Text)
+                    tempS = List.Items(actualitem - 1).SubItems(subItemIndex).Text
                     ' Replace text of previous subitem with current subitem
                     List.Items(actualitem - 1).SubItems(subItemIndex).Text = List.Items(actualitem).SubItems(subItemIndex).Text
                     ' Replace text of current subitem with previous subitem, 
@@ -218,7 +218,7 @@ Public Module ListViewMgnt
                 ' A B C. Each column is rotated on its own.
                 For subItemIndex = 0 To List.Items(actualitem).SubItems.Count - 1
                     ' Store text of subitem into temporary string
-                    tempS = CStr(List.Items(actualitem - multiSelected).SubItems(subItemIndex).Text)
+                    tempS = List.Items(actualitem - multiSelected).SubItems(subItemIndex).Text
                     ' Replace text of target subitem with current subitem
                     List.Items(actualitem - multiSelected).SubItems(subItemIndex).Text = List.Items(actualitem).SubItems(subItemIndex).Text
                     ' Shift the subitems in between, 
@@ -283,7 +283,7 @@ Public Module ListViewMgnt
                 subSelected = subSelected + 1
                 For subItemIndex = 0 To List.Items(actualitem).SubItems.Count - 1
                     ' Store text of subitem into temporary string
-                    tempS = CStr(List.Items(maxItem - subSelected).SubItems(subItemIndex).Text)
+                    tempS = List.Items(maxItem - subSelected).SubItems(subItemIndex).Text
                     ' Replace text of target subitem with current subitem
                     List.Items(maxItem - subSelected).SubItems(subItemIndex).Text = List.Items(actualitem).SubItems(subItemIndex).Text
                     ' Shift the subitems in between, 
