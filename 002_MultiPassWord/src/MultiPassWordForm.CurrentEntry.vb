@@ -516,8 +516,7 @@ Partial Public Class MultiPassWordForm
 
             Dim trashNode As System.Windows.Forms.TreeNode = SelectRightNode(cIcoTrash)
             ' The trash node and everything under it make the toolbar read-only.
-            If (Not trashNode Is Nothing AndAlso (theNode.FullPath = trashNode.FullPath _
-                OrElse theNode.FullPath.StartsWith(trashNode.FullPath & TreeViewData.PathSeparator))) Then
+            If (Not trashNode Is Nothing AndAlso IsInTrash(theNode, trashNode)) Then
                 ToolMPWdata.Enabled = False
             End If
 

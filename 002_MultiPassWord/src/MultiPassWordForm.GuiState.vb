@@ -80,8 +80,7 @@ Partial Public Class MultiPassWordForm
                                         ' The trash node and every node below it
                                         ' cannot get new or renamed categories. Deletion stays
                                         ' allowed there.
-                                        bAuthorized = Not (TreeViewData.SelectedNode.FullPath = nodTrash.FullPath _
-                                            OrElse TreeViewData.SelectedNode.FullPath.StartsWith(nodTrash.FullPath & TreeViewData.PathSeparator))
+                                        bAuthorized = Not IsInTrash(TreeViewData.SelectedNode, nodTrash)
                                     End If
 
                                     ToolDataViewCategoryNew.Enabled = bAuthorized

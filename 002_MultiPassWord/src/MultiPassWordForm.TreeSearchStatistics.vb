@@ -139,7 +139,7 @@ Partial Public Class MultiPassWordForm
             ' The trash test reads FullPath before Remove, because a node detached from its
             ' TreeView has no path to compare. A node already under the trash is removed for good
             ' instead of being moved into the trash again.
-            Dim theInTrash As Boolean = (theNode.FullPath = trashNode.FullPath OrElse theNode.FullPath.StartsWith(trashNode.FullPath & TreeViewData.PathSeparator))
+            Dim theInTrash As Boolean = IsInTrash(theNode, trashNode)
             theNode.Remove()
             If Not theInTrash Then
                 If moveToTrash Then
@@ -294,6 +294,14 @@ Partial Public Class MultiPassWordForm
             ErrorListMgnt.AddError("MultiPassWord- searching node operation failed.|" & ex.Message)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' True for the trash node itself and every node below it; a sibling whose name only begins
+    ''' with the trash node's name is not in the trash.
+    ''' </summary>
+    Private Function IsInTrash(theNode As TreeNode, trashNode As TreeNode) As Boolean
+        Return theNode.FullPath = trashNode.FullPath OrElse theNode.FullPath.StartsWith(trashNode.FullPath & TreeViewData.PathSeparator)
+    End Function
 
     ''' <summary>
     ''' Lookup order is the selected node if its selected image is theIco, then a search from the
