@@ -61,12 +61,6 @@ Partial Public Class LanguageDialog
 
         Try
 
-            ButtonDeleteWindow.Enabled = False
-            ButtonChangeWindow.Enabled = False
-            ButtonImportMessage.Enabled = False
-            ButtonImportControl.Enabled = False
-            DataGridMessage.AllowUserToAddRows = False
-
             If WindowList.Items.Count > 0 Then
 
                 ' need to read data into grid
@@ -87,18 +81,13 @@ Partial Public Class LanguageDialog
                         Case 2 ' cancel
                             ' Setting the text back would raise this event again, so the handler is
                             ' detached while the previous window is restored. That way the grid is
-                            ' not reloaded and the question is not asked a second time; the buttons disabled above
-                            ' are enabled again for the restored window.
+                            ' not reloaded and the question is not asked a second time. The window's
+                            ' buttons are disabled only below, so they stay as they were.
                             If WindowList.Tag IsNot Nothing Then
                                 dataGridWindowChanged = False
                                 RemoveHandler WindowList.SelectedIndexChanged, AddressOf WindowList_SelectedIndexChanged
                                 WindowList.Text = WindowList.Tag.ToString
                                 AddHandler WindowList.SelectedIndexChanged, AddressOf WindowList_SelectedIndexChanged
-                                ButtonDeleteWindow.Enabled = True
-                                ButtonChangeWindow.Enabled = True
-                                ButtonImportControl.Enabled = True
-                                ButtonImportMessage.Enabled = True
-                                DataGridMessage.AllowUserToAddRows = DataGridMessage.AllowUserToDeleteRows
                             End If
 
                             ' Set again after restoring the previous window so the edits the user
@@ -110,6 +99,12 @@ Partial Public Class LanguageDialog
                     End Select
 
                 End If
+
+                ButtonDeleteWindow.Enabled = False
+                ButtonChangeWindow.Enabled = False
+                ButtonImportMessage.Enabled = False
+                ButtonImportControl.Enabled = False
+                DataGridMessage.AllowUserToAddRows = False
 
                 Busy("Loading labels from [" + CountryDisplay.Text + "/" + WindowList.SelectedItem.ToString + "]", False, False)
 
