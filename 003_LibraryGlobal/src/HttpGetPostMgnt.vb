@@ -225,7 +225,7 @@ Public Module HttpGetPostMgnt
             Try
                 Dim reader2 As New StreamReader(response.GetResponseStream)
                 Dim page As String = reader2.ReadToEnd
-                reader2.Close() : response.Close()
+                reader2.Close()
 
                 result = page
             Finally
