@@ -1623,6 +1623,8 @@ End_Function:
             'Initialize the Binary Formatter
             bSerialize = New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
             If bSerialize Is Nothing Then GoTo End_Function
+            ' Only the types a tree is made of are read back
+            bSerialize.Binder = New TreeFileBinder
 
             'Deserialize file
             sArray = CType((bSerialize.Deserialize(fs)), ArrayList)
@@ -1649,6 +1651,23 @@ End_Function:
         Return bResult
     End Function
 
+    ''' <summary>
+    ''' Binds only the types that serialTreeViewToFile writes for a tree (the node list, the nodes,
+    ''' their colours and fonts); any other type in the file stops the loading.
+    ''' </summary>
+    Private Class TreeFileBinder
+        Inherits System.Runtime.Serialization.SerializationBinder
+
+        Private Shared ReadOnly treeTypes() As Type = {GetType(ArrayList), GetType(TreeNode), GetType(OwnerDrawPropertyBag),
+            GetType(System.Drawing.Color), GetType(System.Drawing.Font), GetType(System.Drawing.FontStyle), GetType(System.Drawing.GraphicsUnit)}
+
+        Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As Type
+            For Each treeType As Type In treeTypes
+                If treeType.FullName = typeName Then Return treeType
+            Next
+            Throw New System.Runtime.Serialization.SerializationException("type not allowed in a tree file: " & typeName)
+        End Function
+    End Class
 
 #End Region
 
