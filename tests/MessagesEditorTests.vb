@@ -207,6 +207,13 @@ Public Class MessagesEditorTests
         Dim f = StartForm()
         f.SetBounds(123, 134, 777, 444)
         Application.DoEvents()
+        ' With an alert lit, an exit that is declined leaves the program running.
+        Dim alert = Part(Of ToolStripItem)(f, "ButtonStatusAlert")
+        alert.Enabled = True
+        Answering(Sub() Part(Of ToolStripMenuItem)(f, "MenuDatabaseExit").PerformClick(), Modal.Click("Non", "No"))
+        Assert.False(f.IsDisposed)
+        Assert.NotNull(LanguageMgnt.currentLanguage)
+        alert.Enabled = False
         Part(Of ToolStripMenuItem)(f, "MenuDatabaseExit").PerformClick()
         Assert.True(f.IsDisposed)
         Dim g = StartForm()

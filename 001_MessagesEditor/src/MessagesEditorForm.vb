@@ -466,6 +466,9 @@ Ending:
             ' Si une alerte ou si pas de confirmation de Fermeture, ne pas quitter :-0
             If ButtonStatusAlert.Enabled Then
                 If Not DialogTrueFalse(GetFormMessage(theFormName, 7)) Then
+                    ' Declined: the program stays open and leaves the busy state set above.
+                    NotBusy()
+                    retour = True
                     Exit Function
                 End If
             End If
@@ -479,7 +482,7 @@ Ending:
             MsgBox("Ending Main form operation failed:" + vbCrLf + "Source: " + ex.Source + vbCrLf + "Message: " + ex.Message, MsgBoxStyle.Critical, "Error")
 
         Finally
-            LibraryGlobal.AppMgnt.CloseProgram()
+            If Not retour Then LibraryGlobal.AppMgnt.CloseProgram()
 
         End Try
 
