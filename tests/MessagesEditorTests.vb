@@ -374,7 +374,21 @@ Public Class MessagesEditorTests
             Assert.Equal(f.logActivity, Part(Of ToolStripItem)(f, "ButtonStatusTraceDisplay").Enabled)
             Assert.Equal(f.logActivity, PreferencesMgnt.GetPreferences("ButtonStatusTraceActivate", wasOn))
             If Not f.logActivity Then trace.PerformClick()
-            Answering(Sub() Part(Of ToolStripItem)(f, "ButtonStatusTraceDisplay").PerformClick(), Modal.Click("Fermer", "Close", "OK"))
+            ' In the window, all domains unselected then selected again, with a domain selected in
+            ' the list: each domain's rows come back once.
+            Dim rows = 0, distinct = 0
+            Answering(Sub() Part(Of ToolStripItem)(f, "ButtonStatusTraceDisplay").PerformClick(),
+                      Function(d)
+                          Dim grid = Part(Of DataGridView)(d, "DataGridLog")
+                          Part(Of CheckedListBox)(d, "CheckedListDomain").SelectedIndex = 0
+                          Part(Of ToolStripItem)(d, "ButtonSelectUnselect").PerformClick()
+                          Part(Of ToolStripItem)(d, "ButtonSelectUnselect").PerformClick()
+                          rows = grid.RowCount
+                          distinct = grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) CStr(c.Value)))).Distinct().Count()
+                          Return Modal.Click("Fermer", "Close", "OK")(d)
+                      End Function)
+            Assert.NotEqual(0, rows)
+            Assert.Equal(distinct, rows)
         Finally
             Finish(f)
         End Try

@@ -523,7 +523,8 @@ Public Class DialogLogEvent
                         ' updated both in that handler and in the lines below.
                         CheckedListDomain.SetItemChecked(i, switchSelect)
                         If switchSelect Then
-                            ' Add selection to grid
+                            ' Add selection to grid, once: rows that ItemCheck added are removed first
+                            RemoveGridDomain(CheckedListDomain.Items(i).ToString)
                             theAppLogs.PutDomainLogToGrid(DataGridLog, CheckedListDomain.Items(i).ToString)
                         Else
                             ' Remove from grid all item's lines
@@ -561,11 +562,9 @@ Public Class DialogLogEvent
 
             ' The row count in Finally is updated even when no domain was changed.
             If theAppLogs IsNot Nothing Then
-                ' The domain comes from the list's current selection, not from e.Index. With
-                ' CheckOnClick, clicking an item selects it and toggles it in one go, so the
-                ' selection is the item being clicked. When nothing is selected, the grid is left
-                ' unchanged.
-                Dim theSelectedItem As Object = CTypeDynamic(Of CheckedListBox)(sender).SelectedItem
+                ' The domain is the item whose state changes (e.Index), also when the change comes
+                ' from SetItemChecked or the keyboard and not from a click on that item.
+                Dim theSelectedItem As Object = CTypeDynamic(Of CheckedListBox)(sender).Items(e.Index)
                 If theSelectedItem IsNot Nothing Then
                     Dim theDomain As String = theSelectedItem.ToString
                     ' ItemCheck fires before the item's state changes, so e.NewValue is the only
