@@ -150,7 +150,8 @@ Public Class ErrorListMgnt
     ''' <remarks></remarks>
     Public Shared Sub ReadError(Optional force As Boolean = False, Optional udpFromDetect As Boolean = False)
         Dim i As Integer
-        Dim theMessageToRead As String
+        ' Static: the message read last, which the next read compares with.
+        Static theMessageToRead As String
         Dim isTheSameMsg As Boolean
 
         ' Vérifie si besoin est.
@@ -174,12 +175,11 @@ Public Class ErrorListMgnt
             theErrList(i).alreadyRead = True
             ' si msg identique on passe
             If isTheSameMsg Then Exit Sub
+            ' juste le message à afficher par la routine de la surveillance
+            theMessageToRead = theErrList(i).postedMessage
             If Not udpFromDetect Then
                 ' on poste donc chez UDP mais la lecture à afficher
                 PostUDPMessage(True, theErrList(i).detectProcess, theMessageToRead, theErrList(i).theDate.ToString, theErrList(i).evtType)
-            Else
-                ' juste le message à afficher par la routine de la surveillance
-                theMessageToRead = theErrList(i).postedMessage
             End If
         Finally
             ' The form teardown and the dialog below run after the lock is released, so other
