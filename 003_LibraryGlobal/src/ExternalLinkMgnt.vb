@@ -276,9 +276,9 @@ Public Module ExternalLinkMgnt
 
             Try
                 ' The column order must match SetFromRow: Id, date, type, category, data,
-                ' parameters, notes. Label is not included. The short date drops the time of day,
-                ' so a grid round trip loses it.
-                theRow = {Id.ToString(), aDate.ToShortDateString(), Type.ToString(), Category, Data, Parameters, Notes}
+                ' parameters, notes, label. The short date drops the time of day, so a grid
+                ' round trip loses it.
+                theRow = {Id.ToString(), aDate.ToShortDateString(), Type.ToString(), Category, Data, Parameters, Notes, Label}
             Catch ex As Exception
                 ErrorListMgnt.AddError(InfoLabel & "- set to row failed|" & ex.Message)
             End Try
@@ -298,16 +298,17 @@ Public Module ExternalLinkMgnt
                         If Len(theValues(0)) <= 0 Then theValues(0) = AppMgnt.CreateUniqId()
                         Id = theValues(0)
                     End If
-                    ' The string is converted to a Date implicitly, and a value that cannot be
-                    ' read throws. The Type, Category, Data, Parameters and Notes setters below
-                    ' then restamp the date to Now. If anything throws, the fields already
-                    ' assigned, including the Id, stay changed, and the method returns False.
-                    aDate = theValues(1)
+                    ' The other setters restamp the date to Now, so the date is set last, as in
+                    ' CopyTo. The string is converted to a Date implicitly, and a value that
+                    ' cannot be read throws. If anything throws, the fields already assigned,
+                    ' including the Id, stay changed, and the method returns False.
                     Type = ExternalLinkMgnt.GetExternalType(theValues(2))
                     Category = theValues(3).ToString
                     Data = theValues(4).ToString
                     Parameters = theValues(5).ToString
                     Notes = theValues(6).ToString
+                    If theValues.Length > 7 Then Label = theValues(7)
+                    aDate = theValues(1)
 
                     retValue = True
                 End If
