@@ -30,12 +30,13 @@ Public Class LibraryTests
         Assert.True(PreferencesMgnt.GetPreferences("Shown", False))
     End Sub
 
-    ''' <summary>A tree saved with a key is read back with it, refused with another, and stored unreadable.</summary>
+    ''' <summary>A tree saved with a key is read back with it (a collapsed node stays collapsed, a tag of any type as its text), refused with another, and stored unreadable.</summary>
     <Fact>
     Public Sub TreeSavedWithKeyOpensOnlyWithThatKey()
         Dim theFile = Path.Combine(NewFolder(), "Tree.pwd")
         Dim source As New TreeView
         source.Nodes.Add("Bank").Nodes.Add("Account 1")
+        source.Nodes(0).Tag = New Version(1, 2)
         Dim writer As New TreeViewXmlMgnt.TreeXmlMgnt(theFile, source)
         Assert.True(writer.SaveUnderFile(theFile, True, False, "secret key"))
         Assert.False(File.ReadAllText(theFile).Contains("Bank"))
@@ -47,6 +48,8 @@ Public Class LibraryTests
         Dim target As New TreeView
         Assert.True(New TreeViewXmlMgnt.TreeXmlMgnt(target).LoadTheFileToTree(theFile, False, "secret key"))
         Assert.Equal("Account 1", target.Nodes(0).Nodes(0).Text)
+        Assert.Equal("1.2", target.Nodes(0).Tag)
+        Assert.False(target.Nodes(0).IsExpanded)
     End Sub
 
     ''' <summary>Each save with backups keeps the former versions, the newest first, up to the rotation count.</summary>

@@ -61,10 +61,10 @@ Public Module TreeViewXmlMgnt
                 theTreeView = theTree
                 ' get the form caption
                 If Len(Caption) <= 0 Then
-                    If theTreeView.GetNodeCount(True) > 0 Then
+                    If theTreeView IsNot Nothing AndAlso theTreeView.GetNodeCount(True) > 0 Then
                         ' Caption order: TopNode text when there is a top node, else the first
-                        ' node's text. The product name is used only when GetNodeCount(True),
-                        ' which counts nodes in subtrees too, is 0.
+                        ' node's text. The product name is used when there is no tree or
+                        ' GetNodeCount(True), which counts nodes in subtrees too, is 0.
                         Caption = theTreeView.Nodes(0).Text
                         If theTreeView.TopNode IsNot Nothing Then Caption = theTreeView.TopNode.Text
                     Else
@@ -320,10 +320,10 @@ Public Module TreeViewXmlMgnt
                                                     currentTreeNode.Parent.Expand()
                                                 End If
                                             End If
+                                            currentTreeNode.Expand()
                                         Else
                                             currentTreeNode.Collapse()
                                         End If
-                                        currentTreeNode.Expand()
                                     Case "Tip"
                                         currentTreeNode.ToolTipText = currentXmlNode.Value
                                     Case "Tag"
@@ -556,7 +556,7 @@ Public Module TreeViewXmlMgnt
                             If Len(theNode.StateImageKey) > 0 Then AddAttribute(BaseForNodeKey, "StImgKey", theNode.StateImageKey)
                             ' The tag is saved as its ToString text and read back as a String, so
                             ' a non-string tag does not come back with its original type.
-                            If Len(theNode.Tag) > 0 Then AddAttribute(BaseForNodeKey, "Tag", theNode.Tag.ToString)
+                            If theNode.Tag IsNot Nothing AndAlso Len(theNode.Tag.ToString) > 0 Then AddAttribute(BaseForNodeKey, "Tag", theNode.Tag.ToString)
                             If Len(theNode.ToolTipText) > 0 Then AddAttribute(BaseForNodeKey, "Tip", theNode.ToolTipText.ToString)
                             ' default when no value toexpand the node
                             If theNode.Checked Then AddAttribute(BaseForNodeKey, "Checked", theNode.Checked.ToString)
