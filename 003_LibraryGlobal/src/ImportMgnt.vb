@@ -478,12 +478,13 @@ Public Module ImportMgnt
                 If theHeaders IsNot Nothing And theHeadersList IsNot Nothing Then
                     ' The Integer keys are ignored: entries are renumbered in enumeration order
                     ' from Column1, and an empty name still uses up its number, e.g. values
-                    ' "A","","C" give Column1=A and Column3=C.
+                    ' "A","","C" give Column1=A and Column3=C. A ColumnN already set (headers
+                    ' given again) takes the new name.
                     Index = 0
                     For Each item As String In theHeaders.Values
                         Index += 1
                         If Len(item) > 0 Then
-                            theHeadersList.Add("Column" & Index.ToString, item)
+                            theHeadersList("Column" & Index.ToString) = item
                         End If
                     Next
                     res = True
@@ -689,8 +690,7 @@ Public Module ImportMgnt
                     AddError(InfoLabel & "- unable to allocate new headers list.|Display Object", False, False, True, True, TypeOfLog.LogError)
                 End If
 
-                ' Headers accumulate, so the ColumnN keys built here must not already be in
-                ' theHeadersList; otherwise Add throws and the import stops here with False.
+                ' Headers accumulate: a ColumnN key already in theHeadersList takes the new name.
                 If Not SetHeaderList(theHeaders, theMandatory) Then
                     AddError(InfoLabel & "Unable to set Headers to the Import dialog.|" & addToTitle, False, False, True, True, TypeOfLog.LogError)
                     Exit Try
