@@ -562,7 +562,7 @@ Public Class LanguageDialogTests
         Dim folder = NewFolder()
         PreferencesMgnt.StartPreferences(Path.Combine(folder, "Preferences_Test.xml"))
         Dim db = SmallDb(folder)
-        Dim one As String = Nothing, selected As String = Nothing, all As String = Nothing
+        Dim one As String = Nothing, selected As String = Nothing, all As String = Nothing, cancelKept As Boolean
         Dim r = Editor(db, Sub(d)
                                Using m As New Modal(Modal.Enter("http://127.0.0.1:8089/translate_a/single"))
                                    Item(Of ToolStripSplitButton)(d, "ButtonGoogleConfigurationCountry").PerformButtonClick()
@@ -587,8 +587,13 @@ Public Class LanguageDialogTests
                                    Item(Of ToolStripSplitButton)(d, "ButtonGoogleTranslateApplication").PerformButtonClick()
                                End Using
                                one = Cell(grid, "1002") & "/" & Cell(grid, "1001")
-                               ' Several cells: translated in place after a question.
+                               ' Several cells: Cancel at the question leaves them, Yes translates them in place.
                                pick({"1002", "1003"})
+                               Dim before = Cell(grid, "1003")
+                               Using m As New Modal(Modal.Click("Annuler", "Cancel"))
+                                   Item(Of ToolStripSplitButton)(d, "ButtonGoogleTranslateApplication").PerformButtonClick()
+                               End Using
+                               cancelKept = Cell(grid, "1003") = before
                                Run(d, "ButtonGoogleTranslateApplication")
                                selected = Cell(grid, "1003") & "/" & Cell(grid, "1001")
                                Run(d, "ButtonGoogleTranslateAllApplication")
@@ -596,6 +601,7 @@ Public Class LanguageDialogTests
                            End Sub)
         Assert.Equal("http://127.0.0.1:8089/translate_a/single", PreferencesMgnt.GetPreferences("ButtonGoogleConfigurationCountry", "", GoogleTranslator.TranslatorG.GoogleTitlePrefs))
         Assert.Equal("File/Bonjour", one)
+        Assert.True(cancelKept)
         Assert.Equal("Open le file/Bonjour", selected)
         Assert.Equal("Hello", all)
     End Sub

@@ -141,7 +141,8 @@ Partial Public Class LanguageDialog
         Try
             If theGrid Is Nothing Then Exit Try
             If theGrid.SelectedCells.Count <= 0 Then Exit Try
-            If DialogMgnt.DialogYesNo(LanguageMgnt.GetFormMessage(Name, 26, Nothing, False), Nothing, MsgBoxStyle.YesNoCancel) = MsgBoxResult.No Then Exit Try
+            ' Only an explicit Yes starts the translation of the selected cells.
+            If DialogMgnt.DialogYesNo(LanguageMgnt.GetFormMessage(Name, 26, Nothing, False), Nothing, MsgBoxStyle.YesNoCancel) <> MsgBoxResult.Yes Then Exit Try
 
             Call BusyMgnt.Busy(LabelStatusInfo, "Google Translator...", False, Nothing)
 
