@@ -973,15 +973,14 @@ Public Module DialogMgnt
                     Next
                 End With
 
-                REM --- EMPTY EXISTING VALUES
-                theList.Clear()
-
                 REM --- DISPLAY LIST
                 If theForm.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                    ' Only OK reaches this point. theList was emptied before the dialog opened, so
-                    ' on Cancel or on any error the caller's collection comes back empty and the
-                    ' return value stays -1. A return of 0 means OK was pressed with no row
-                    ' selected.
+                    REM --- EMPTY EXISTING VALUES
+                    theList.Clear()
+
+                    ' Only OK reaches this point, so on Cancel the caller's collection comes back
+                    ' as it was and the return value stays -1. A return of 0 means OK was pressed
+                    ' with no row selected.
                     Dim j As Integer = 0 : DialogCheckList = 0
                     Dim selectedDefault As Integer = 0
                     ' The return value is the count of checked rows up to and including the
