@@ -594,8 +594,8 @@ Public Module FileSystemLib
     End Function
 
     ''' <summary>
-    ''' mainPath loses its trailing separator, subPath is appended after a space, and the whole is
-    ''' normalized by CheckPath.
+    ''' mainPath loses its trailing separator, subPath is appended after a separator, and the whole
+    ''' is normalized by CheckPath.
     ''' </summary>
     Public Function AddAndCheckPath(mainPath As String, subPath As String, Optional addIt As Boolean = False, Optional pathSeparator As String = Nothing) As String
         'add the subdirectory path to the main directory path and check result
@@ -605,7 +605,7 @@ Public Module FileSystemLib
         Dim myReturn As String = mainPath
         Try
             'add the result
-            myReturn = CheckPath(UnCheckPath(mainPath, False, pathSeparator) & Space(1) & subPath, addIt, pathSeparator)
+            myReturn = CheckPath(UnCheckPath(mainPath, False, pathSeparator) & "/" & subPath, addIt, pathSeparator)
 
         Catch ex As Exception
             'operation failed
